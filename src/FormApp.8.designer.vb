@@ -1,0 +1,50 @@
+Partial Class FormApp
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ribButRefresh As Elegant.Ui.Button
+    Friend WithEvents updatesRbnBtn As Elegant.Ui.Button
+    Friend WithEvents ribObjPage As Elegant.Ui.NavigationBarItem
+    Friend WithEvents Panel3 As Elegant.Ui.Panel
+    Friend WithEvents ribObjNavBar As Elegant.Ui.NavigationBarItem
+    Friend WithEvents ribObjListView As Elegant.Ui.NavigationBarItem
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents ribObjHeader As Elegant.Ui.NavigationBarItem
+    Friend WithEvents ribObjFooter As Elegant.Ui.NavigationBarItem
+    Friend WithEvents RibbonGroupRelativeAlignment As Elegant.Ui.RibbonGroup
+    Friend WithEvents ribRelativeAlignmentLeft As Elegant.Ui.ToggleButton
+    Friend WithEvents ribRelativeAlignmentRight As Elegant.Ui.ToggleButton
+    Friend WithEvents RibbonGroupMargin As Elegant.Ui.RibbonGroup
+    Friend WithEvents Panel4 As Elegant.Ui.Panel
+    Friend WithEvents ribMarginLeft As Elegant.Ui.NumericUpDown
+    Friend WithEvents ribMarginRight As Elegant.Ui.NumericUpDown
+    Friend WithEvents ribMarginBottom As Elegant.Ui.NumericUpDown
+    Friend WithEvents ribMarginTop As Elegant.Ui.NumericUpDown
+    Friend WithEvents Label3 As Elegant.Ui.Label
+    Friend WithEvents Label6 As Elegant.Ui.Label
+    Friend WithEvents Label5 As Elegant.Ui.Label
+    Friend WithEvents Label4 As Elegant.Ui.Label
+    Friend WithEvents RibbonGroupPadding As Elegant.Ui.RibbonGroup
+    Friend WithEvents Panel5 As Elegant.Ui.Panel
+    Friend WithEvents Label8 As Elegant.Ui.Label
+    Friend WithEvents Label9 As Elegant.Ui.Label
+    Friend WithEvents Label10 As Elegant.Ui.Label
+    Friend WithEvents Label11 As Elegant.Ui.Label
+    Friend WithEvents ribPaddingLeft As Elegant.Ui.NumericUpDown
+    Friend WithEvents ribPaddingRight As Elegant.Ui.NumericUpDown
+    Friend WithEvents ribPaddingBottom As Elegant.Ui.NumericUpDown
+    Friend WithEvents ribPaddingTop As Elegant.Ui.NumericUpDown
+    Friend WithEvents RibbonGroupDocking As Elegant.Ui.RibbonGroup
+    Friend WithEvents ribRelativeAlignmentBottom As Elegant.Ui.ToggleButton
+    Friend WithEvents ribRelativeAlignmentTop As Elegant.Ui.ToggleButton
+    Friend WithEvents ribRelativeAlignmentNone As Elegant.Ui.ToggleButton
+    Friend WithEvents RibbonGroupParentAlignment As Elegant.Ui.RibbonGroup
+    Friend WithEvents ribParentAlignmentNone As Elegant.Ui.ToggleButton
+    Friend WithEvents ribParentAlignmentCenter As Elegant.Ui.ToggleButton
+    Friend WithEvents ribParentAlignmentLeft As Elegant.Ui.ToggleButton
+    Friend WithEvents ribParentAlignmentRight As Elegant.Ui.ToggleButton
+    Friend WithEvents ribRelativeAlignmentLineBreak As Elegant.Ui.ToggleButton
+    Friend WithEvents RibbonGroupDimensions As Elegant.Ui.RibbonGroup
+    Friend WithEvents Label12 As Elegant.Ui.Label
+    Friend WithEvents Panel1 As Elegant.Ui.Panel
+    Friend WithEvents Panel2 As Elegant.Ui.Panel
+End Class

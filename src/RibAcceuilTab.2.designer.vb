@@ -1,0 +1,52 @@
+Partial Class RibAcceuilTab
+    Inherits Elegant.Ui.RibbonTabPage
+
+    Private WithEvents ribGrpActions As RibAcceuilGrpActions
+    Private WithEvents fontRbnGroup As RibAcceuilGrpFont
+    Private WithEvents RibbonGroup23 As Elegant.Ui.RibbonGroup
+    Private WithEvents ribTextAlignLeft As Elegant.Ui.ToggleButton
+    Private WithEvents ribTextAlignCenter As Elegant.Ui.ToggleButton
+    Private WithEvents ribTextAlignRight As Elegant.Ui.ToggleButton
+    Private WithEvents ribTextAlignJustify As Elegant.Ui.ToggleButton
+    Private WithEvents ribBulletGroup As Elegant.Ui.RibbonGroup
+    Private WithEvents ribTextBullet As Elegant.Ui.ToggleButton
+    Private WithEvents ribTextNumbered As Elegant.Ui.ToggleButton
+    Private WithEvents RibbonGroup33 As Elegant.Ui.RibbonGroup
+    Private WithEvents ribTextIndentLeft As Elegant.Ui.Button
+    Private WithEvents ribTextIndentRight As Elegant.Ui.Button
+    Private WithEvents RibbonGroupDimensionsAuto As Elegant.Ui.RibbonGroup
+    Private WithEvents ribDimensionsFullWidth As Elegant.Ui.ToggleButton
+    Private WithEvents ribDimensionsAutoHeight As Elegant.Ui.ToggleButton
+    Private WithEvents RibbonGroupDimensions As Elegant.Ui.RibbonGroup
+    Private WithEvents Panel7 As Elegant.Ui.Panel
+    Private WithEvents Label13 As Elegant.Ui.Label
+    Private WithEvents Label17 As Elegant.Ui.Label
+    Private WithEvents ribHeight As Elegant.Ui.NumericUpDown
+    Private WithEvents ribWidth As Elegant.Ui.NumericUpDown
+    Private WithEvents RibbonGroupParentAlignment As Elegant.Ui.RibbonGroup
+    Private WithEvents ribParentAlignmentLabel As Elegant.Ui.Label
+    Private WithEvents ribParentAlignmentNone As Elegant.Ui.ToggleButton
+    Private WithEvents ribParentAlignmentCenter As Elegant.Ui.ToggleButton
+    Private WithEvents Label12 As Elegant.Ui.Label
+    Private WithEvents ribParentAlignmentLeft As Elegant.Ui.ToggleButton
+    Private WithEvents ribParentAlignmentRight As Elegant.Ui.ToggleButton
+    Private WithEvents RibbonGroupContentAlignment As Elegant.Ui.RibbonGroup
+    Private WithEvents ribContentAlignmentNone As Elegant.Ui.ToggleButton
+    Private WithEvents ribContentAlignmentCenter As Elegant.Ui.ToggleButton
+    Private WithEvents Label14 As Elegant.Ui.Label
+    Private WithEvents ribContentAlignmentLeft As Elegant.Ui.ToggleButton
+    Private WithEvents ribContentAlignmentRight As Elegant.Ui.ToggleButton
+    Private WithEvents RibbonGroupRelativeAlignment As Elegant.Ui.RibbonGroup
+    Private WithEvents Panel8 As Elegant.Ui.Panel
+    Private WithEvents ribRelativeAlignmentLeft As Elegant.Ui.ToggleButton
+    Private WithEvents ribRelativeAlignmentCenter As Elegant.Ui.ToggleButton
+    Private WithEvents ribRelativeAlignmentRight As Elegant.Ui.ToggleButton
+    Private WithEvents ribRelativeAlignmentLineBreak As Elegant.Ui.ToggleButton
+    Private WithEvents RibbonGroupDocking As Elegant.Ui.RibbonGroup
+    Private WithEvents ribRelativeAlignmentTop As Elegant.Ui.ToggleButton
+    Private WithEvents ribRelativeAlignmentNone As Elegant.Ui.ToggleButton
+    Private WithEvents ribRelativeAlignmentBottom As Elegant.Ui.ToggleButton
+    Private WithEvents RibbonGroupMargin As Elegant.Ui.RibbonGroup
+    Private WithEvents Panel4 As Elegant.Ui.Panel
+    Private WithEvents Label6 As Elegant.Ui.Label
+End Class

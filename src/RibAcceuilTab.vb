@@ -1,0 +1,58 @@
+Imports LMWebCreatorCommon
+Imports Elegant.Ui
+
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+<System.ComponentModel.DesignerCategory("UserControl")> _
+Partial Public Class RibAcceuilTab
+    Inherits Elegant.Ui.RibbonTabPage
+
+    'REMARQUE : la procédure suivante est requise par le Concepteur Windows Form
+    'Elle peut être modifiée à l'aide du Concepteur Windows Form.  
+    'Ne la modifiez pas à l'aide de l'éditeur de code.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' Try/Finally makes the base Dispose run even when disposing the components container
+        ' throws, so the tab's own resources are still released.
+        Try
+            ' Components are released only on an explicit Dispose call, not on the finalizer path
+            ' where disposing is False. The field stays Nothing when no container-owned components
+            ' were created, hence the check.
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requise par le Concepteur Windows Form
+    Private components As System.ComponentModel.IContainer
+
+    ''' <summary>
+    ''' Shared ReadOnly means one value for every tab instance, settable only by a shared
+    ''' initializer or Shared Sub New.
+    ''' </summary>
+    Private Shared ReadOnly EventHomeLinkClick As Object
+
+    ''' <summary>
+    ''' This single declaration creates five separate public String fields, each Nothing until
+    ''' assigned.
+    ''' </summary>
+    Public IMingLiU, ISimSun, INSimSun, IMSGothic, IMSMincho As String
+
+
+    Public m_parentAlignLabelManager As ClassRibbonGroupTitle
+
+
+    ''' <summary>
+    ''' Starts as Nothing until first assigned.
+    ''' </summary>
+    Private lastobj As String
+
+    ''' <summary>
+    ''' ReadOnly restricts assignment to this class's constructors or an initializer, so the
+    ''' reference cannot be swapped once the tab is built.
+    ''' </summary>
+    Private ReadOnly m_ribFormApp As RibFormApp
+
+End Class
