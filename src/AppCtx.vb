@@ -44,7 +44,7 @@ Imports LMWebCreatorCommon
          m_betaSuffix = " BETA [" & CType(beta, String) & "]"
          m_versionTag = "BETA" & CStr(beta)
       Else
-         m_versionTag = AssemblyVersion.ToString().Replace(".", "")
+         m_versionTag = m_assemblyVersion.ToString().Replace(".", "")
       End If
       m_productVersion = productVersion & m_betaSuffix
 
@@ -302,7 +302,7 @@ Imports LMWebCreatorCommon
       Next
    End Sub
 
-   Private Shared ReadOnly m_executablePath As String = Diagnostics.Process.GetCurrentProcess.MainModule.FileName
+   Private Shared ReadOnly m_executablePath As String = Application.ExecutablePath
    Private Shared ReadOnly m_appFolder As String = (New FileInfo(m_executablePath)).DirectoryName
    Public Shared ReadOnly Property ExecutablePath As String
       Get

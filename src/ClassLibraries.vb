@@ -48,6 +48,16 @@ Public Class ClassLibraries
         Public Directory As String
     End Class
 
+    Public Class SrcMask
+        Public Filename As String
+        Public Masks As New Collection
+    End Class
+
+    Public Class Mask
+        Public Filename As String
+        Public Color As String
+    End Class
+
 
     ''' <summary>
     ''' One category from one library file for one media type. Name, access flags, file and
@@ -314,7 +324,7 @@ Public Class ClassLibraries
             Select Case libitem.type
                 Case "Anim"
                     Dim lanimlib As LibAnim = libitem
-                    Dim rp As String = "" : Dim bRes = New VBHelpers().CopyFileSrcToDest(KernelCtx.FormApp, kernel, "Videos", lanimlib.Filename, rp)
+                    Dim rp As String = "" : Dim bRes = New LMWebCreatorKernelRes11.VBHelpers().CopyFileSrcToDest(KernelCtx.FormApp, kernel, "Videos", lanimlib.Filename, rp)
                     If bRes Then
                         Dim dimelem As Object : dimelem = kernel.AddObjectNoDlgDim0("LMFLV")
                         Dim flv As LMFlv.OBJFlv : flv = kernelmanage.GetManageObjectFromName(kernel, dimelem)
@@ -344,7 +354,7 @@ Public Class ClassLibraries
                         End If
                     End If
                 Case "Flash"
-                    Dim nlibflash As LibFlash = libitem : Dim rp As String = "" : Dim bRes = New VBHelpers().CopyFileSrcToDest(KernelCtx.FormApp, kernel, "Flashs", nlibflash.Filename, rp)
+                    Dim nlibflash As LibFlash = libitem : Dim rp As String = "" : Dim bRes = New LMWebCreatorKernelRes11.VBHelpers().CopyFileSrcToDest(KernelCtx.FormApp, kernel, "Flashs", nlibflash.Filename, rp)
                     If bRes Then
                         Dim dimelem As Object : dimelem = kernel.AddObjectNoDlgDim0("LMFLASH")
                         Dim flash As LMFlash.OBJFlash : flash = kernelmanage.GetManageObjectFromName(kernel, dimelem)
@@ -391,7 +401,7 @@ Public Class ClassLibraries
                         ' -1 means the size is not known yet. The first bitmap actually read
                         ' sets it.
                         Dim filesizex : filesizex = -1 : Dim filesizey = -1
-                        Dim rp As String = "" : Dim copyhelper = new VBHelpers() : Dim dimelem As Object : dimelem = kernel.AddObjectNoDlgDim0("LMIMG")
+                        Dim rp As String = "" : Dim copyhelper = new LMWebCreatorKernelRes11.VBHelpers() : Dim dimelem As Object : dimelem = kernel.AddObjectNoDlgDim0("LMIMG")
                         Dim cimg As LMImg.OBJImg : cimg = kernelmanage.GetManageObjectFromName(kernel, dimelem)
                         If cimg IsNot Nothing Then
                             ' Names containing "Value:" are used as they are, with no copy and
@@ -446,7 +456,7 @@ Public Class ClassLibraries
                     End If
                 Case "Sound"
                     Dim lsoundlib As LibSound : lsoundlib = libitem : Dim rp As String = ""
-                    Dim bres = New VBHelpers().CopyFileSrcToDest(KernelCtx.FormApp, kernel, "Sounds", lsoundlib.Filename, rp)
+                    Dim bres = New LMWebCreatorKernelRes11.VBHelpers().CopyFileSrcToDest(KernelCtx.FormApp, kernel, "Sounds", lsoundlib.Filename, rp)
                     If bres Then
                         Dim dimelem = kernel.AddObjectNoDlgDim0("LMSnd") : Dim sound = kernelmanage.GetManageObjectFromName(kernel, dimelem)
                         If sound IsNot Nothing Then

@@ -16,7 +16,7 @@ Public Class ContextMenus
     ''' </summary>
     Private m_mnucount As Int32 = 0
 #Region "Init"
-    Public Sub New(ByVal formDocument As LMWebCreatorProApp11.FormDocument, ByVal panelPlay As Panel, ByVal kernel As LMHypKernelWrp11.CLMKernel)
+    Public Sub New(ByVal formDocument As LMWebCreatorKernelRes11.FormDocument, ByVal panelPlay As Panel, ByVal kernel As LMHypKernelWrp11.CLMKernel)
 
         Call InitializeComponent()
         m_formDocument = formDocument

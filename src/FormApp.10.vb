@@ -244,7 +244,7 @@ Partial Public Class FormApp
                                 propret = Mid(propret, p + 1)
                                 b = CInt(propret)
 
-                                Dim ObjColor As FormApp.TextColor
+                                Dim ObjColor As TextColor
                                 Dim inc As Integer
                                 Dim trouve As Object
                                 trouve = False

@@ -319,6 +319,7 @@ Partial Public Class FormApp
 
             ' This is reached only after a successful load. The project goes into the recent list
             ' and the preferences are saved at once.
+            m_FormBarListElements.UcObjectTree1.SetKernel(f.m_kernel)
             UpdateProjectRibbon()
             m_preference.SetKenelPreference(f.m_kernel)
             m_preference.SetHistoryFile(ProjetName)

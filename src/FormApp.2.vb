@@ -85,7 +85,7 @@ Partial Public Class FormApp
         CheckOpenProjectButtonState()
     End Sub
 
-    Public Sub AddRoundRect(gp As System.Drawing.Drawing2D.GraphicsPath, X As Double, Y As Double, width As Double, height As Double, radius As Double)
+    Public Sub AddRoundRect(gp As System.Drawing.Drawing2D.GraphicsPath, X As Single, Y As Single, width As Single, height As Single, radius As Single)
         ' Each corner is an arc in a square of side radius*2, drawn clockwise from the top edge:
         ' 270 is top-right, 0 is bottom-right, 90 is bottom-left and 180 is top-left. With 0, 0,
         ' 254, 254, 15 the top-right arc box is at (224, 0) with size 30. A radius of 0 skips the
@@ -179,7 +179,7 @@ Partial Public Class FormApp
         ribButOpenOK_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub ListViewRecent_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles ListViewRecent.MouseMove
+    Friend Sub ListViewRecent_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles ListViewRecent.MouseMove
         Dim item As ListViewItem = ListViewRecent.GetItemAt(e.X, e.Y)
         If item Is Nothing Then
             If ToolTip1.GetToolTip(ListViewRecent) <> "" Then
@@ -194,7 +194,7 @@ Partial Public Class FormApp
         End If
     End Sub
 
-    Private Sub ribButOpenOK_Click(sender As System.Object, e As System.EventArgs) Handles ribButOpenOK.Click
+    Friend Sub ribButOpenOK_Click(sender As System.Object, e As System.EventArgs) Handles ribButOpenOK.Click
 
         Dim item As ListViewItem = Nothing
         ribFormApp.Cursor = Cursors.WaitCursor
@@ -226,7 +226,7 @@ Partial Public Class FormApp
     ''' returned, the project subfolder name is appended and stored back before the browser is
     ''' pointed at it.
     ''' </summary>
-    Private Sub ribTabPageBrowse_Click(sender As System.Object, e As System.EventArgs) Handles ribTabPageBrowse.Enter
+    Friend Sub ribTabPageBrowse_Click(sender As System.Object, e As System.EventArgs) Handles ribTabPageBrowse.Enter
         Dim s As String = Nothing
         Dim r As Integer = KernelCtx.BidonKernel.GetOpenFileInitialDirectory("Path_Projects", s)
 
@@ -309,7 +309,7 @@ Partial Public Class FormApp
     End Sub
 
 
-    Private Sub ListView1_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles ListView1.MouseMove
+    Friend Sub ListView1_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles ListView1.MouseMove
         Dim item As ListViewItem = ListView1.GetItemAt(e.X, e.Y)
         If item Is Nothing Then
             If ToolTip1.GetToolTip(ListView1) <> "" Then

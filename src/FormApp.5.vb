@@ -36,6 +36,7 @@ Partial Public Class FormApp
 
         ' Load kernel for new list selection from new kernel loaded in case of new link
         m_FormBarListElements = New FormListElements(KernelCtx.BidonKernel)
+        m_UcElement = New UCElement()
         m_UcElement.Init(KernelCtx.BidonKernel)
         m_clistelements = m_manager.Contents.Add(m_FormBarListElements, AppCtx.ResManString.GetString("RES_BARELEMENTS"), ImageList1, 0)
         m_clistelements.DisplaySize = New Size(550, 500)
@@ -296,19 +297,19 @@ Partial Public Class FormApp
             Dim childnames() As String
             obj.GetChildsName(childnames)
             Dim childname As CLMObject = Nothing
-            Dim floatValue As FLOAT
+            Dim floatValue As RibAcceuilTab.FLOAT
             ' Positions 0, 1 and 2 all give children a LEFT float and only 3 gives RIGHT. Any
             ' other value leaves floatValue at its default. The exact position is kept in
             ' IsChildsAlign.
             Select Case position
                 Case 0
-                    floatValue = FLOAT.LEFT
+                    floatValue = RibAcceuilTab.FLOAT.LEFT
                 Case 1
-                    floatValue = FLOAT.LEFT
+                    floatValue = RibAcceuilTab.FLOAT.LEFT
                 Case 2
-                    floatValue = FLOAT.LEFT
+                    floatValue = RibAcceuilTab.FLOAT.LEFT
                 Case 3
-                    floatValue = FLOAT.RIGHT
+                    floatValue = RibAcceuilTab.FLOAT.RIGHT
             End Select
             ' Each child is pushed to undo before its float changes, so one undo restores both
             ' the container and its children.
@@ -443,7 +444,7 @@ Partial Public Class FormApp
                 For Each objname As String In objectnames
                     FormDocument.Context.Kernel.GetObjectFromName(objname, menu)
                     FormDocument.Context.Kernel.PushUndoModifyObject(menu, True)
-                    Dim floatValue As FLOAT = CType(menu.floating, FLOAT)
+                    Dim floatValue As RibAcceuilTab.FLOAT = CType(menu.floating, RibAcceuilTab.FLOAT)
                     ' Only positions 0, 3 and 4 change dock. For 1, 2 and 5 it keeps its
                     ' current value, so an element that is already docked stays docked. Its
                     ' float is also forced back to LEFT below, even after a right-float click.
@@ -457,9 +458,9 @@ Partial Public Class FormApp
                         Case 0
                             dock = 0
                         Case 1
-                            floatValue = FLOAT.LEFT
+                            floatValue = RibAcceuilTab.FLOAT.LEFT
                         Case 2
-                            floatValue = FLOAT.RIGHT
+                            floatValue = RibAcceuilTab.FLOAT.RIGHT
                         Case 3
                             dock = 1
                         Case 4
@@ -482,7 +483,7 @@ Partial Public Class FormApp
                     ' margins. Any sibling holding the same dock value is undocked, so a
                     ' parent keeps at most one child per dock value.
                     If Not dock = 0 Then
-                        floatValue = FLOAT.LEFT
+                        floatValue = RibAcceuilTab.FLOAT.LEFT
                         menu.IsFullWidth = -1 'True
                         menu.margin = 0
                         menu.margin_bottom = 0

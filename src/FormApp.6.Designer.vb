@@ -50,6 +50,4 @@ Partial Class FormApp
     Friend WithEvents Label2 As Elegant.Ui.Label
     Friend WithEvents Label1 As Elegant.Ui.Label
     Friend WithEvents RibbonGroup3 As Elegant.Ui.RibbonGroup
-
-    Private Property ImageList As System.Windows.Forms.ImageList
 End Class

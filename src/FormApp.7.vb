@@ -23,7 +23,7 @@ Partial Public Class FormApp
 
 #Region "************************ PRIVATE ***********************************"
     '**************************************************************************
-    Private m_ribObjMouseDown As Boolean = False
+    Friend m_ribObjMouseDown As Boolean = False
     Private m_oldTextColorSel As Integer = -1
 
     '**************************************************************************

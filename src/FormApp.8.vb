@@ -51,7 +51,7 @@ Partial Public Class FormApp
             Dim emptystring As String = Space(inifilesize)
 
         Catch ex As Exception
-            WriteInitLogMessage("LoadMenuLayout UA: " & ex.Message, False)
+            AppCtx.WriteInitLogMessage("LoadMenuLayout UA: " & ex.Message, False)
         End Try
     End Sub
 
@@ -426,6 +426,7 @@ Partial Public Class FormApp
                 Me.m_clistelements.Control.ForeColor = System.Drawing.SystemColors.ControlText
 
                 Me.m_FormBarElement = New FormBarElement()
+                Me.m_UcElement = New UCElement()
 
                 Me.m_UcElement.Init(KernelCtx.BidonKernel)
 

@@ -162,7 +162,7 @@ Partial Public Class FormApp
     ''' nested run from inside UpdateMenu.
     ''' </summary>
     Private Sub OnIdle(sender As Object, e As EventArgs)
-        If (m_closing = False AndAlso m_idleUpdateInProgress = False AndAlso m_idleUpdateStopwatch.ElapsedMilliseconds >= 50) Then
+        If (m_closing = False AndAlso m_idleUpdateInProgress = False AndAlso m_idleUpdateStopwatch.ElapsedMilliseconds >= IdleUpdateMinIntervalMs) Then
             m_idleUpdateInProgress = True
             m_idleUpdateStopwatch.Restart()
             Me.InIdle = True

@@ -120,12 +120,12 @@ Partial Public Class FormApp
 	''' </summary>
 	Const INPUT_MOUSE As Integer = 0
 	Const MOUSEEVENTF_LEFTDOWN As Integer = &H2
-	Private InIdle As Boolean
+	Friend InIdle As Boolean
 	''' <summary>
 	''' Being ReadOnly, this can only be assigned in a constructor or an initializer. Restart it
 	''' rather than replace it.
 	''' </summary>
-	Private ReadOnly m_idleUpdateStopwatch As Stopwatch
+	Private ReadOnly m_idleUpdateStopwatch As Stopwatch = Stopwatch.StartNew()
 	Private m_idleUpdateInProgress As Boolean
 	''' <summary>
 	''' Read as a minimum spacing, 50 ms allows at most 20 runs per second.
@@ -245,7 +245,7 @@ Partial Public Class FormApp
 	Public m_InEventDockingToolbar As Boolean
 	Public m_InEventParentAlignmentToolbar As Boolean
 	Public m_clipboardFormatID As String
-	Private m_initialise As Boolean
+	Friend m_initialise As Boolean
 	Public m_updatingMenu As Boolean
 	''' <summary>
 	''' The path is marshalled as ANSI, so it must be expressible in the system code page. The
@@ -258,8 +258,8 @@ Partial Public Class FormApp
 	''' Assigning a new instance moves the handlers to it, and assigning Nothing unhooks them from
 	''' the old one.
 	''' </summary>
-	Private WithEvents m_manager As Crownwood.Magic.Docking.DockingManager
-	Private WithEvents formAnnouncement As FormAnnouncement
+	Friend WithEvents m_manager As Crownwood.Magic.Docking.DockingManager
+	Friend WithEvents formAnnouncement As FormAnnouncement
 	Private WithEvents formUpdateService As FormUpdateService
 	Private WithEvents MainWinSC As SubClass
 	Private m_disabledPalette As Image

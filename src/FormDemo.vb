@@ -101,7 +101,7 @@ Public Class FormDemo
   End Sub
 
   Private Sub Label2_Click(sender As Object, e As EventArgs) Handles LabelBuyNow.Click
-    Dim s As String = VBHelpers.GetBuyNowUrl.Item(m_lic.getBatchNumber)
+    Dim s As String = VBHelpers.GetBuyNowUrl()
     Dim cntr = "us"
     ' m_lang needs at least two characters; "fr-FR" gives countrycode=fr, any other language gives
     ' us.

@@ -42,7 +42,7 @@ Partial Class FormPages2
 
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
-        Me.components = New ComponentModel.Container()
+        Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FormPages2))
         Me.PanelBack = New System.Windows.Forms.Panel()
         Me.PanelListbox = New System.Windows.Forms.Panel()

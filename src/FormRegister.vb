@@ -156,7 +156,7 @@ Imports System.Globalization
     End Function
 
     Private Sub ButBuyNow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButBuyNow.Click
-        Process.Start(VBHelpers.GetBuyNowUrl()(m_licence.GetBatchNumber()))
+        Process.Start(VBHelpers.GetBuyNowUrl())
     End Sub
     Private Sub LinkLabel2_LinkClicked(sender As Object,e As LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
         MsgBox(m_ResMan.GetString("RES_PRIVACY_POLICY"),MessageBoxIcon.Information,m_ResMan.GetString("RES_PRIVACY_POLICY_TITLE"))

@@ -156,8 +156,8 @@ Public Class FormToolPages
             End Set
         End Property
         Private Function GetKernel() As LMHypKernelWrp11.CLMKernel
-            If LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument Is Nothing Then Return Nothing
-            Return LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument.m_kernel
+            If KernelCtx.FormApp.FormDocument Is Nothing Then Return Nothing
+            Return KernelCtx.FormApp.FormDocument.m_kernel
         End Function
     End Class
     Private m_skipWarning As Boolean = False
@@ -227,8 +227,8 @@ Public Class FormToolPages
     End Sub
     Private Sub SelectCurrentPage()
         Dim l_ctx As LMWebCreatorKernelRes11.FormDocument
-        If LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument Is Nothing Then Exit Sub
-        l_ctx = LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument
+        If KernelCtx.FormApp.FormDocument Is Nothing Then Exit Sub
+        l_ctx = KernelCtx.FormApp.FormDocument
         If l_ctx.Context.Project Is Nothing Then Exit Sub
         Dim pcurrent As String = l_ctx.m_kernel.GetCurrentPageFilename()
         Dim i As Object
@@ -289,8 +289,8 @@ Public Class FormToolPages
         ' A new collection drops cached titles and thumbnails, so they are rebuilt on the next
         ' draw.
         colPageInfo = New Microsoft.VisualBasic.Collection
-        If LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument Is Nothing Then Exit Sub
-        Dim l_ctx = LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument
+        If KernelCtx.FormApp.FormDocument Is Nothing Then Exit Sub
+        Dim l_ctx = KernelCtx.FormApp.FormDocument
         If l_ctx.Context.Project Is Nothing Then Exit Sub
         If l_ctx.Context.Project.Filename = "" Then Exit Sub
         Dim l_pos As Integer
@@ -313,8 +313,8 @@ Public Class FormToolPages
 #Enable Warning BC42105 ' Function doesn't return a value on all code paths
 
     Public Sub RefreshThumbnail(ByVal filename As Object)
-        If LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument Is Nothing Then Exit Sub
-        Dim lmkernel As LMHypKernelWrp11.CLMKernel = LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument.m_kernel
+        If KernelCtx.FormApp.FormDocument Is Nothing Then Exit Sub
+        Dim lmkernel As LMHypKernelWrp11.CLMKernel = KernelCtx.FormApp.FormDocument.m_kernel
 
         Dim l_filename As String = filename
         Dim pageinfo As PageInfo = Nothing
@@ -330,7 +330,7 @@ Public Class FormToolPages
         Dim l_img As Image
         If found Then
             Try
-                l_img = Image.FromFile(LMWebCreatorKernelRes11.KernelCtx.FormApp.m_apputil.GetPageThumbnailFilename(l_filename))
+                l_img = Image.FromFile(KernelCtx.FormApp.m_apputil.GetPageThumbnailFilename(l_filename))
                 ' Same copy-then-dispose pattern as in DrawItem, so the thumbnail file is not left
                 ' open.
                 pageinfo.thumb = l_img.GetThumbnailImage(l_img.Width, l_img.Height, Nothing, IntPtr.Zero)
@@ -355,9 +355,9 @@ Public Class FormToolPages
             Exit Sub
         End If
 
-        If LMWebCreatorKernelRes11.KernelCtx.FormApp Is Nothing OrElse LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument Is Nothing Then Exit Sub
+        If KernelCtx.FormApp Is Nothing OrElse KernelCtx.FormApp.FormDocument Is Nothing Then Exit Sub
 
-        Dim l_ctx = LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument
+        Dim l_ctx = KernelCtx.FormApp.FormDocument
         If l_ctx Is Nothing Then Exit Sub
         If l_ctx.Context.Project Is Nothing Then Exit Sub
 
@@ -395,7 +395,7 @@ Public Class FormToolPages
 
         Dim thumbfn As String
         If CheckPreview.Checked Then
-            thumbfn = LMWebCreatorKernelRes11.KernelCtx.FormApp.m_apputil.GetPageThumbnailFilename(ListBoxPages.Items(e.Index))
+            thumbfn = KernelCtx.FormApp.m_apputil.GetPageThumbnailFilename(ListBoxPages.Items(e.Index))
         Else
             thumbfn = ""
         End If
@@ -548,14 +548,14 @@ Public Class FormToolPages
         If (e.State And DrawItemState.Focus) Then e.DrawFocusRectangle()
     End Sub
     Private Sub ListBoxPages_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBoxPages.DoubleClick
-        If Not LMWebCreatorKernelRes11.KernelCtx.FormApp Is Nothing AndAlso Not (LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument Is Nothing) Then
+        If Not KernelCtx.FormApp Is Nothing AndAlso Not (KernelCtx.FormApp.FormDocument Is Nothing) Then
 
             If ListBoxPages.SelectedIndex >= 0 Then
-                Dim l_ctx = LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument
+                Dim l_ctx = KernelCtx.FormApp.FormDocument
                 Dim lmkernel As LMHypKernelWrp11.CLMKernel = l_ctx.m_kernel
                 ' Double-clicking the page already open does nothing.
                 If ListBoxPages.SelectedItem <> l_ctx.m_kernel.GetCurrentPageFilename() Then
-                    LMWebCreatorKernelRes11.KernelCtx.FormApp.SwitchToPage(ListBoxPages.SelectedItem, 0)
+                    KernelCtx.FormApp.SwitchToPage(ListBoxPages.SelectedItem, 0)
                 Else
                     ' depasse 
                 End If
@@ -564,8 +564,8 @@ Public Class FormToolPages
     End Sub
 
     Private Sub SwitchToPage2(ByVal newPage As String)
-        If Not LMWebCreatorKernelRes11.KernelCtx.FormApp Is Nothing AndAlso Not (LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument Is Nothing) Then
-            Dim l_ctx = LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument
+        If Not KernelCtx.FormApp Is Nothing AndAlso Not (KernelCtx.FormApp.FormDocument Is Nothing) Then
+            Dim l_ctx = KernelCtx.FormApp.FormDocument
             Dim lmkernel As LMHypKernelWrp11.CLMKernel = l_ctx.m_kernel
             If Not (lmkernel.IsSave = 0) Then
                 If Not System.IO.File.Exists(newPage) Then
@@ -579,7 +579,7 @@ Public Class FormToolPages
                 Catch
                 End Try
                 CheckControlContext()
-                LMWebCreatorKernelRes11.KernelCtx.FormApp.m_FormBarListElements.UcObjectTree1.ReloadAll()
+                KernelCtx.FormApp.m_FormBarListElements.UcObjectTree1.ReloadAll()
                 ' The list is multi-select, so the old selection is cleared before the new item is
                 ' selected.
                 If ListBoxPages.SelectedItem <> newPage Then
@@ -618,11 +618,11 @@ Public Class FormToolPages
         ' The Delete key calls this directly without going through the button, so the Enabled rule
         ' from CheckControlContext is enforced here.
         If Not butDeletePage.Enabled Then Exit Sub
-        If LMWebCreatorKernelRes11.KernelCtx.FormApp Is Nothing Then Exit Sub
-        If (LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument Is Nothing) Then Exit Sub
+        If KernelCtx.FormApp Is Nothing Then Exit Sub
+        If (KernelCtx.FormApp.FormDocument Is Nothing) Then Exit Sub
         If ListBoxPages.SelectedIndex < 0 Then Exit Sub
 
-        Dim l_ctx = LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument
+        Dim l_ctx = KernelCtx.FormApp.FormDocument
         Dim lmkernel As LMHypKernelWrp11.CLMKernel = l_ctx.m_kernel
 
         ' MsgBoxResult.Yes and DialogResult.Yes are both 6, so the cast keeps the comparison
@@ -704,8 +704,8 @@ Public Class FormToolPages
 #Enable Warning BC42105 ' Function doesn't return a value on all code paths
 
     Private Sub butCopyPage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butCopyPage.Click
-        If Not LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument Is Nothing Then
-            Dim lmkernel As LMHypKernelWrp11.CLMKernel = LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument.m_kernel
+        If Not KernelCtx.FormApp.FormDocument Is Nothing Then
+            Dim lmkernel As LMHypKernelWrp11.CLMKernel = KernelCtx.FormApp.FormDocument.m_kernel
             If ListBoxPages.SelectedItem Is Nothing Then Exit Sub
             Dim pagecurrent As Boolean = False
             Try
@@ -792,8 +792,8 @@ Public Class FormToolPages
     ''' to be the open one; delete needs a selection that does not include the project's first page.
     ''' </summary>
     Public Sub CheckControlContext()
-        If Not LMWebCreatorKernelRes11.KernelCtx.FormApp Is Nothing AndAlso Not (LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument Is Nothing) Then
-            Dim l_ctx = LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument
+        If Not KernelCtx.FormApp Is Nothing AndAlso Not (KernelCtx.FormApp.FormDocument Is Nothing) Then
+            Dim l_ctx = KernelCtx.FormApp.FormDocument
             Dim lmkernel As LMHypKernelWrp11.CLMKernel = l_ctx.m_kernel
             Dim i As Integer
             Dim firstPageSelected As Boolean = False
@@ -837,7 +837,7 @@ Public Class FormToolPages
 #Enable Warning BC42105 ' Function doesn't return a value on all code paths
 
     Private Sub ContextMenu2_Popup(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContextMenu2.Popup
-        If Not LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument Is Nothing Then
+        If Not KernelCtx.FormApp.FormDocument Is Nothing Then
             Dim pp As Point
             pp = Me.PointToClient(MousePosition)
             Dim ppScreen As Point
@@ -853,13 +853,13 @@ Public Class FormToolPages
                 ListBoxPages.SelectedIndex = findex
                 Application.DoEvents()
             End If
-            LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument.m_contextMenus.CmdPageCopy.Enabled = Me.butCopyPage.Enabled
-            LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument.m_contextMenus.CmdPageDelete.Enabled = Me.butDeletePage.Enabled
-            LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument.m_contextMenus.CmdPageGoTo.Enabled = Me.butGotoPage.Enabled
-            LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument.m_contextMenus.CmdPageNew.Enabled = Me.butNewPage.Enabled
-            LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument.m_contextMenus.CmdPageRename.Enabled = Me.butRenamePage.Enabled
-            LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument.m_contextMenus.ContextMenuPage.Visible = True
-            LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument.m_contextMenus.ContextMenuPage.Show(CType(Me, System.Windows.Forms.Control), pp)
+            KernelCtx.FormApp.FormDocument.m_contextMenus.CmdPageCopy.Enabled = Me.butCopyPage.Enabled
+            KernelCtx.FormApp.FormDocument.m_contextMenus.CmdPageDelete.Enabled = Me.butDeletePage.Enabled
+            KernelCtx.FormApp.FormDocument.m_contextMenus.CmdPageGoTo.Enabled = Me.butGotoPage.Enabled
+            KernelCtx.FormApp.FormDocument.m_contextMenus.CmdPageNew.Enabled = Me.butNewPage.Enabled
+            KernelCtx.FormApp.FormDocument.m_contextMenus.CmdPageRename.Enabled = Me.butRenamePage.Enabled
+            KernelCtx.FormApp.FormDocument.m_contextMenus.ContextMenuPage.Visible = True
+            KernelCtx.FormApp.FormDocument.m_contextMenus.ContextMenuPage.Show(CType(Me, System.Windows.Forms.Control), pp)
         End If
     End Sub
 
@@ -896,10 +896,10 @@ Public Class FormToolPages
 
     Private Sub TextBox1_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.LostFocus
         If TextBox1.Tag = "CANCEL" Then Exit Sub
-        If (LMWebCreatorKernelRes11.KernelCtx.FormApp Is Nothing) OrElse (LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument Is Nothing) Then Exit Sub
+        If (KernelCtx.FormApp Is Nothing) OrElse (KernelCtx.FormApp.FormDocument Is Nothing) Then Exit Sub
 
         Dim i As Integer
-        Dim l_ctx = LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument
+        Dim l_ctx = KernelCtx.FormApp.FormDocument
         Dim caracters As String = "\/<>|?*"
         For i = 1 To caracters.Length
             ' Rejects \ / < > | ? * anywhere and a trailing dot.
@@ -1005,7 +1005,7 @@ Public Class FormToolPages
         ListBoxPages.Controls.Remove(TextBox1)
         TextBox1.Hide()
         ListBoxPages.Invalidate(ListBoxPages.GetItemRectangle(ListBoxPages.SelectedIndex))
-        LMWebCreatorKernelRes11.KernelCtx.FormApp.m_FormBarListElements.UcObjectTree1.ReloadAll()
+        KernelCtx.FormApp.m_FormBarListElements.UcObjectTree1.ReloadAll()
     End Sub
     Private Sub TextBox1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown
         Select Case e.KeyCode
@@ -1139,14 +1139,14 @@ Public Class FormToolPages
     End Sub
 
     Private Async Sub butNewPage_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butNewPage.Click
-        If LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument Is Nothing Then Exit Sub
-        Dim l_ctx = LMWebCreatorKernelRes11.KernelCtx.FormApp.FormDocument
+        If KernelCtx.FormApp.FormDocument Is Nothing Then Exit Sub
+        Dim l_ctx = KernelCtx.FormApp.FormDocument
         Dim lmkernel As LMHypKernelWrp11.CLMKernel = l_ctx.m_kernel
         ' Stops when IsSave returns 0; the library dialog returning False also stops without
         ' changes.
         If lmkernel.IsSave() = 0 Then Exit Sub
         lmkernel.UnSelectAll()
-        LMWebCreatorKernelRes11.KernelCtx.FormApp.m_UcElement.CleanObjectsNotManageTabelems()
+        KernelCtx.FormApp.m_UcElement.CleanObjectsNotManageTabelems()
         Dim newpagefn As String
         Dim webext As String
         If Not (New LMWebCreatorKernelRes11.Util()).GetNewPageFromLibrairie(Me, lmkernel, newpagefn, webext) Then Exit Sub
@@ -1160,7 +1160,7 @@ Public Class FormToolPages
             l_ctx.Context.SavePageAndProject()
             Application.DoEvents()
             LoadPagesList()
-            LMWebCreatorKernelRes11.KernelCtx.FormApp.m_FormBarListElements.UcObjectTree1.ReloadAll()
+            KernelCtx.FormApp.m_FormBarListElements.UcObjectTree1.ReloadAll()
         End Using
     End Sub
 

@@ -60,7 +60,7 @@ Partial Public Class RibAcceuilGrpActions
     ''' pageselected gives True.
     ''' </summary>
     Public Sub UpdateEnabled(ByVal nselect As Integer, ByVal ngroup As Integer, ByVal gotProject As Boolean, ByVal pageselected As Boolean)
-        AppCtx.Call(
+        LMWebCreatorCommon.Context.AppCtx.Call(
             Sub(ByVal di As DocumentContext)
                 ribHomeCut.Enabled = (nselect > 0) And (ngroup = 0)
                 ribHomeCopy.Enabled = (nselect > 0) And (ngroup = 0)

@@ -52,8 +52,6 @@ Partial Public Class RibAcceuilTab
 
 #End Region
 
-    Private WithEvents ribTextFontCombo As Elegant.Ui.ComboBox
-
 #Region "Evènements"
 #Region "HomeLinkClick"
 
@@ -146,13 +144,13 @@ Partial Public Class RibAcceuilTab
             Return
         End If
 
-        If AppCtx.Doc IsNot Nothing Then
+        If LMWebCreatorCommon.Context.AppCtx.Doc IsNot Nothing Then
             ' Font changes apply only when exactly one object is selected.
-            Dim doAction As Boolean = AppCtx.Doc.Kernel.Inner.GetNSelect() = 1
+            Dim doAction As Boolean = LMWebCreatorCommon.Context.AppCtx.Doc.Kernel.Inner.GetNSelect() = 1
 
             If doAction Then
                 Dim clmObj As CLMObject
-                clmObj = AppCtx.Doc.GetSelectedObject()
+                clmObj = LMWebCreatorCommon.Context.AppCtx.Doc.GetSelectedObject()
                 If clmObj Is Nothing Then
                     doAction = False
                 Else
@@ -189,7 +187,7 @@ Partial Public Class RibAcceuilTab
             End If
             ' Focus returns to the document even when nothing was applied, for example with
             ' several objects selected.
-            AppCtx.Doc.Focus()
+            LMWebCreatorCommon.Context.AppCtx.Doc.Focus()
         End If
     End Sub
 
@@ -205,7 +203,7 @@ Partial Public Class RibAcceuilTab
 
     Private Sub ribTextUnderline_PressedChanged(sender As Object, e As EventArgs)
         If StartUpContext.UpdateToolbar.IsProcessing Then Return
-        Dim clmObj As CLMObject = AppCtx.Doc.GetSelectedObject()
+        Dim clmObj As CLMObject = LMWebCreatorCommon.Context.AppCtx.Doc.GetSelectedObject()
         Dim s As String = Nothing
         clmObj.GetTextToolbarState(MenuToolBarIDEvt.UNDERLINE, s)
         ' The toggle is based on the object's stored state, not the button. Any value other than
@@ -223,7 +221,7 @@ Partial Public Class RibAcceuilTab
 
     Private Sub ribTextItalic_PressedChanged(sender As Object, e As EventArgs)
         If StartUpContext.UpdateToolbar.IsProcessing Then Return
-        Dim clmObj As CLMObject = AppCtx.Doc.GetSelectedObject()
+        Dim clmObj As CLMObject = LMWebCreatorCommon.Context.AppCtx.Doc.GetSelectedObject()
         Dim s As String = Nothing
         ' Same toggle rule as underline: "1" becomes "0", anything else becomes "1".
         clmObj.GetTextToolbarState(MenuToolBarIDEvt.ITALIC, s)
@@ -239,7 +237,7 @@ Partial Public Class RibAcceuilTab
 
     Private Sub ribTextBold_PressedChanged(sender As Object, e As EventArgs)
         If StartUpContext.UpdateToolbar.IsProcessing Then Return
-        Dim clmObj As CLMObject = AppCtx.Doc.GetSelectedObject()
+        Dim clmObj As CLMObject = LMWebCreatorCommon.Context.AppCtx.Doc.GetSelectedObject()
         Dim s As String = Nothing
         ' Same toggle rule as underline: "1" becomes "0", anything else becomes "1".
         clmObj.GetTextToolbarState(MenuToolBarIDEvt.BOLD, s)

@@ -9,8 +9,6 @@ Imports LMWebCreatorPageRes11
 Imports LMWebCreatorMenuRes11
 
 Partial Public Class RibAcceuilTab : Inherits Elegant.Ui.RibbonTabPage
-    Private WithEvents ribTextFontSizeCombo As Elegant.Ui.ComboBox
-    Private WithEvents ribTextColorCombo As Elegant.Ui.ComboBox
 
     Private Sub ribTextIndentLeft_Click(sender As Object, e As EventArgs) Handles ribTextIndentLeft.Click
         ' The value "0" is sent for the left indent button and "1" for the right.

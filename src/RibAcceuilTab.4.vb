@@ -20,7 +20,7 @@ Partial Public Class RibAcceuilTab
     End Sub
 
     Private Sub RefreshGroupList()
-        AppCtx.Call(Sub(ctx)
+        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
                         Dim popup = CType(ribSelectAddToGroup.Popup, PopupMenu)
                         ' Any exception, including an item or name list of an unexpected type,
                         ' ends the rebuild silently with the items added so far.
@@ -29,7 +29,7 @@ Partial Public Class RibAcceuilTab
                             ' before removing an item keeps each live button with exactly one
                             ' handler.
                             While popup.Items.Count > 1
-                                RemoveHandler CType(popup.Items(1), Button).Click, AddressOf FormApp.AddGroup_Click
+                                RemoveHandler CType(popup.Items(1), Button).Click, AddressOf KernelCtx.FormApp.AddGroup_Click
                                 popup.Items.RemoveAt(1)
                             End While
 
@@ -54,7 +54,7 @@ Partial Public Class RibAcceuilTab
                                     If KOBJ.IsLock Then
                                         button.Enabled = False
                                     Else
-                                        AddHandler button.Click, AddressOf FormApp.AddGroup_Click
+                                        AddHandler button.Click, AddressOf KernelCtx.FormApp.AddGroup_Click
                                     End If
                                 End If
                             Next
@@ -88,7 +88,7 @@ Partial Public Class RibAcceuilTab
 
                   Try
                       While popup.Items.Count > 1
-                          RemoveHandler CType(popup.Items(1), Button).Click, AddressOf FormApp.AddParent_Click
+                          RemoveHandler CType(popup.Items(1), Button).Click, AddressOf KernelCtx.FormApp.AddParent_Click
                           popup.Items.RemoveAt(1)
                       End While
 
@@ -99,7 +99,7 @@ Partial Public Class RibAcceuilTab
                           button.Text = KOBJ.objectname
                           button.Tag = KOBJ
                           popup.Items.Add(button)
-                          AddHandler button.Click, AddressOf FormApp.AddParent_Click
+                          AddHandler button.Click, AddressOf KernelCtx.FormApp.AddParent_Click
                       Next
                   Catch
                   End Try
@@ -116,18 +116,18 @@ Partial Public Class RibAcceuilTab
     End Sub
 
     Private Sub ribSelectionNestingModeActive_PressedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ribSelectionNestingModeActive.PressedChanged
-        If AppCtx.Preference Is Nothing = False Then
+        If LMWebCreatorCommon.Context.AppCtx.Preference Is Nothing = False Then
             If ribSelectionNestingModeActive.Pressed Then
                 ' -1 and 0 follow the VB integer values of True and False.
-                AppCtx.Preference.NestingModeActive = -1
+                LMWebCreatorCommon.Context.AppCtx.Preference.NestingModeActive = -1
             Else
-                AppCtx.Preference.NestingModeActive = 0
+                LMWebCreatorCommon.Context.AppCtx.Preference.NestingModeActive = 0
             End If
 
             ' The preference is saved first and only then passed to the kernel.
-            AppCtx.Preference.Save()
+            LMWebCreatorCommon.Context.AppCtx.Preference.Save()
 
-            AppCtx.Call(Sub(ctx) AppCtx.Preference.SetKenelPreference(ctx.Kernel.Inner))
+            LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx) LMWebCreatorCommon.Context.AppCtx.Preference.SetKenelPreference(ctx.Kernel.Inner))
         End If
     End Sub
 
@@ -199,7 +199,7 @@ Partial Public Class RibAcceuilTab
         End Get
     End Property
 
-    Public Sub New(ribbonFormApp As RibFormApp)
+    Public Sub New(ribbonFormApp As Elegant.Ui.Ribbon)
         MyBase.New()
 
         InitializeComponent()
@@ -215,7 +215,7 @@ Partial Public Class RibAcceuilTab
         m_parentAlignLabelManager = New ClassRibbonGroupTitle(RibbonGroupParentAlignment, ribParentAlignmentLabel, PictureBox1.Image)
         m_parentAlignLabelManager.IsContainer = True
 
-        AddHandler AppCtx.DocCtxChanged, AddressOf OnDocCtxChanged
+        AddHandler LMWebCreatorCommon.Context.AppCtx.DocCtxChanged, AddressOf OnDocCtxChanged
     End Sub
 
     Private Sub HookFontGroupEvents()
@@ -441,7 +441,7 @@ Partial Public Class RibAcceuilTab
             Exit Sub
         End If
 
-        Dim names As String() = AppCtx.Doc.GetListNameSelect
+        Dim names As String() = LMWebCreatorCommon.Context.AppCtx.Doc.GetListNameSelect
         If names Is Nothing Then
             Return
         End If
@@ -479,7 +479,7 @@ Partial Public Class RibAcceuilTab
             obj = obj.GetParentObject
         End While
 
-        FormApp.m_InEventContentAlignmentToolbar = True
+        KernelCtx.FormApp.m_InEventContentAlignmentToolbar = True
         ' The container is pushed for undo before IsChildsAlign changes, and each child before its
         ' floating changes.
         m_context.Kernel.Inner.PushUndoModifyObject(obj, True)
@@ -518,7 +518,7 @@ Partial Public Class RibAcceuilTab
         m_context.Kernel.Inner.ReflectSizeChange(obj.objectname)
         m_context.Kernel.Inner.PlaceFloatingBoxs()
 
-        FormApp.m_InEventContentAlignmentToolbar = False
+        KernelCtx.FormApp.m_InEventContentAlignmentToolbar = False
     End Sub
 
     Private Sub UpdateRelativeAlignment(ByVal position As RELATIVE_ALIGNMENT)
@@ -534,7 +534,7 @@ Partial Public Class RibAcceuilTab
             Exit Sub
         End If
 
-        Dim names() As String = AppCtx.Doc.GetListNameSelect
+        Dim names() As String = LMWebCreatorCommon.Context.AppCtx.Doc.GetListNameSelect
         If names Is Nothing Then
             Return
         End If
@@ -544,7 +544,7 @@ Partial Public Class RibAcceuilTab
         ' All or nothing: if even one selected element has NeedRelativeAlignmentToolbar = 0, no
         ' element is changed.
         For Each name As String In names
-            If AppCtx.Doc.GetObjectFromName(name).NeedRelativeAlignmentToolbar = 0 Then
+            If LMWebCreatorCommon.Context.AppCtx.Doc.GetObjectFromName(name).NeedRelativeAlignmentToolbar = 0 Then
                 OK = False
                 Exit For
             End If
@@ -556,13 +556,13 @@ Partial Public Class RibAcceuilTab
 
         ' Both flags are raised because one change can touch alignment and docking; they are
         ' cleared after the undo mark closes.
-        FormApp.m_InEventRelativeAlignmentToolbar = True
-        FormApp.m_InEventDockingToolbar = True
+        KernelCtx.FormApp.m_InEventRelativeAlignmentToolbar = True
+        KernelCtx.FormApp.m_InEventDockingToolbar = True
 
         m_context.Kernel.UndoPropertyMarkBegin(False)
 
         For Each name As String In names
-            Dim KOBJ As CLMObject = AppCtx.Doc.GetObjectFromName(name)
+            Dim KOBJ As CLMObject = LMWebCreatorCommon.Context.AppCtx.Doc.GetObjectFromName(name)
 
             m_context.Kernel.Inner.PushUndoModifyObject((KOBJ), True)
 
@@ -640,7 +640,7 @@ Partial Public Class RibAcceuilTab
         m_context.Kernel.Inner.PlaceFloatingBoxs()
         m_context.Kernel.UndoPropertyMarkEnd(False)
 
-        FormApp.m_InEventRelativeAlignmentToolbar = False
-        FormApp.m_InEventDockingToolbar = False
+        KernelCtx.FormApp.m_InEventRelativeAlignmentToolbar = False
+        KernelCtx.FormApp.m_InEventDockingToolbar = False
     End Sub
 End Class

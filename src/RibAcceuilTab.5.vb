@@ -6,9 +6,6 @@ Imports Microsoft.VisualBasic.ApplicationServices
 Partial Public Class RibAcceuilTab
     Inherits RibbonTabPage
 
-    Private WithEvents ribTextBold As Elegant.Ui.ToggleButton
-    Private WithEvents ribTextItalic As Elegant.Ui.ToggleButton
-    Private WithEvents ribTextUnderline As Elegant.Ui.ToggleButton
 
     Private Sub UpdateMargin(marginType As FormApp.MARGIN_TYPE, value As Integer)
         ' This returns while a toolbar refresh is running. The refresh writes control values
@@ -144,19 +141,19 @@ Partial Public Class RibAcceuilTab
         ' never writes back to the objects.
         Using StartUpContext.UpdateToolbar.Start()
             Dim activeTextObject As Boolean = False
-            AppCtx.Call(
+            LMWebCreatorCommon.Context.AppCtx.Call(
             Sub(doc)
                 If m_context.Kernel.Inner Is Nothing Then Exit Sub
                 ' Only a single selection drives the text controls. With no selection or several
                 ' objects selected, activeTextObject stays False, so the controls are cleared and
                 ' disabled below.
                 If m_context.Kernel.Inner.GetNSelect <> 1 Then Exit Sub
-                Dim txtlist() As String = AppCtx.Doc.GetListNameSelect()
+                Dim txtlist() As String = LMWebCreatorCommon.Context.AppCtx.Doc.GetListNameSelect()
                 If txtlist Is Nothing OrElse txtlist.Length = 0 Then
                     activeTextObject = False
                     Exit Sub
                 End If
-                Dim clmobj As LMHypKernelWrp11.CLMObject = AppCtx.Doc.GetObjectFromName(txtlist(0))
+                Dim clmobj As LMHypKernelWrp11.CLMObject = LMWebCreatorCommon.Context.AppCtx.Doc.GetObjectFromName(txtlist(0))
                 If clmobj Is Nothing Then
                     activeTextObject = False
                 Else
@@ -302,7 +299,7 @@ Partial Public Class RibAcceuilTab
 
             ' The font, size, list and alignment groups are hidden together with the text state,
             ' and the document's context menu reset entry follows the same flag.
-            AppCtx.Call(
+            LMWebCreatorCommon.Context.AppCtx.Call(
             Sub(doc)
                 fontRbnGroup.Visible = activeTextObject
                 RibbonGroup23.Visible = activeTextObject
@@ -536,7 +533,7 @@ Partial Public Class RibAcceuilTab
         If StartUpContext.FormApp.m_InEventPaddingToolbar Then Return
         Using StartUpContext.UpdateToolbar.Start()
             Dim activePadding As Boolean = False
-            AppCtx.Call(
+            LMWebCreatorCommon.Context.AppCtx.Call(
                         Sub(doc)
                             If doc.Kernel.GetNSelect > 0 Then
                                 Dim clmobj As LMHypKernelWrp11.CLMObject
@@ -593,7 +590,7 @@ Partial Public Class RibAcceuilTab
 
     Private Sub UpdateToolbarAddToParent()
         Using StartUpContext.UpdateToolbar.Start()
-            AppCtx.Call(
+            LMWebCreatorCommon.Context.AppCtx.Call(
             Sub(ctx)
                 Dim activeParentOrSelf As Boolean = True
                 Dim activeHeaderFooter As Boolean = True

@@ -32,7 +32,11 @@ Partial Public Class RibAcceuilTab
     ''' Shared ReadOnly means one value for every tab instance, settable only by a shared
     ''' initializer or Shared Sub New.
     ''' </summary>
-    Private Shared ReadOnly EventHomeLinkClick As Object
+    Private Shared ReadOnly EventHomeLinkClick As New Object
+
+    Private m_context As LMWebCreatorCommon.Context.DocumentContext
+
+    Private Shared ReadOnly Property UpdateToolbar As LMWebCreatorCommon.ProcessingHelper = StartUpContext.UpdateToolbar
 
     ''' <summary>
     ''' This single declaration creates five separate public String fields, each Nothing until
@@ -53,6 +57,6 @@ Partial Public Class RibAcceuilTab
     ''' ReadOnly restricts assignment to this class's constructors or an initializer, so the
     ''' reference cannot be swapped once the tab is built.
     ''' </summary>
-    Private ReadOnly m_ribFormApp As RibFormApp
+    Private ReadOnly m_ribFormApp As Elegant.Ui.Ribbon
 
 End Class

@@ -20,7 +20,7 @@ Public Class RibHelpTab
         Dim i As Icon = New Icon(fI.Directory.FullName & "\mobile.ico")
         aboutRbnBtn.DefaultLargeImage = i.ToBitmap()
         ' The icon is swapped on every call, but the title changes only when IsMobile is set.
-        If IsMobile Then
+        If CoreCtx.IsMobile Then
             aboutRbnBtn.Text = "DALSATIX Mobile Creator"
         End If
     End Sub
@@ -29,11 +29,11 @@ Public Class RibHelpTab
 #Region "User events"
     Private Sub aboutRbnBtn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles aboutRbnBtn.Click
         Dim abtBox As FormAbout = New FormAbout()
-        abtBox.m_Version = AssemblyVersion.ToString
+        abtBox.m_Version = AppCtx.AssemblyVersion.ToString
         abtBox.ShowDialog(Me)
     End Sub
     Private Sub updatesRbnBtn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles updatesRbnBtn.Click
-        Dim frm As FormUpdateService = New FormUpdateService(AppCtx.BidonKernel)
+        Dim frm As FormUpdateService = New FormUpdateService(LMWebCreatorCommon.Context.AppCtx.BidonKernel, LMWebCreatorCommon.Context.AppCtx.Preference)
         frm.OpenBrowserUpdate()
     End Sub
     Private Sub helpcenterRbnBtn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles helpcenterRbnBtn.Click

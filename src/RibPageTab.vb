@@ -9,6 +9,7 @@ Imports KernelManageObject
 Imports LMWebCreatorCommon.Context.CoreCtx
 Imports LMWebCreatorCommon.Context.Pages.ClassPages
 Imports QuaroTor.Controls.NavigationBars
+Imports QuaroTor.Common.UI
 ''' <summary>
 ''' Page tab of the ribbon. It holds the page list, page dialogs, element insertion and grid
 ''' preferences.
@@ -20,7 +21,7 @@ Public Class RibPageTab
     Public m_FormBarPages As FormToolPages
     Private m_formApp As FormApp
     Private Sub ButtonNewPage_Click(sender As Object, e As EventArgs) Handles ButtonNewPage.Click
-        AppCtx.Call(Sub(ctx)
+        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
                         m_formApp.CreateNewPage(ctx)
                     End Sub)
     End Sub
@@ -29,7 +30,7 @@ Public Class RibPageTab
     ''' Objects are regenerated before the thumbnails of all visible tree nodes are refreshed.
     ''' </summary>
     Private Sub ribHomeRefresh_Click(sender As Object, e As EventArgs) Handles ribHomeRefresh.Click
-        AppCtx.Call(Sub(ctx)
+        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
                         ctx.Kernel.Inner.RegenerateObjects()
                         m_formApp.m_FormBarListElements.UcObjectTree1.RefreshVisibleNodes(ThumbnailRefreshOptions.AllItems, False)
                     End Sub)
@@ -40,7 +41,7 @@ Public Class RibPageTab
     End Sub
 
     Private Sub ribHomeCustomCode_ButtonClick(sender As Object, e As EventArgs) Handles ribHomeCustomCode.Click
-        AppCtx.Call(Sub(ctx)
+        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
                         Dim formDlg As New FormEditCode(ctx.Kernel.Inner)
 
                         formDlg.ShowDialog()
@@ -54,26 +55,26 @@ Public Class RibPageTab
     ''' </summary>
     Private Sub ribHomeGridVisible_PressedChanged(sender As Object, e As System.EventArgs) Handles ribHomeGridVisible.PressedChanged
         If (ribHomeGridVisible.Pressed) Then
-            AppCtx.Preference.GridVisible = -1
+            LMWebCreatorCommon.Context.AppCtx.Preference.GridVisible = -1
         Else
-            AppCtx.Preference.GridVisible = 0
+            LMWebCreatorCommon.Context.AppCtx.Preference.GridVisible = 0
         End If
-        AppCtx.Preference.Save()
-        AppCtx.Call(Sub(ctx)
-                        AppCtx.Preference.SetKenelPreference(ctx.Kernel.Inner)
+        LMWebCreatorCommon.Context.AppCtx.Preference.Save()
+        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
+                        LMWebCreatorCommon.Context.AppCtx.Preference.SetKenelPreference(ctx.Kernel.Inner)
                         ctx.Form.panelPlay.Refresh()
                     End Sub)
     End Sub
 
     Private Sub ribHomeGridActive_PressedChanged(sender As Object, e As System.EventArgs) Handles ribHomeGridActive.PressedChanged
         If (ribHomeGridActive.Pressed) Then
-            AppCtx.Preference.GridActive = -1
+            LMWebCreatorCommon.Context.AppCtx.Preference.GridActive = -1
         Else
-            AppCtx.Preference.GridActive = 0
+            LMWebCreatorCommon.Context.AppCtx.Preference.GridActive = 0
         End If
-        AppCtx.Preference.Save()
-        AppCtx.Call(Sub(ctx)
-                        AppCtx.Preference.SetKenelPreference(ctx.Kernel.Inner)
+        LMWebCreatorCommon.Context.AppCtx.Preference.Save()
+        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
+                        LMWebCreatorCommon.Context.AppCtx.Preference.SetKenelPreference(ctx.Kernel.Inner)
                         ctx.Form.panelPlay.Refresh()
                     End Sub)
     End Sub
@@ -94,13 +95,13 @@ Public Class RibPageTab
         ' 0 and negative values all fail here. The box then shows the stored preference again and
         ' nothing is saved. For example, "abc" or "-4" puts back the last saved width.
         If (Not Integer.TryParse(ribHomeGridWidth.Text, width) Or (width < 1)) Then
-            Me.ribHomeGridWidth.Text = AppCtx.Preference.GridW().ToString()
+            Me.ribHomeGridWidth.Text = LMWebCreatorCommon.Context.AppCtx.Preference.GridW().ToString()
             Return
         End If
-        AppCtx.Preference.GridW = width
-        AppCtx.Preference.Save()
-        AppCtx.Call(Sub(ctx)
-                        AppCtx.Preference.SetKenelPreference(ctx.Kernel.Inner)
+        LMWebCreatorCommon.Context.AppCtx.Preference.GridW = width
+        LMWebCreatorCommon.Context.AppCtx.Preference.Save()
+        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
+                        LMWebCreatorCommon.Context.AppCtx.Preference.SetKenelPreference(ctx.Kernel.Inner)
                         ctx.Form.panelPlay.Refresh()
                     End Sub)
     End Sub
@@ -117,13 +118,13 @@ Public Class RibPageTab
         Dim height As Integer
 
         If (Not Integer.TryParse(ribHomeGridHeight.Text, height) Or (height < 1)) Then
-            Me.ribHomeGridHeight.Text = AppCtx.Preference.GridH().ToString()
+            Me.ribHomeGridHeight.Text = LMWebCreatorCommon.Context.AppCtx.Preference.GridH().ToString()
             Return
         End If
-        AppCtx.Preference.GridH = height
-        AppCtx.Preference.Save()
-        AppCtx.Call(Sub(ctx)
-                        AppCtx.Preference.SetKenelPreference(ctx.Kernel.Inner)
+        LMWebCreatorCommon.Context.AppCtx.Preference.GridH = height
+        LMWebCreatorCommon.Context.AppCtx.Preference.Save()
+        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
+                        LMWebCreatorCommon.Context.AppCtx.Preference.SetKenelPreference(ctx.Kernel.Inner)
                         ctx.Form.panelPlay.Refresh()
                     End Sub)
     End Sub
@@ -196,12 +197,12 @@ Public Class RibPageTab
         If StartUpContext.UpdateToolbar.IsProcessing Then Return
         If (ribHomeGridColor.SelectedIndex = -1) Then Return
         selected = ribHomeGridColor.SelectedItem()
-        AppCtx.Preference.GridColorR = selected.r
-        AppCtx.Preference.GridColorG = selected.g
-        AppCtx.Preference.GridColorB = selected.b
-        AppCtx.Preference.Save()
-        AppCtx.Call(Sub(ctx)
-                        AppCtx.Preference.SetKenelPreference(ctx.Kernel.Inner)
+        LMWebCreatorCommon.Context.AppCtx.Preference.GridColorR = selected.r
+        LMWebCreatorCommon.Context.AppCtx.Preference.GridColorG = selected.g
+        LMWebCreatorCommon.Context.AppCtx.Preference.GridColorB = selected.b
+        LMWebCreatorCommon.Context.AppCtx.Preference.Save()
+        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
+                        LMWebCreatorCommon.Context.AppCtx.Preference.SetKenelPreference(ctx.Kernel.Inner)
                         ctx.Form.panelPlay.Refresh()
                     End Sub)
     End Sub
@@ -255,7 +256,7 @@ Public Class RibPageTab
         Dim item As Elegant.Ui.GalleryItem = CType(e.Item(), Elegant.Ui.GalleryItem)
         Dim textRect As Rectangle
 
-        Dim pageInfo As PageInfo = item.Data
+        Dim pageInfo As ClassPages.PageInfo = item.Data
 
         If (IO.File.Exists(pageInfo.m_thumbnail)) Then
             Dim bmp As CBmp = pageInfo.CreateThumbnail()
@@ -291,7 +292,7 @@ Public Class RibPageTab
     ''' </summary>
     Private Async Sub GalleryElements_ItemClick(sender As Object, e As Elegant.Ui.GalleryItemClickEventArgs) Handles GalleryElements.ItemClick
         m_GalleryItemSelect = e.Item
-        Await AppCtx.CallAfter(400, Function(ctx)
+        Await LMWebCreatorCommon.Context.AppCtx.CallAfter(400, Function(ctx)
                                         GalleryElementsClick()
                                         Return Task.CompletedTask
                                     End Function)
@@ -300,7 +301,7 @@ Public Class RibPageTab
     Private Async Sub GalleryElements_SelectedItemChanged(sender As Object, e As Elegant.Ui.GallerySelectedItemChangedEventArgs) Handles GalleryElements.SelectedItemChanged
         If Not GalleryElements.SelectedItem Is Nothing Then
             m_GalleryItemSelect = GalleryElements.SelectedItem
-            Await AppCtx.CallAfter(400, Function(ctx)
+            Await LMWebCreatorCommon.Context.AppCtx.CallAfter(400, Function(ctx)
                                             GalleryElementsClick()
                                             Return Task.CompletedTask
                                         End Function)
@@ -311,11 +312,11 @@ Public Class RibPageTab
     ''' The popup is hidden before the switch. Data must be the PageInfo set in UpdateRibPages.
     ''' </summary>
     Private Sub GallerySelectPage_SelectedItemChanged(sender As Object, e As Elegant.Ui.GallerySelectedItemChangedEventArgs) Handles GallerySelectPage.SelectedItemChanged
-        AppCtx.Call(Sub(ctx)
+        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
                         GallerySelectPage.Popup.Hide(False)
 
                         If Not GallerySelectPage.SelectedItem Is Nothing Then
-                            Dim pageInfo As PageInfo
+                            Dim pageInfo As ClassPages.PageInfo
 
                             pageInfo = CType(GallerySelectPage.SelectedItem, Elegant.Ui.GalleryItem).Data()
                             m_formApp.SwitchToPage(pageInfo.m_physiquename, 0)
@@ -328,8 +329,8 @@ Public Class RibPageTab
     ''' refreshed, in that order.
     ''' </summary>
     Private Sub ButtonManagePage_Click(sender As Object, e As EventArgs) Handles ButtonManagePage.Click
-        AppCtx.Call(Sub(ctx)
-                        Dim formPages As New FormPages2
+        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
+                        Dim formPages As New FormPages2(ctx.Kernel.Inner)
 
                         formPages.ShowDialog(Me)
                         ctx.Form.UpdateListPages()
@@ -339,7 +340,7 @@ Public Class RibPageTab
     End Sub
 
     Private Sub ButPassword_Click(sender As Object, e As EventArgs) Handles ButPassword.Click
-        AppCtx.Call(Sub(ctx)
+        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
                         Dim FormDialog As New LMWebCreatorPageRes11.FormPassword(ctx.Kernel.GetPageObject())
 
                         FormDialog.ShowDialog(Me)
@@ -347,7 +348,7 @@ Public Class RibPageTab
     End Sub
 
     Private Sub ButDeviceDetection_Click(sender As Object, e As EventArgs) Handles ButDeviceDetection.Click
-        AppCtx.Call(Sub(ctx)
+        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
                         ' On mobile, an information dialog replaces device detection.
                         If (CoreCtx.IsMobile()) Then
                             Dim formExplication As New LMFTP.FormMobileInfo(GetBuyNowUrl()(300))
@@ -362,7 +363,7 @@ Public Class RibPageTab
     End Sub
 
     Private Sub ButPageProperties_Click(sender As Object, e As EventArgs) Handles ButPageProperties.Click
-        AppCtx.Call(Sub(ctx)
+        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
                         ctx.Form.ShowPageProperties()
 
 
@@ -381,13 +382,13 @@ Public Class RibPageTab
     ''' </summary>
     Public Sub UpdateRibPages()
         Dim nCmpteGroups As Integer
-        Dim groupinfo As FolderInfo
+        Dim groupinfo As ClassPages.FolderInfo
         Dim FirstGroup As Boolean
-        Dim pageInfo As PageInfo
+        Dim pageInfo As ClassPages.PageInfo
         Dim pageCurrent As String
 
         ' A missing Doc yields Nothing here, so the method returns.
-        If (AppCtx.Doc?.Form Is Nothing) Then Return
+        If (LMWebCreatorCommon.Context.AppCtx.Doc?.Form Is Nothing) Then Return
 
         Call m_FormBarPages.LoadPagesList()
 
@@ -395,15 +396,15 @@ Public Class RibPageTab
         GallerySelectPage.ItemCategories.Clear()
         GallerySelectPage.InvalidateItems()
 
-        nCmpteGroups = AppCtx.Doc.Form.FolderPages.m_folders_files.Count
+        nCmpteGroups = LMWebCreatorCommon.Context.AppCtx.Doc.Form.FolderPages.m_folders_files.Count
 
         If (nCmpteGroups <= 0) Then Return
 
-        pageCurrent = AppCtx.Kernel.GetCurrentPageFilename()
+        pageCurrent = LMWebCreatorCommon.Context.AppCtx.Kernel.GetCurrentPageFilename()
 
         If (nCmpteGroups <> 1) Then
             FirstGroup = True
-            For Each groupinfo In AppCtx.Doc.Form.FolderPages.m_folders_files
+            For Each groupinfo In LMWebCreatorCommon.Context.AppCtx.Doc.Form.FolderPages.m_folders_files
                 Dim category As Elegant.Ui.GalleryItemCategory
                 If (FirstGroup) Then
                     ' Items name their category by groupinfo.m_name. Only the first folder passes
@@ -429,7 +430,7 @@ Public Class RibPageTab
         Else
             Dim category As Elegant.Ui.GalleryItemCategory
 
-            groupinfo = AppCtx.Doc.Form.FolderPages.m_folders_files.First()
+            groupinfo = LMWebCreatorCommon.Context.AppCtx.Doc.Form.FolderPages.m_folders_files.First()
             category = New Elegant.Ui.GalleryItemCategory(groupinfo.m_name, groupinfo.m_path)
             GallerySelectPage.ItemCategories.Add(category)
 
@@ -451,7 +452,7 @@ Public Class RibPageTab
     ''' "C:\Sites\WC8LOAD.LOG". The project filename must contain a backslash, or Remove(-1) throws.
     ''' </summary>
     Public Sub RefreshMenuItem()
-        AppCtx.Call(Sub(ctx)
+        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
                         Dim nomlog As String
 
                         nomlog = ctx.Project.Filename
@@ -547,7 +548,7 @@ Public Class RibPageTab
 
             currentColor = ribHomeGridColor.Items(i)
             ' Only an exact RGB match with the saved grid colour selects an entry.
-            If (currentColor.r = AppCtx.Preference.GridColorR And currentColor.g = AppCtx.Preference.GridColorG And currentColor.b = AppCtx.Preference.GridColorB) Then
+            If (currentColor.r = LMWebCreatorCommon.Context.AppCtx.Preference.GridColorR And currentColor.g = LMWebCreatorCommon.Context.AppCtx.Preference.GridColorG And currentColor.b = LMWebCreatorCommon.Context.AppCtx.Preference.GridColorB) Then
                 ribHomeGridColor.SelectedIndex = i
                 Exit For
             End If

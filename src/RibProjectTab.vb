@@ -40,14 +40,14 @@ Public Class RibProjectTab
     End Sub
 
     Public Sub UpdateProjectRibbon()
-        AppCtx.[Call](
+        LMWebCreatorCommon.Context.AppCtx.[Call](
             Sub(ctx As DocumentContext)
                 ' Every SelectedIndex set in this routine raises the combo and toggle handlers.
-                ' Those handlers save the project unless AppCtx.m_updatingMenu is set, so callers
+                ' Those handlers save the project unless LMWebCreatorCommon.Context.AppCtx.m_updatingMenu is set, so callers
                 ' that only want to refresh the display must set it first.
                 ribProjectHomepage.Items.Clear()
 
-                For Each f In AppCtx.Doc?.Form.FolderPages.m_folders_files
+                For Each f In LMWebCreatorCommon.Context.AppCtx.Doc?.Form.FolderPages.m_folders_files
                     For Each PI As ClassPages.PageInfo In f.m_pages
                         Dim pageItem As New PageItem(PI.m_physiquename)
                         ribProjectHomepage.Items.Add(pageItem)
@@ -77,7 +77,7 @@ Public Class RibProjectTab
                     End If
                 Next
                 ' When startPage matches none of the eight names, "index.html" (index 1) is shown.
-                ' This raises SelectedIndexChanged, and unless AppCtx.m_updatingMenu is set, that
+                ' This raises SelectedIndexChanged, and unless LMWebCreatorCommon.Context.AppCtx.m_updatingMenu is set, that
                 ' handler saves "index.html" as the start page.
                 If ribProjectIndex.SelectedIndex = -1 Then
                     ribProjectIndex.SelectedIndex = 1
@@ -136,8 +136,8 @@ Public Class RibProjectTab
     End Sub
     Private Sub ribProjectHomepage_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ribProjectHomepage.SelectedIndexChanged
         If ribProjectHomepage.SelectedIndex <> -1 Then
-            If Not AppCtx.m_updatingMenu Then
-                AppCtx.[Call](
+            If Not LMWebCreatorCommon.Context.AppCtx.m_updatingMenu Then
+                LMWebCreatorCommon.Context.AppCtx.[Call](
                     Sub(ctx As DocumentContext)
                         Dim pageItem As PageItem = CType(ribProjectHomepage.SelectedItem, PageItem)
                         ' The full path is stored, not the upper-cased name shown in the list.
@@ -153,8 +153,8 @@ Public Class RibProjectTab
 
     Private Sub ribProjectIndex_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ribProjectIndex.SelectedIndexChanged
         If ribProjectIndex.SelectedIndex <> -1 Then
-            If Not AppCtx.m_updatingMenu Then
-                AppCtx.[Call](
+            If Not LMWebCreatorCommon.Context.AppCtx.m_updatingMenu Then
+                LMWebCreatorCommon.Context.AppCtx.[Call](
                     Sub(ctx As DocumentContext)
                         ctx.Project.startPage = CStr(ribProjectIndex.SelectedItem)
                         ctx.SaveProject()
@@ -170,8 +170,8 @@ Public Class RibProjectTab
         ' Only the pressed button acts. The button released in the "pagepos" group also raises
         ' PressedChanged and is ignored here.
         If ribProjectLeft.Pressed Then
-            If Not AppCtx.m_updatingMenu Then
-                AppCtx.[Call](Sub(ctx As DocumentContext)
+            If Not LMWebCreatorCommon.Context.AppCtx.m_updatingMenu Then
+                LMWebCreatorCommon.Context.AppCtx.[Call](Sub(ctx As DocumentContext)
                                   ' The fixed code 5 is saved and also passed directly as the
                                   ' position argument. The core JS bundle is rebuilt afterwards,
                                   ' then the centre panel is replayed.
@@ -185,8 +185,8 @@ Public Class RibProjectTab
         End If
     End Sub
     Private Sub ribProjectCenter_PressedChanged(sender As Object, e As EventArgs) Handles ribProjectCenter.PressedChanged
-        AppCtx.[Call](Sub(ctx As DocumentContext)
-                          If Not AppCtx.m_updatingMenu Then
+        LMWebCreatorCommon.Context.AppCtx.[Call](Sub(ctx As DocumentContext)
+                          If Not LMWebCreatorCommon.Context.AppCtx.m_updatingMenu Then
                               If ribProjectCenter.Pressed Then
                                   ' Center stores code 2, the same code that UpdateProjectRibbon
                                   ' shows as Center.
@@ -200,8 +200,8 @@ Public Class RibProjectTab
                       End Sub)
     End Sub
     Private Sub ribProjectRight_PressedChanged(sender As Object, e As EventArgs) Handles ribProjectRight.PressedChanged
-        AppCtx.[Call](Sub(ctx As DocumentContext)
-                          If Not AppCtx.m_updatingMenu Then
+        LMWebCreatorCommon.Context.AppCtx.[Call](Sub(ctx As DocumentContext)
+                          If Not LMWebCreatorCommon.Context.AppCtx.m_updatingMenu Then
                               If ribProjectRight.Pressed Then
                                   ' Right stores code 6.
                                   ctx.Project.projectAlignment = 6
@@ -528,7 +528,7 @@ Public Class RibProjectTab
 
     Private Sub ButCookiesBanner_Click(sender As Object, e As EventArgs) Handles ButCookiesBanner.Click
         Me.DoDoc(Sub(doc As FormDocument)
-                     Using res = New FormCookiesBanner
+                     Using res = New FormCookiesBanner(doc.Context)
                          res.ShowDialog(Me)
                      End Using
                  End Sub)

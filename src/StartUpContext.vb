@@ -88,7 +88,7 @@ Public Class StartUpContext
 
     Public Shared ReadOnly Property FormApp As FormApp
         Get
-            Return Instance.m_app
+            Return KernelCtx.FormApp
         End Get
     End Property
 
@@ -233,7 +233,7 @@ Public Class StartUpContext
     ''' Blocks until the main window closes.
     ''' </summary>
     Public Shared Sub RunApp()
-        Instance.m_app = New FormApp
+        Instance.m_app = New FormApp(LMWebCreatorCommon.Context.AppCtx.TaskManager)
 
         ' The handler uses m_app, so the form is created before it is attached.
         AddHandler LMWebCreatorCommon.Context.AppCtx.TaskManager.CountsChanged, AddressOf Instance.UpdateTaskCount
@@ -306,7 +306,7 @@ Public Class StartUpContext
             ' application is ending.
             frmSplash?.HideAndPause()
             Dim dlg As New FormDemo(lic, LMWebCreatorCommon.Context.AppCtx.BidonKernel, Lang, LMWebCreatorCommon.Context.CoreCtx.ResManApp)
-            ' Before RunApp, FormApp is Nothing and the dialog has no owner.
+            ' Before the main window exists, FormApp is Nothing and the dialog has no owner.
             dlg.ShowDialog(FormApp)
             ' And evaluates both calls; an invalid licence with 3 days left still continues.
             If lic.IsValid(0) = 0 And lic.GetDaysLeft() <= 0 Then

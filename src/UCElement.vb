@@ -21,6 +21,11 @@ Partial Public Class UCElement
 
     Private m_lastSelectName As String = Nothing
     Private m_kernelmanage As KernManage.CKernelManage
+    Private m_tabOptions As LMWebCreatorKernelRes11.TabOptions
+    Private m_tabPosition As LMWebCreatorKernelRes11.TabPosition
+    Private m_tabActions As LMWebCreatorKernelRes11.TabActions
+    Private m_tabRollOver As LMWebCreatorKernelRes11.TabRollOver
+    Private m_tabLink As LMWebCreatorKernelRes11.TabLink
 
     <CLSCompliant(False)> _
     Public Sub Init(ByRef kern As LMHypKernelWrp11.CLMKernel)
@@ -42,14 +47,28 @@ Partial Public Class UCElement
 
         ' Cet appel est requis par le Concepteur.
         InitializeComponent()
+        m_tabOptions = New LMWebCreatorKernelRes11.TabOptions With {.Dock = DockStyle.Fill}
+        AddHandler m_tabOptions.ObjetNameChanged, AddressOf Me.UpdateObjetNameInListBox
+        m_tabPosition = New LMWebCreatorKernelRes11.TabPosition With {.Dock = DockStyle.Fill}
+        m_tabActions = New LMWebCreatorKernelRes11.TabActions With {.Dock = DockStyle.Fill}
+        m_tabRollOver = New LMWebCreatorKernelRes11.TabRollOver With {.Dock = DockStyle.Fill}
+        m_tabLink = New LMWebCreatorKernelRes11.TabLink
+        TabGeneral.Controls.Add(m_tabOptions)
+        TabPosition.Controls.Add(m_tabPosition)
+        TabActions.Controls.Add(m_tabActions)
+        TabRollOver.Controls.Add(m_tabRollOver)
 
         Dim languagename As String
         ' A kernel instance is created here only to read the application language. The thread
         ' cultures must be set before the tab captions below are read, because
         ' ResourceManager.GetString resolves against CurrentUICulture.
-        Dim kern = CType(Activator.CreateInstance(System.Runtime.InteropServices.Marshal.GetTypeFromCLSID(New Guid("F3936BF5-76F0-43A6-B1FC-6F4CD77B4AB9"))), LMHypKernelWrp11.CLMKernel)
+        ' Where COM is not available the language stays unread and the cultures are left as they are.
+        Try
+            Dim kern = CType(Activator.CreateInstance(System.Runtime.InteropServices.Marshal.GetTypeFromCLSID(New Guid("F3936BF5-76F0-43A6-B1FC-6F4CD77B4AB9"))), LMHypKernelWrp11.CLMKernel)
 
-        kern.GetAppliactionLanguage(languagename)
+            kern.GetAppliactionLanguage(languagename)
+        Catch ex As PlatformNotSupportedException
+        End Try
         ' When no language name comes back, both cultures stay as they are. When one does, it
         ' applies to the whole UI thread, not only to this control.
         If Not (languagename Is Nothing) Then
@@ -104,6 +123,16 @@ Partial Public Class UCElement
             End If
         End If
     End Function
+
+    ''' <summary>
+    ''' Shows the named object in the element bar. The same name twice in a row does nothing.
+    ''' </summary>
+    Public Sub SwapSelectedObject(ByVal name As String)
+        If name = m_lastSelectName Then Return
+        m_lastSelectName = name
+        KernelCtx.FormApp.m_FormBarElement.Text = name
+        TabControl1_Reset(True)
+    End Sub
 
     Public Sub UpdateObjetNameInListBox(ByVal OldName As String, ByVal NewName As String)
 

@@ -180,4 +180,16 @@ Module VBHelpers
 
     End Function
 
+    Public Sub WriteInitLogMessage(msg As String, Optional reset As Boolean = False)
+        AppCtx.WriteInitLogMessage(msg, reset)
+    End Sub
+
+    Public Sub LMInitControls(controls As Control.ControlCollection, kernel As Object)
+        LMWebCreatorKernelRes11.VBHelpers.LMInitControls(controls, kernel)
+    End Sub
+
+    Public Sub ForceOnScreen(form As Form)
+        LMWebCreatorKernelRes11.VBHelpers.ForceOnScreen(form)
+    End Sub
+
 End Module

@@ -59,7 +59,7 @@ Public Class ClassPages
                             g.DrawRectangle(Pens.Black, 0, 0, 249, 249)
                             Return bmp
                         Else
-                            Dim hlp As New VBHelpers
+                            Dim hlp As New LMWebCreatorKernelRes11.VBHelpers
                             hlp.GetBestFitRect(bmp.Width, bmp.Height, 250, 250, x, y, w, h)
                             Dim bb As New LMUtilRes11.CBmp(250, 250, PixelFormat.Format32bppArgb)
                             Dim g As Graphics = bb.GetGraphics

@@ -15,7 +15,7 @@ Partial Class NavbarGroupCommon
 #Region ""
 
     Private Sub ribFileNewPage_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ribObjPage.Click
-        Context.AppCtx.Call(Sub(ctx As Context.DocumentContext) m_formApp.CreateNewPage(ctx))
+        m_formApp.ribFileNewPage_Click(sender, e)
     End Sub
     Private Sub ribObjNavBar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ribObjNavBar.Click
         ' A click with event args goes on only if a mouse-down on this item set the flag first.
@@ -67,6 +67,16 @@ Partial Class NavbarGroupCommon
         If e IsNot Nothing And Not m_formApp.m_ribObjMouseDown Then Exit Sub
         m_formApp.m_ribObjMouseDown = False
         Context.AppCtx.Call(AddressOf AddBtn)
+    End Sub
+
+    Private Sub AddIMG(ByVal ctx As Context.DocumentContext)
+        ctx.Form.MenuItemAddImage_Click(Nothing, Nothing)
+        ctx.Form.panelPlay.Focus()
+    End Sub
+
+    Private Sub AddBtn(ByVal ctx As Context.DocumentContext)
+        ctx.Form.MenuItemAddButton_Click(Nothing, Nothing)
+        ctx.Form.panelPlay.Focus()
     End Sub
 
     Private Sub ribObjMenu_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ribObjMenu.Click

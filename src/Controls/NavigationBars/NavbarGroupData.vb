@@ -22,7 +22,7 @@ Partial Friend Class NavbarGroupData
         ' Cleared before adding, so one press adds at most one element.
         m_formApp.m_ribObjMouseDown = False
 
-        AppCtx.Call(
+        LMWebCreatorCommon.Context.AppCtx.Call(
             Sub(ctx As DocumentContext)
                 ' The id the kernel returns is what gets registered in the element list; focus
                 ' then goes back to the page.
@@ -38,7 +38,7 @@ Partial Friend Class NavbarGroupData
 
         m_formApp.m_ribObjMouseDown = False
 
-        AppCtx.Call(
+        LMWebCreatorCommon.Context.AppCtx.Call(
             Sub(ctx As DocumentContext)
             End Sub)
     End Sub
@@ -49,7 +49,7 @@ Partial Friend Class NavbarGroupData
 
         m_formApp.m_ribObjMouseDown = False
 
-        AppCtx.Call(
+        LMWebCreatorCommon.Context.AppCtx.Call(
             Sub(ctx As DocumentContext)
                 Dim strHypId As String = ctx.Kernel.Inner.AddObjectNoDlgDim0("LMGOOGLETRANSLATE")
                 m_formApp.m_FormBarListElements.AddElement(strHypId)
@@ -64,7 +64,7 @@ Partial Friend Class NavbarGroupData
 
         m_formApp.m_ribObjMouseDown = False
 
-        AppCtx.Call(
+        LMWebCreatorCommon.Context.AppCtx.Call(
             Sub(ctx As DocumentContext)
                 ' On mobile a different form type is added, and the early exit keeps the other
                 ' form from also being added.
@@ -86,7 +86,7 @@ Partial Friend Class NavbarGroupData
 
         m_formApp.m_ribObjMouseDown = False
 
-        AppCtx.Call(
+        LMWebCreatorCommon.Context.AppCtx.Call(
             Sub(ctx As DocumentContext)
                 Dim strHypId As String = ctx.Kernel.Inner.AddObjectNoDlgDim0("LMServiceCloudElement")
                 m_formApp.m_FormBarListElements.AddElement(strHypId)

@@ -27,7 +27,7 @@ Namespace Controls.NavigationBars
             ' mouse-down is pending on the shared flag.
             If e IsNot Nothing And Not m_formApp.m_ribObjMouseDown Then
                 m_formApp.m_ribObjMouseDown = False
-                AppCtx.Call(Sub(ctx As DocumentContext)
+                LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
                                 Dim newEltID As String = ctx.Kernel.Inner.AddObjectNoDlgDim0("LMFORM")
                                 m_formApp.m_FormBarListElements.AddElement(newEltID)
                                 ' Focus moves back to the page panel after the insert so that the
@@ -40,7 +40,7 @@ Namespace Controls.NavigationBars
         Private Sub ribObjButtonOld_Click(sender As Object, e As EventArgs) Handles ribObjButtonOld.Click
             If e IsNot Nothing And Not m_formApp.m_ribObjMouseDown Then
                 m_formApp.m_ribObjMouseDown = False
-                AppCtx.Call(Sub(ctx As DocumentContext)
+                LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
                                 Dim newEltID As String = ctx.Kernel.Inner.AddObjectNoDlgDim0("LMBut")
                                 m_formApp.m_FormBarListElements.AddElement(newEltID)
                                 ctx.Form.panelPlay.Focus()
@@ -51,7 +51,7 @@ Namespace Controls.NavigationBars
         Private Sub ribObjFormFieldDeprecated_Click(sender As Object, e As EventArgs) Handles ribObjFormFieldDeprecated.Click
             If e IsNot Nothing And Not m_formApp.m_ribObjMouseDown Then
                 m_formApp.m_ribObjMouseDown = False
-                AppCtx.Call(Sub(ctx As DocumentContext)
+                LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
                                 Dim newEltID As String = ctx.Kernel.Inner.AddObjectNoDlgDim0("LMFFIELD")
                                 ' An empty ID means no element was created, so nothing is added to
                                 ' the element list. Focus still returns to the page.
@@ -68,7 +68,7 @@ Namespace Controls.NavigationBars
         Private Sub ribObjGalleryDeprecated_Click(sender As Object, e As EventArgs) Handles ribObjGalleryDeprecated.Click
             If e IsNot Nothing And Not m_formApp.m_ribObjMouseDown Then
                 m_formApp.m_ribObjMouseDown = False
-                AppCtx.Call(Sub(ctx As DocumentContext)
+                LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
                             End Sub)
             End If
         End Sub
@@ -76,7 +76,7 @@ Namespace Controls.NavigationBars
         Private Sub ribObjCalendarDeprecated_Click(sender As Object, e As EventArgs) Handles ribObjCalendarDeprecated.Click
             If e IsNot Nothing And Not m_formApp.m_ribObjMouseDown Then
                 m_formApp.m_ribObjMouseDown = False
-                AppCtx.Call(Sub(ctx As DocumentContext)
+                LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
                             End Sub)
             End If
         End Sub
@@ -84,7 +84,7 @@ Namespace Controls.NavigationBars
         Private Sub ribObjBlogDeprecated_Click(sender As Object, e As EventArgs) Handles ribObjBlogDeprecated.Click
             If e IsNot Nothing And Not m_formApp.m_ribObjMouseDown Then
                 m_formApp.m_ribObjMouseDown = False
-                AppCtx.Call(Sub(ctx As DocumentContext)
+                LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
                             End Sub)
             End If
         End Sub
@@ -92,7 +92,7 @@ Namespace Controls.NavigationBars
         Private Sub ribObjMenuDeprecated_Click(sender As Object, e As EventArgs) Handles ribObjMenuDeprecated.Click
             If e IsNot Nothing And Not m_formApp.m_ribObjMouseDown Then
                 m_formApp.m_ribObjMouseDown = False
-                AppCtx.Call(Sub(ctx As DocumentContext)
+                LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
                                 Dim newEltID As String = ctx.Kernel.Inner.AddObjectNoDlgDim0("LMMENUSYSTEM")
                                 m_formApp.m_FormBarListElements.AddElement(newEltID)
                                 ctx.Form.panelPlay.Focus()

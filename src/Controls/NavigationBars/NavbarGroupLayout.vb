@@ -40,10 +40,10 @@ Partial Friend Class NavbarGroupLayout
         If Not (e IsNot Nothing And m_formApp.m_ribObjMouseDown = False) Then
             ' Cleared before the add so the next click needs a fresh MouseDown.
             m_formApp.m_ribObjMouseDown = False
-            ' The work runs inside AppCtx.Call, which supplies the kernel and form through ctx.
+            ' The work runs inside LMWebCreatorCommon.Context.AppCtx.Call, which supplies the kernel and form through ctx.
             ' The returned element name is recorded in the element list before focus moves to
             ' panelPlay.
-            AppCtx.Call(Sub(ctx)
+            LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
                             Dim resElement As String = ctx.Kernel.Inner.AddObjectNoDlgDim0("LMPANEL")
                             m_formApp.m_FormBarListElements.AddElement(resElement)
                             ctx.Form.panelPlay.Focus()
@@ -56,7 +56,7 @@ Partial Friend Class NavbarGroupLayout
 
         If Not (e IsNot Nothing And m_formApp.m_ribObjMouseDown = False) Then
             m_formApp.m_ribObjMouseDown = False
-            AppCtx.Call(Sub(ctx)
+            LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
                             Dim resElement As String = ctx.Kernel.Inner.AddObjectNoDlgDim0("LMBOX")
                             m_formApp.m_FormBarListElements.AddElement(resElement)
                             ctx.Form.panelPlay.Focus()
@@ -69,7 +69,7 @@ Partial Friend Class NavbarGroupLayout
 
         If Not (e IsNot Nothing And m_formApp.m_ribObjMouseDown = False) Then
             m_formApp.m_ribObjMouseDown = False
-            AppCtx.Call(Sub(ctx)
+            LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
                             Dim resElement As String = ctx.Kernel.Inner.AddObjectNoDlgDim0("LMLINE")
                             m_formApp.m_FormBarListElements.AddElement(resElement)
                             ctx.Form.panelPlay.Focus()
@@ -81,7 +81,7 @@ Partial Friend Class NavbarGroupLayout
 
         If Not (e IsNot Nothing And m_formApp.m_ribObjMouseDown = False) Then
             m_formApp.m_ribObjMouseDown = False
-            AppCtx.Call(Sub(ctx)
+            LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
                             Dim resElement As String = ctx.Kernel.Inner.AddObjectNoDlgDim0("LMIFRAME")
                             m_formApp.m_FormBarListElements.AddElement(resElement)
                             ctx.Form.panelPlay.Focus()
@@ -94,7 +94,7 @@ Partial Friend Class NavbarGroupLayout
 
         If Not (e IsNot Nothing And m_formApp.m_ribObjMouseDown = False) Then
             m_formApp.m_ribObjMouseDown = False
-            AppCtx.Call(Sub(ctx)
+            LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
                             ' The add, the first tab and the selection all happen between these
                             ' begin and end marks. If the cast or AddNewTab throws, the end mark
                             ' is never reached.
@@ -125,7 +125,7 @@ Partial Friend Class NavbarGroupLayout
         If Not (e IsNot Nothing _
             And m_formApp.m_ribObjMouseDown = False) Then
             m_formApp.m_ribObjMouseDown = False
-            AppCtx.Call(Sub(ctx)
+            LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
                             ctx.Kernel.Inner.UndoPropertyMarkBegin(False)
 
                             Dim resElement As String = ctx.Kernel.Inner.AddObjectNoDlgDim0("LMTABCTL")
@@ -151,7 +151,7 @@ Partial Friend Class NavbarGroupLayout
 
         If Not (e IsNot Nothing And m_formApp.m_ribObjMouseDown = False) Then
             m_formApp.m_ribObjMouseDown = False
-            AppCtx.Call(Sub(ctx)
+            LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
                             Dim resElement As String = ctx.Kernel.Inner.AddObjectNoDlgDim0("LMPOPUP")
                             m_formApp.m_FormBarListElements.AddElement(resElement)
                             ctx.Form.panelPlay.Focus()
@@ -163,7 +163,7 @@ Partial Friend Class NavbarGroupLayout
 
         If Not (e IsNot Nothing And m_formApp.m_ribObjMouseDown = False) Then
             m_formApp.m_ribObjMouseDown = False
-            AppCtx.Call(Sub(ctx)
+            LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
                             Dim resElement As String = ctx.Kernel.Inner.AddObjectNoDlgDim0("LMjQListView")
                             m_formApp.m_FormBarListElements.AddElement(resElement)
                             ctx.Form.panelPlay.Focus()
@@ -175,7 +175,7 @@ Partial Friend Class NavbarGroupLayout
 
         If Not (e IsNot Nothing And m_formApp.m_ribObjMouseDown = False) Then
             m_formApp.m_ribObjMouseDown = False
-            AppCtx.Call(Sub(ctx)
+            LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
                             Dim nbHeaders As Integer
                             Dim nbFooters As Integer
 
@@ -201,7 +201,7 @@ Partial Friend Class NavbarGroupLayout
 
         If Not (e IsNot Nothing And m_formApp.m_ribObjMouseDown = False) Then
             m_formApp.m_ribObjMouseDown = False
-            AppCtx.Call(Sub(ctx)
+            LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
                             Dim nbHeaders As Integer
                             Dim nbFooters As Integer
                             ctx.Kernel.Inner.GetHeaderFooterCount(nbHeaders, nbFooters)

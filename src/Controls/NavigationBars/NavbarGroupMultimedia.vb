@@ -36,7 +36,7 @@ Partial Friend Class NavbarGroupMultimedia
             ' The flag is cleared before the element is added, so one press triggers at most one
             ' add.
             m_formApp.m_ribObjMouseDown = False
-            AppCtx.Call(
+            LMWebCreatorCommon.Context.AppCtx.Call(
                 Sub(ctx)
                     Dim szObjName As String = ctx.Kernel.Inner.AddObjectNoDlgDim0(
                         "LMServicePhotogallery")
@@ -54,7 +54,7 @@ Partial Friend Class NavbarGroupMultimedia
         If (e IsNot Nothing And Not m_formApp.m_ribObjMouseDown) Then
         Else
             m_formApp.m_ribObjMouseDown = False
-            AppCtx.Call(
+            LMWebCreatorCommon.Context.AppCtx.Call(
                 Sub(ctx)
                     ' Creation, the first slide and the selection all sit between one pair of undo
                     ' marks.
@@ -87,7 +87,7 @@ Partial Friend Class NavbarGroupMultimedia
         If (e IsNot Nothing And Not m_formApp.m_ribObjMouseDown) Then
         Else
             m_formApp.m_ribObjMouseDown = False
-            AppCtx.Call(
+            LMWebCreatorCommon.Context.AppCtx.Call(
                 Sub(ctx)
                     Dim szObjName As String = ctx.Kernel.Inner.AddObjectNoDlgDim0(
                         "LMYoutube")
@@ -103,7 +103,7 @@ Partial Friend Class NavbarGroupMultimedia
         If (e IsNot Nothing And Not m_formApp.m_ribObjMouseDown) Then
         Else
             m_formApp.m_ribObjMouseDown = False
-            AppCtx.Call(
+            LMWebCreatorCommon.Context.AppCtx.Call(
                 Sub(ctx)
                     Dim szObjName As String = ctx.Kernel.Inner.AddObjectNoDlgDim0(
                         "LMGOOGLEMAP")
@@ -120,7 +120,7 @@ Partial Friend Class NavbarGroupMultimedia
         If (e IsNot Nothing And Not m_formApp.m_ribObjMouseDown) Then
         Else
             m_formApp.m_ribObjMouseDown = False
-            AppCtx.Call(
+            LMWebCreatorCommon.Context.AppCtx.Call(
                 Sub(ctx)
                     Dim szObjName As String = ctx.Kernel.Inner.AddObjectNoDlgDim0(
                         "LMSND")
@@ -158,7 +158,7 @@ Partial Friend Class NavbarGroupMultimedia
         If (e IsNot Nothing And Not m_formApp.m_ribObjMouseDown) Then
         Else
             m_formApp.m_ribObjMouseDown = False
-            AppCtx.Call(
+            LMWebCreatorCommon.Context.AppCtx.Call(
                 Sub(ctx)
                     Dim szObjName As String = ctx.Kernel.Inner.AddObjectNoDlgDim0(
                         "LMFLV")

@@ -22,7 +22,7 @@ Partial Friend Class NavbarGroupSocial
         ' inserts nothing while the flag set by ribObjMouseDown is still True.
         If (e IsNot Nothing) And (Not m_formApp.m_ribObjMouseDown) Then
             m_formApp.m_ribObjMouseDown = False
-            AppCtx.Call(Sub(ctx As DocumentContext)
+            LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
 
                             ' The list records the name this call returns, so the object has to
                             ' exist before AddElement runs.
@@ -41,7 +41,7 @@ Partial Friend Class NavbarGroupSocial
     Private Sub ribObjMessage_Click(sender As Object, e As EventArgs) Handles ribObjMessage.Click
         If (e IsNot Nothing) And (Not m_formApp.m_ribObjMouseDown) Then
             m_formApp.m_ribObjMouseDown = False
-            AppCtx.Call(Sub(ctx As DocumentContext)
+            LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
 
                             Dim szNameObject = ctx.Kernel.Inner.AddObjectNoDlgDim0("LMMSG")
                             m_formApp.m_FormBarListElements.AddElement(szNameObject)
@@ -56,7 +56,7 @@ Partial Friend Class NavbarGroupSocial
     Private Sub ribObjFacebook_Click(sender As Object, e As EventArgs) Handles ribObjFacebook.Click
         If (e IsNot Nothing) And (Not m_formApp.m_ribObjMouseDown) Then
             m_formApp.m_ribObjMouseDown = False
-            AppCtx.Call(Sub(ctx As DocumentContext)
+            LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
 
                             Dim szNameObject = ctx.Kernel.Inner.AddObjectNoDlgDim0("LMFacebook")
                             m_formApp.m_FormBarListElements.AddElement(szNameObject)
@@ -71,7 +71,7 @@ Partial Friend Class NavbarGroupSocial
     Private Sub ribObjTwitter_Click(sender As Object, e As EventArgs) Handles ribObjTwitter.Click
         If (e IsNot Nothing) And (Not m_formApp.m_ribObjMouseDown) Then
             m_formApp.m_ribObjMouseDown = False
-            AppCtx.Call(Sub(ctx As DocumentContext)
+            LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
 
                             Dim szNameObject = ctx.Kernel.Inner.AddObjectNoDlgDim0("LMTwitter")
                             m_formApp.m_FormBarListElements.AddElement(szNameObject)

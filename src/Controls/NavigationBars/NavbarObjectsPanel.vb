@@ -42,7 +42,7 @@ Namespace Controls.NavigationBars
             ' The feature flag picks between two layouts. One is a VS1-style list where any number
             ' of groups can be open and all start expanded. The other is an Outlook-style bar
             ' where exactly one group is open.
-            If AppCtx.Config.Features.UseWc6Layout Then
+            If LMWebCreatorCommon.Context.AppCtx.Config.Features.UseWc6Layout Then
                 Me.ribNavBarObjets.BehaviorMode = Elegant.Ui.GroupedNavigationBarBehaviorMode.VS1
                 Me.ribNavBarObjets.ItemDisplayMode = Elegant.Ui.GroupedNavigationBarItemDisplayMode.SmallImageAndText
                 Me.ribNavBarObjets.OnlyOneGroupCanBeExpanded = False

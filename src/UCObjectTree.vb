@@ -50,12 +50,6 @@ Partial Public Class UCObjectTree
         End Function
     End Class
 
-    Public Enum ThumbnailRefreshOptions As Integer
-        None = 0
-        SelectedItemsOnly = 1
-        AllItems = 2
-    End Enum
-
     Public Sub New()
     MyBase.New()
 
@@ -137,7 +131,7 @@ Partial Public Class UCObjectTree
     m_foundNode = ""
   End Sub
 
-  Public Overloads Sub RefreshVisibleNodes(ByVal mode As ThumbnailRefreshOptions, ByVal selectionsOnly As Boolean)
+  Public Overrides Sub RefreshVisibleNodes(ByVal mode As ThumbnailRefreshOptions, ByVal selectionsOnly As Boolean)
     Try
       If (m_isCurrentlyRefreshing) Then
         m_refreshAgain = True
@@ -180,7 +174,7 @@ Partial Public Class UCObjectTree
     End Try
   End Sub
 
-  Public Overloads Sub RefreshVisibleNodesAsync(ByVal mode As ThumbnailRefreshOptions, ByVal selectionsOnly As Boolean)
+  Public Overrides Sub RefreshVisibleNodesAsync(ByVal mode As ThumbnailRefreshOptions, ByVal selectionsOnly As Boolean)
 
     If (m_isCurrentlyRefreshing) Then
       m_refreshAgain = True
@@ -1220,7 +1214,7 @@ Partial Public Class UCObjectTree
 
     Overrides Sub SelectionChanged(ByRef names() As String)
         ' Mode None only repaints; no thumbnails are flushed.
-        RefreshVisibleNodes(UCObjectTree.ThumbnailRefreshOptions.None, True)
+        RefreshVisibleNodes(ThumbnailRefreshOptions.None, True)
     End Sub
 
     Overrides Sub RemoveObject(name As String)

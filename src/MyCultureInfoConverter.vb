@@ -1,0 +1,5 @@
+''' <summary>
+''' Converter of the FormLanguage property (RibAcceuilTab).
+''' </summary>
+Public Class MyCultureInfoConverter : Inherits System.ComponentModel.CultureInfoConverter
+End Class
