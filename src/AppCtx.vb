@@ -238,6 +238,7 @@ Imports LMWebCreatorCommon
    Public Shared Sub ClearLogsAndCache()
       Dim fi As New FileInfo(ExecutablePath)
       Dim path As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\DALSATIX\" & fi.Name
+      If Not Directory.Exists(path) Then Return
 
       For Each logFile In Directory.EnumerateFiles(path, "*.log")
          Try

@@ -121,6 +121,7 @@ Partial Public Class FormApp
         VBHelpers.WriteInitLogMessage("Loading preferences", False)
         m_preference = New LMHypAppWRP11.CLMPreference()
         m_preference.Load(regBaseKey)
+        LMWebCreatorCommon.Context.AppCtx.Preference = m_preference
 
         VBHelpers.WriteInitLogMessage("*** Initialize LMSnapPhantomJS ***", False)
         ' The features/usephantomjs switch defaults to 1. Any value of 1 or more enables

@@ -16,6 +16,7 @@ Partial Public Class FormApp
 
         If m_shown = False Then
             m_shown = True
+            If Not m_initialise Then FormApp_Activated(sender, e)
 
             ' Brings the ribbon into step with the current child window before any project is
             ' opened.
@@ -123,6 +124,7 @@ Partial Public Class FormApp
             End If
             ' Only Left is restored here; Top and the size are not set.
             Me.Left = gformAppLeft
+            Me.Visible = True
 
             formAnnouncement = New FormAnnouncement(KernelCtx.BidonKernel, m_preference)
             ' The objects are created on the UI thread, and only the check methods run on

@@ -1272,6 +1272,7 @@ Partial Class FormApp
         'StatusBar
         '
         Me.StatusBar.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.StatusBar.BackColor = System.Drawing.SystemColors.Control
         Me.StatusBar.Name = "StatusBar"
         '
         'Panel6

@@ -295,9 +295,9 @@ Public Class FormToolPages
         If l_ctx.Context.Project.Filename = "" Then Exit Sub
         Dim l_pos As Integer
         Dim ProjectFolderName, tmpstring As String
-        ' Project folder is the text before the last backslash, so "C:\site\p.lmp" gives
-        ' "C:\site". The filename must contain a backslash.
-        l_pos = InStrRev(l_ctx.Context.Project.Filename, "\")
+        ' Project folder is the text before the last directory separator, so "C:\site\p.lmp"
+        ' gives "C:\site". The filename must contain one.
+        l_pos = InStrRev(l_ctx.Context.Project.Filename, IO.Path.DirectorySeparatorChar)
         tmpstring = Mid(l_ctx.Context.Project.Filename, 1, l_pos - 1)
         ProjectFolderName = tmpstring
 
@@ -514,11 +514,11 @@ Public Class FormToolPages
             ' "C:\site\sub\a.pag" shows ".\sub\a.pag", while "C:\site\a.pag" shows "a.pag". The
             ' open page is wrapped in "[ ]".
             Dim rlocativepath As String = ""
-            Dim pos = InStrRev(l_ctx.Context.Project.Filename, "\")
+            Dim pos = InStrRev(l_ctx.Context.Project.Filename, IO.Path.DirectorySeparatorChar)
             If pos > 0 Then
                 Dim tmpstring, newrelatifpagepath As String
                 tmpstring = Mid(ListBoxPages.Items(e.Index), pos + 1, Len(ListBoxPages.Items(e.Index)) - pos)
-                pos = InStrRev(tmpstring, "\")
+                pos = InStrRev(tmpstring, IO.Path.DirectorySeparatorChar)
                 newrelatifpagepath = tmpstring
                 If pos > 0 Then
                     newrelatifpagepath = ".\" + newrelatifpagepath

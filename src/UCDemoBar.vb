@@ -32,7 +32,7 @@ Public Class UCDemoBar
 
         ' The count sits between two resource strings, so each language places the number itself;
         ' 12 days gives RES_DAYSLEFT1 + "12" + RES_DAYSLEFT2.
-        lblDaysLeft.Text = m_ResMan.GetString("RES_DAYSLEFT1") + m_lic.GetDaysLeft().ToString() + m_ResMan.GetString("RES_DAYSLEFT2")
+        lblDaysLeft.Text = m_ResMan.GetString("RES_DAYSLEFT1") + If(m_lic?.GetDaysLeft(), 0).ToString() + m_ResMan.GetString("RES_DAYSLEFT2")
 
     End Sub
 

@@ -236,12 +236,13 @@ Namespace Global.Elegant.Ui
         End Sub
 
         Private Shared Function IsTall(c As System.Windows.Forms.Control) As Boolean
-            Return TypeOf c Is Separator OrElse TypeOf c Is Gallery OrElse (TypeOf c Is Button AndAlso DirectCast(c, Button).WantsLarge())
+            Return TypeOf c Is Separator OrElse TypeOf c Is Gallery OrElse TypeOf c Is Panel OrElse (TypeOf c Is Button AndAlso DirectCast(c, Button).WantsLarge())
         End Function
 
         Private Shared Function TallWidth(c As System.Windows.Forms.Control) As Integer
             If TypeOf c Is Separator Then Return 6
             If TypeOf c Is Gallery Then Return DirectCast(c, Gallery).RibbonWidth()
+            If TypeOf c Is Panel Then Return c.Width
             Return DirectCast(c, Button).PreferredWidth(True)
         End Function
 

@@ -74,6 +74,8 @@ Namespace Global.KernelManageObject
             section.w = m_objectwrp.w
             section.h = m_objectwrp.h
             m_objectwrp.AddChild(name)
+            section.x = 0
+            section.y = 0
             Return m_objectwrp.ChildCount() - 1
         End Function
     End Class

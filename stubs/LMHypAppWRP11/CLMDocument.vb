@@ -43,7 +43,7 @@ Namespace Global.LMHypAppWRP11
         End Sub
 
         Public Function GetPageThumbnailFilename(pageFile As String) As String
-            Return IO.Path.Combine(IO.Path.GetDirectoryName(pageFile), "~tn_" & IO.Path.GetFileNameWithoutExtension(pageFile) & ".png")
+            Return IO.Path.Combine(IO.Path.GetDirectoryName(pageFile), "~tn_" & IO.Path.GetFileNameWithoutExtension(pageFile) & ".gif")
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose

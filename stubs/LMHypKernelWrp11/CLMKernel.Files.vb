@@ -119,7 +119,7 @@ Namespace Global.LMHypKernelWrp11
                             g.DrawRectangle(Pens.Gray, CSng(o.XRelativeToPage * scale), CSng(o.YRelativeToPage * scale), CSng(o.w * scale), CSng(o.h * scale))
                         Next
                     End Using
-                    bmp.Save(New CLMAppUtil().GetPageThumbnailFilename(m_page.Filename), Imaging.ImageFormat.Png)
+                    bmp.Save(New CLMAppUtil().GetPageThumbnailFilename(m_page.Filename), Imaging.ImageFormat.Gif)
                 End Using
             Catch ex As Exception When TypeOf ex Is IO.IOException OrElse TypeOf ex Is Runtime.InteropServices.ExternalException OrElse TypeOf ex Is ArgumentException
             End Try
@@ -224,7 +224,7 @@ Namespace Global.LMHypKernelWrp11
         End Sub
 
         Private Function HtmlFileFor(pageFile As String, ext As String) As String
-            Return IO.Path.Combine(WebPath, IO.Path.ChangeExtension(m_project.RelativeToFolder(pageFile), ext))
+            Return IO.Path.ChangeExtension(LMWebCreatorCommon.PathUtilities.ValidateNameForFTP(WebPath, IO.Path.Combine(WebPath, m_project.RelativeToFolder(pageFile))), ext)
         End Function
 
         Public ReadOnly Property ScnPath As String

@@ -31,6 +31,7 @@ Namespace Global.LMHypKernelWrp11
             sb.AppendLine(If(page.UseProjectMeta, m_project.MetaTags, page.Metatags))
             sb.AppendLine(If(page.GoogleAnalytics <> "", page.GoogleAnalytics, m_project.GoogleAnalytics))
             sb.AppendLine(m_project.W3CScriptHead)
+            sb.Append("<script src=""").Append(enc(WebUrl(targetDir, IO.Path.Combine(WebPath, LMWebCreatorCommon.JSBundleManager.CoreJSName)))).AppendLine("""></script>")
             sb.AppendLine("</head>")
             sb.Append("<body style=""margin:0""><div style=""position:relative;margin:").Append(If(ProjectAlignment = 2, "0 auto", "0")).Append(";width:").Append(page.w).Append("px;height:").Append(page.h).Append("px")
             If page.BackgroundFile <> "" Then sb.Append(";background-image:url('").Append(CopyReferenced(page.BackgroundFile, targetDir)).Append("')")
@@ -51,7 +52,7 @@ Namespace Global.LMHypKernelWrp11
                 End If
                 If o.Link <> "" Then
                     Dim href = o.Link
-                    If href.EndsWith(".pag", StringComparison.OrdinalIgnoreCase) Then href = IO.Path.GetFileNameWithoutExtension(href) & GetWebExtensionFromPageFile(FileToAbsolutePath(href))
+                    If href.EndsWith(".pag", StringComparison.OrdinalIgnoreCase) Then href = WebUrl(targetDir, HtmlFileFor(FileToAbsolutePath(href), GetWebExtensionFromPageFile(FileToAbsolutePath(href))))
                     content = "<a href=""" & enc(href) & """>" & If(content = "", enc(o.objectname), content) & "</a>"
                 End If
                 sb.Append(content).AppendLine("</div>")
@@ -103,8 +104,13 @@ Namespace Global.LMHypKernelWrp11
             IO.Directory.CreateDirectory(filesDir)
             Dim target = IO.Path.Combine(filesDir, IO.Path.GetFileName(source))
             If Not String.Equals(source, target, StringComparison.OrdinalIgnoreCase) Then IO.File.Copy(source, target, True)
+            Return WebUrl(targetDir, target)
+        End Function
+
+        Private Function WebUrl(targetDir As String, file As String) As String
+            If Not file.StartsWith(WebPath & IO.Path.DirectorySeparatorChar, StringComparison.OrdinalIgnoreCase) Then Return IO.Path.GetFileName(file)
             Dim up = String.Concat(Enumerable.Repeat("../", targetDir.Substring(WebPath.Length).Split(New Char() {IO.Path.DirectorySeparatorChar}, StringSplitOptions.RemoveEmptyEntries).Length))
-            Return up & "files/" & IO.Path.GetFileName(source)
+            Return If(up = "", "./", up) & file.Substring(WebPath.Length + 1).Replace(IO.Path.DirectorySeparatorChar, "/"c)
         End Function
 
         ''' <summary>Strips comments and needless whitespace from the .css and .js files of a folder.</summary>

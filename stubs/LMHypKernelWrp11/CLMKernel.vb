@@ -100,7 +100,16 @@ Namespace Global.LMHypKernelWrp11
         End Sub
 
         Public Sub GetObjectPropertiesFromName(name As String, ByRef props As Object)
-            props = Nothing
+            Dim o = FindObject(name)
+            If o Is Nothing Then
+                props = Nothing
+            ElseIf o.IsRoot Then
+                props = New LMWebCreatorPageRes11.NETComClass(o)
+            ElseIf o.dllname = "LMTXT.DLL" Then
+                props = New LMWebCreatorTxtRes11.NETComClass(o)
+            Else
+                props = Nothing
+            End If
         End Sub
 
         Public Function GetPageObjectName() As String

@@ -18,7 +18,7 @@ Namespace Global.LMHypKernelWrp11
         Friend Const TextColor As Integer = 4
         Friend Const TextStripEncoding As Integer = 19
 
-        Private Shared ReadOnly ContainerTypes As String() = {"LMPANEL", "LMCANVAS", "LMHEADER", "LMFOOTER", "LMTABCTL", "LMACCORDION", "LMPOPUP"}
+        Private Shared ReadOnly ContainerTypes As String() = {"LMPANEL", "LMCANVAS", "LMHEADER", "LMFOOTER", "LMTABCTL", "LMACCORDION", "LMDIAPORAMA", "LMPOPUP"}
         Friend Shared ReadOnly TextTypes As String() = {"LMTXT", "LMLABEL", "LMBUT", "LMMSG", "LMMENU"}
 
         Friend m_kernel As CLMKernel
