@@ -705,7 +705,7 @@ Public Class ContextMenus
     End Sub
 
     Public Sub CmdRefreshObjects_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmdRefreshObjects.Click
-        m_formDocument.MenuItemAlignRight_Click(sender, e)
+        m_kernel.RegenerateObjects()
     End Sub
 #End Region
 #Region "Doc menu"

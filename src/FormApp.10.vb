@@ -212,7 +212,7 @@ Partial Public Class FormApp
                             ' Only the toggle buttons and alignment are refreshed.
                             If Not InIdle Then
                                 TextObj.GetTextToolbarState(5, propret)
-                                Dim fontname As String = ConvertToLogicalFontName(propret)
+                                Dim fontname As String = RibAcceuilTab.ConvertToLogicalFontName(propret)
                                 If ribTextFontCombo.Text <> fontname Then
                                     ribTextFontCombo.Text = fontname
                                 End If

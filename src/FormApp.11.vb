@@ -320,13 +320,13 @@ Partial Public Class FormApp
             ' This is reached only after a successful load. The project goes into the recent list
             ' and the preferences are saved at once.
             m_FormBarListElements.UcObjectTree1.SetKernel(f.m_kernel)
-            UpdateProjectRibbon()
             m_preference.SetKenelPreference(f.m_kernel)
             m_preference.SetHistoryFile(ProjetName)
             m_preference.Save()
 
             UpdateListViewRecent()
             f.UpdateListPages()
+            UpdateProjectRibbon()
             UpdateRibPages()
 
 
@@ -812,8 +812,12 @@ Partial Public Class FormApp
             If FormDocument IsNot Nothing Then
                 ribFormApp.BackstageViewVisible = False
             End If
-            ShowWindow(Me.Handle.ToInt32, 5)
-            SetForegroundWindow(Me.Handle.ToInt32)
+            ' Bringing the window to the front is optional: the user32 calls are missing off Windows.
+            Try
+                ShowWindow(Me.Handle.ToInt32, 5)
+                SetForegroundWindow(Me.Handle.ToInt32)
+            Catch ex As Exception
+            End Try
         End If
         MainWinSC.CallDefWndProc(m)
     End Sub

@@ -242,6 +242,7 @@ Partial Public Class FormApp
             Exit Sub
         End If
         Dim kernel As CLMKernel = FormDocument.m_kernel
+        If GalleryPalette.Items.Count = 0 Then FillRibPalette()
         If kernel.GetNMaskColor() = 0 Then
             Exit Sub
         End If
@@ -459,9 +460,8 @@ Partial Public Class FormApp
                 log = FormDocument.Context.Project.Filename
                 ' The log lives next to the project file. For example, "dir\site.ext" becomes
                 ' "dir\WC8LOAD.LOG". Deleting it first means a log that exists after loading
-                ' was written by this load. The project filename must contain a backslash,
-                ' because with none LastIndexOf returns -1 and Remove throws.
-                log = log.Remove(log.LastIndexOf("\")) & "\WC8LOAD.LOG"
+                ' was written by this load.
+                log = IO.Path.Combine(IO.Path.GetDirectoryName(log), "WC8LOAD.LOG")
                 If System.IO.File.Exists(log) Then
                     System.IO.File.Delete(log)
                 End If
@@ -534,7 +534,7 @@ Partial Public Class FormApp
             kernel = FormDocument.m_kernel
             ' The mobile edition shows an info form instead of the detection dialog.
             If LMWebCreatorCommon.CoreCtx.IsMobile Then
-                Dim frmName As New LMFTP.FormMobileInfo(CStr(VBHelpers.GetBuyNowUrl()(300)))
+                Dim frmName As New LMFTP.FormMobileInfo(VBHelpers.GetBuyNowUrl())
                 frmName.ShowDialog()
             Else
                 kernel.GetObjectFromName(kernel.GetPageObjectName, pagetodetect)

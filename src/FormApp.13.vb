@@ -109,6 +109,7 @@ Partial Public Class FormApp
                 child.Close()
             End If
         Next
+        FormApp_MdiChildActivate(Nothing, Nothing)
         If FormDocument Is Nothing Then
             If m_FormBarListElements IsNot Nothing Then
                 m_FormBarListElements.UcObjectTree1.ClearAll()
@@ -247,8 +248,12 @@ Partial Public Class FormApp
             Dim btnBrowser As New Elegant.Ui.Button() With {.Text = nameBrowser, .Tag = pathBrowser, .DefaultLargeImage = img, .DefaultSmallImage = img}
             AddHandler btnBrowser.Click, AddressOf browserGrpBtn_Click
             browserGrp.Controls.Add(btnBrowser)
-            popBrowserRemove.Items.Add(New Elegant.Ui.Button() With {.Text = nameBrowser, .Tag = pathBrowser, .DefaultSmallImage = img})
-            popBrowserEdit.Items.Add(New Elegant.Ui.Button() With {.Text = nameBrowser, .Tag = pathBrowser, .DefaultSmallImage = img})
+            Dim btnRemove As New Elegant.Ui.Button() With {.Text = nameBrowser, .Tag = pathBrowser, .DefaultSmallImage = img}
+            AddHandler btnRemove.Click, AddressOf BrowserDelete_Click
+            popBrowserRemove.Items.Add(btnRemove)
+            Dim btnEdit As New Elegant.Ui.Button() With {.Text = nameBrowser, .Tag = pathBrowser, .DefaultSmallImage = img}
+            AddHandler btnEdit.Click, AddressOf BrowserEdit_Click
+            popBrowserEdit.Items.Add(btnEdit)
             ' Every quick access browser button shares the Browser1 command; ribBrowser_Click
             ' tells them apart by Tag.
             ribFormApp.QuickAccessToolbarControls.Add(New Elegant.Ui.Button() With {.Text = nameBrowser, .Tag = pathBrowser, .DefaultSmallImage = img, .Command = ApplicationCommands.Browser1})
@@ -299,6 +304,7 @@ Partial Public Class FormApp
             Exit Sub
         End If
         Dim project = FormDocument.Context.Project
+        m_updatingMenu = True
         ribProjectHomepage.Items.Clear()
         For Each f As ClassPages.FolderInfo In FormDocument.m_folder_pages.m_folders_files
             For Each PI As ClassPages.PageInfo In f.m_pages
@@ -324,40 +330,10 @@ Partial Public Class FormApp
             Case Else
                 ribProjectLeft.Pressed = True
         End Select
+        ribProjectAdminEnabled.Checked = (project.UseAdmin <> 0)
+        ribProjectAdminUser.Text = project.AdminUser
+        ribProjectAdminPassword.Text = project.AdminPassword
+        m_updatingMenu = False
     End Sub
-
-    ''' <summary>
-    ''' Prefixes "* " to the fixed fonts named here, so "MS Gothic" becomes "* MS Gothic".
-    ''' </summary>
-    Public Function ConvertToLogicalFontName(ByVal fontin As String) As String
-        If fontin <> "Arial" And
-            fontin <> "Courier New" And
-            fontin <> "Georgia" And
-            fontin <> "Times New Roman" And
-            fontin <> "MingLiU" And
-            fontin <> IMingLiU And
-            fontin <> "SimSun" And
-            fontin <> ISimSun And
-            fontin <> INSimSun And
-            fontin <> "MS Gothic" And
-            fontin <> IMSGothic And
-            fontin <> "MS Mincho" And
-            fontin <> IMSMincho Then
-            Return fontin
-        Else
-            Return "* " & fontin
-        End If
-    End Function
-
-    ''' <summary>
-    ''' Reverses ConvertToLogicalFontName by dropping the "* " prefix.
-    ''' </summary>
-    Public Function ConvertToPhysicalFontName(ByVal fontin As String) As String
-        If fontin.Chars(0) <> "*" Then
-            Return fontin
-        Else
-            Return Mid(fontin, 3, fontin.Length)
-        End If
-    End Function
 
 End Class

@@ -183,7 +183,7 @@ Partial Public Class FormApp
     ''' Stored as the project's UseAdmin and handed to the kernel, as OpenDocumentInner does.
     ''' </summary>
     Private Sub ribProjectAdminEnabled_CheckedChanged(sender As Object, e As EventArgs) Handles ribProjectAdminEnabled.CheckedChanged
-        If FormDocument IsNot Nothing Then
+        If Not m_updatingMenu AndAlso FormDocument IsNot Nothing Then
             FormDocument.Context.Project.UseAdmin = If(ribProjectAdminEnabled.Checked, 1, 0)
             FormDocument.m_kernel.SetApplicationData("UseAdmin", ribProjectAdminEnabled.Checked.ToString)
             FormDocument.Context.SaveProject()
@@ -191,12 +191,11 @@ Partial Public Class FormApp
     End Sub
 
     ''' <summary>
-    ''' Nothing in the program reads the administration user and password yet: they are kept on
-    ''' the project as AdminUser and AdminPassword.
+    ''' The administration user and password are kept on the project as AdminUser and AdminPassword.
     ''' </summary>
     Private Sub ribProjectAdminUser_LostFocus(sender As Object, e As EventArgs) Handles ribProjectAdminUser.LostFocus, ribProjectAdminPassword.LostFocus
         If FormDocument IsNot Nothing Then
-            Dim project As Object = FormDocument.Context.Project
+            Dim project = FormDocument.Context.Project
             project.AdminUser = ribProjectAdminUser.Text
             project.AdminPassword = ribProjectAdminPassword.Text
             FormDocument.Context.SaveProject()
@@ -262,9 +261,14 @@ Partial Public Class FormApp
     Private Sub ribWebRebuild_Click(sender As Object, e As EventArgs) Handles ribWebRebuild.Click, ribMCRegenerate.Click
         If FormDocument IsNot Nothing AndAlso FormDocument.m_kernel.IsSave() <> 0 Then
             Dim dir As New System.IO.DirectoryInfo(System.IO.Path.GetDirectoryName(FormDocument.Context.Project.Filename))
+            Dim page As String = FormDocument.m_kernel.GetCurrentPageFilename()
             Dim frm As New FormConvertProject(FormDocument, FormDocument.m_kernel, dir)
             frm.Text = AppCtx.ResManString.GetString("RES_WEB_REGENERATING")
-            If frm.ShowDialog(Me) <> DialogResult.Cancel Then
+            Dim result As DialogResult = frm.ShowDialog(Me)
+            ' The conversion loads each page in turn and leaves none loaded.
+            FormDocument.m_document.LoadFile(page)
+            m_FormBarListElements.UcObjectTree1.SetKernel(FormDocument.m_kernel)
+            If result <> DialogResult.Cancel Then
                 FormDocument.UpdateListPages()
                 UpdateRibPages()
             End If

@@ -251,11 +251,11 @@ Partial Public Class FormApp
                             ' converted to a physical font name before it is sent, and the combo
                             ' then shows the logical name of what was sent.
                             If ribTextFontCombo.Text.ToUpper = CStr(ribTextFontCombo.Items(i)).ToUpper Then
-                                Dim newfont As String = ConvertToPhysicalFontName(ribTextFontCombo.Text)
+                                Dim newfont As String = RibAcceuilTab.ConvertToPhysicalFontName(ribTextFontCombo.Text)
                                 m_InEventTextToolbar = True
                                 active.RaiseTextToolbarEvent(CLMObject.LM_EnumTextToolbarEvents.TT_FontName, newfont)   'TT_FontName
                                 m_InEventTextToolbar = False
-                                ribTextFontCombo.Text = ConvertToLogicalFontName(newfont)
+                                ribTextFontCombo.Text = RibAcceuilTab.ConvertToLogicalFontName(newfont)
                                 indexfound = True
                             End If
                         Next
@@ -265,7 +265,7 @@ Partial Public Class FormApp
                         If indexfound = False Then
                             Dim fontname As String
                             active.GetTextToolbarState(CLMObject.LM_EnumTextToolbarEvents.TT_FontName, fontname)
-                            Dim fontn As String = ConvertToLogicalFontName(fontname)
+                            Dim fontn As String = RibAcceuilTab.ConvertToLogicalFontName(fontname)
                             ribTextFontCombo.Text = fontn
                         End If
                     End If

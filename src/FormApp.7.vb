@@ -192,43 +192,43 @@ Partial Public Class FormApp
         Next
 
         VBHelpers.WriteInitLogMessage("Initializing text object toolbar (fonts)", False)
-        ribTextFontCombo.Items.Add(ConvertToLogicalFontName("Arial"))
-        ribTextFontCombo.Items.Add(ConvertToLogicalFontName("Courier New"))
-        ribTextFontCombo.Items.Add(ConvertToLogicalFontName("Georgia"))
+        ribTextFontCombo.Items.Add(RibAcceuilTab.ConvertToLogicalFontName("Arial"))
+        ribTextFontCombo.Items.Add(RibAcceuilTab.ConvertToLogicalFontName("Courier New"))
+        ribTextFontCombo.Items.Add(RibAcceuilTab.ConvertToLogicalFontName("Georgia"))
         If hasMingLiU Then
-            ribTextFontCombo.Items.Add(ConvertToLogicalFontName("MingLiU"))
+            ribTextFontCombo.Items.Add(RibAcceuilTab.ConvertToLogicalFontName("MingLiU"))
         End If
         If hasMSGothic Then
-            ribTextFontCombo.Items.Add(ConvertToLogicalFontName("MS Gothic"))
+            ribTextFontCombo.Items.Add(RibAcceuilTab.ConvertToLogicalFontName("MS Gothic"))
         End If
         If hasMSMincho Then
-            ribTextFontCombo.Items.Add(ConvertToLogicalFontName("MS Mincho"))
+            ribTextFontCombo.Items.Add(RibAcceuilTab.ConvertToLogicalFontName("MS Mincho"))
         End If
         If hasSimSun Then
-            ribTextFontCombo.Items.Add(ConvertToLogicalFontName("SimSun"))
+            ribTextFontCombo.Items.Add(RibAcceuilTab.ConvertToLogicalFontName("SimSun"))
         End If
-        ribTextFontCombo.Items.Add(ConvertToLogicalFontName("Times New Roman"))
-        ribTextFontCombo.Items.Add(ConvertToLogicalFontName("Trebuchet MS"))
-        ribTextFontCombo.Items.Add(ConvertToLogicalFontName("Verdana"))
-        ribTextFontCombo.Items.Add(ConvertToLogicalFontName("Webdings"))
+        ribTextFontCombo.Items.Add(RibAcceuilTab.ConvertToLogicalFontName("Times New Roman"))
+        ribTextFontCombo.Items.Add(RibAcceuilTab.ConvertToLogicalFontName("Trebuchet MS"))
+        ribTextFontCombo.Items.Add(RibAcceuilTab.ConvertToLogicalFontName("Verdana"))
+        ribTextFontCombo.Items.Add(RibAcceuilTab.ConvertToLogicalFontName("Webdings"))
         If hasIMingLiU Then
-            ribTextFontCombo.Items.Add(ConvertToLogicalFontName(IMingLiU))
+            ribTextFontCombo.Items.Add(RibAcceuilTab.ConvertToLogicalFontName(IMingLiU))
         End If
         If hasISimSun Then
-            ribTextFontCombo.Items.Add(ConvertToLogicalFontName(ISimSun))
+            ribTextFontCombo.Items.Add(RibAcceuilTab.ConvertToLogicalFontName(ISimSun))
         End If
         If hasINSimSun Then
-            ribTextFontCombo.Items.Add(ConvertToLogicalFontName(INSimSun))
+            ribTextFontCombo.Items.Add(RibAcceuilTab.ConvertToLogicalFontName(INSimSun))
         End If
         If hasIMSGothic Then
-            ribTextFontCombo.Items.Add(ConvertToLogicalFontName(IMSGothic))
+            ribTextFontCombo.Items.Add(RibAcceuilTab.ConvertToLogicalFontName(IMSGothic))
         End If
         If hasIMSMincho Then
-            ribTextFontCombo.Items.Add(ConvertToLogicalFontName(IMSMincho))
+            ribTextFontCombo.Items.Add(RibAcceuilTab.ConvertToLogicalFontName(IMSMincho))
         End If
         ' Entries above the separator go through ConvertToLogicalFontName. The installed
         ' families below are added with their raw names, so common fonts appear in both parts.
-        ribTextFontCombo.Items.Add(ConvertToLogicalFontName("---------------------------------------------------------"))
+        ribTextFontCombo.Items.Add(RibAcceuilTab.ConvertToLogicalFontName("---------------------------------------------------------"))
 
         For Each family In fonts.Families
             ' When the special/removegras switch is 1, families whose upper-cased name ends in

@@ -684,10 +684,13 @@ Partial Class FormApp
         Me.ribBrowserAlignGrp.Text = "Position in browser"
         Me.ribProjectLeft.Name = "ribProjectLeft"
         Me.ribProjectLeft.Text = "Left"
+        Me.ribProjectLeft.RadioGroupName = "pagepos"
         Me.ribProjectCenter.Name = "ribProjectCenter"
         Me.ribProjectCenter.Text = "Center"
+        Me.ribProjectCenter.RadioGroupName = "pagepos"
         Me.ribProjectRight.Name = "ribProjectRight"
         Me.ribProjectRight.Text = "Right"
+        Me.ribProjectRight.RadioGroupName = "pagepos"
         Me.RibbonGroup16.Controls.AddRange(New System.Windows.Forms.Control() {Me.ribProjectHomepageLABEL, Me.ribProjectHomepage, Me.Separator10, Me.ribProjectIndexLABEL, Me.ribProjectIndex})
         Me.RibbonGroup16.Name = "RibbonGroup16"
         Me.RibbonGroup16.Text = "Home page"

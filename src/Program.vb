@@ -248,6 +248,8 @@ Public Module Program
                 VWExePath = "WebCreatorPro8.exe"
             End If
             Dim asepath As String = Application.ExecutablePath.Replace(VWExePath, "Batch\WebCreatorPro5.exe")
+            ' The activation data is written through the global kernel, which InitBidon creates.
+            KernelCtx.InitBidon()
 
             If CoreCtx.IsMobile Then
                 'MC3

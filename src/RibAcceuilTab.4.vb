@@ -396,7 +396,7 @@ Partial Public Class RibAcceuilTab
     ''' MS, Verdana and Webdings are also added to the top of the list but are not in this set, so
     ''' they come back unprefixed.
     ''' </summary>
-    Public Function ConvertToLogicalFontName(ByVal fontin As String) As String
+    Public Shared Function ConvertToLogicalFontName(ByVal fontin As String) As String
         If fontin <> "Arial" And
             fontin <> "Courier New" And
             fontin <> "Georgia" And
@@ -420,7 +420,7 @@ Partial Public Class RibAcceuilTab
     ''' Reverses ConvertToLogicalFontName by dropping the two-character "* " prefix: "* Georgia"
     ''' gives "Georgia", and "Verdana" is returned as is. An empty string throws at Chars(0).
     ''' </summary>
-    Private Function ConvertToPhysicalFontName(ByVal fontin As String) As String
+    Friend Shared Function ConvertToPhysicalFontName(ByVal fontin As String) As String
         If fontin.Chars(0) <> "*" Then
             Return fontin
         Else

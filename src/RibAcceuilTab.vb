@@ -39,10 +39,9 @@ Partial Public Class RibAcceuilTab
     Private Shared ReadOnly Property UpdateToolbar As LMWebCreatorCommon.ProcessingHelper = StartUpContext.UpdateToolbar
 
     ''' <summary>
-    ''' This single declaration creates five separate public String fields, each Nothing until
-    ''' assigned.
+    ''' The localized names of the fixed fonts that ConvertToLogicalFontName marks.
     ''' </summary>
-    Public IMingLiU, ISimSun, INSimSun, IMSGothic, IMSMincho As String
+    Public Shared IMingLiU As String = "新細明體", ISimSun As String = "宋体", INSimSun As String = "新宋体", IMSGothic As String = "ＭＳ ゴシック", IMSMincho As String = "ＭＳ 明朝"
 
 
     Public m_parentAlignLabelManager As ClassRibbonGroupTitle

@@ -309,7 +309,7 @@ Public Class UserBlocs
         If item Is Nothing Then Return
         Dim srcdir As String = item.Tag.dir
         Dim dstdir As String = item.Tag.dir
-        Dim i As Integer = dstdir.LastIndexOf("\")
+        Dim i As Integer = dstdir.LastIndexOf(IO.Path.DirectorySeparatorChar)
         If i >= 0 Then
             ' The new label becomes the folder name under the same parent folder.
             dstdir = dstdir.Substring(0, i + 1) & e.Label

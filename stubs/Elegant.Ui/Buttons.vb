@@ -145,6 +145,11 @@ Namespace Global.Elegant.Ui
             Set(value As Boolean)
                 If value = m_pressed Then Return
                 m_pressed = value
+                If value AndAlso Not String.IsNullOrEmpty(RadioGroupName) AndAlso Parent IsNot Nothing Then
+                    For Each t As ToggleButton In Parent.Controls.OfType(Of ToggleButton)().Where(Function(x) x IsNot Me AndAlso x.RadioGroupName = RadioGroupName)
+                        t.Pressed = False
+                    Next
+                End If
                 Invalidate()
                 RaiseEvent PressedChanged(Me, EventArgs.Empty)
             End Set
@@ -153,10 +158,8 @@ Namespace Global.Elegant.Ui
         Protected Overrides Sub OnClick(e As EventArgs)
             If String.IsNullOrEmpty(RadioGroupName) Then
                 Pressed = Not Pressed
-            ElseIf Not Pressed Then
-                For Each t As ToggleButton In Parent.Controls.OfType(Of ToggleButton)().Where(Function(x) x.RadioGroupName = RadioGroupName)
-                    t.Pressed = t Is Me
-                Next
+            Else
+                Pressed = True
             End If
             MyBase.OnClick(e)
         End Sub

@@ -69,6 +69,18 @@ Namespace Global.Elegant.Ui
         Private m_content As NavigationBarGroupItemsContainer
         Private m_expanded As Boolean = True
         Private m_title As String
+        Private m_visible As Boolean = True
+
+        ''' <summary>The group's own flag, also before the bar is shown.</summary>
+        Public Shadows Property Visible As Boolean
+            Get
+                Return m_visible
+            End Get
+            Set(value As Boolean)
+                m_visible = value
+                MyBase.Visible = value
+            End Set
+        End Property
 
         Public Property Title As String
             Get

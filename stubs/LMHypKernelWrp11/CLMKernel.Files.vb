@@ -105,6 +105,7 @@ Namespace Global.LMHypKernelWrp11
         Friend Sub SavePageFile()
             If m_page Is Nothing Then Return
             WritePage(m_page, m_page.Filename)
+            If ScnPath <> "" AndAlso m_page.Filename.StartsWith(ScnPath & IO.Path.DirectorySeparatorChar, StringComparison.OrdinalIgnoreCase) Then GeneratePage(m_page.Filename, m_page)
             WriteThumbnail()
             m_modified = False
         End Sub
@@ -235,7 +236,7 @@ Namespace Global.LMHypKernelWrp11
 
         Public ReadOnly Property WebPath As String
             Get
-                Return If(ScnPath = "", "", IO.Path.Combine(ScnPath, "web"))
+                Return If(ScnPath = "", "", IO.Path.Combine(ScnPath, "web") & IO.Path.DirectorySeparatorChar)
             End Get
         End Property
 

@@ -14,12 +14,16 @@ Namespace Global.LMHypKernelWrp11
             If ScnPath = "" Then Return
             IO.Directory.CreateDirectory(WebPath)
             For Each file In IO.Directory.GetFiles(ScnPath, "*.pag", IO.SearchOption.AllDirectories)
-                If file.StartsWith(WebPath & IO.Path.DirectorySeparatorChar, StringComparison.OrdinalIgnoreCase) Then Continue For
-                Dim page = If(m_page IsNot Nothing AndAlso String.Equals(file, m_page.Filename, StringComparison.OrdinalIgnoreCase), m_page, ReadPage(file))
-                Dim target = HtmlFileFor(file, page.WebExtension)
-                IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(target))
-                IO.File.WriteAllText(target, PageHtml(page, IO.Path.GetDirectoryName(target)), System.Text.Encoding.UTF8)
+                If file.StartsWith(WebPath, StringComparison.OrdinalIgnoreCase) Then Continue For
+                GeneratePage(file, If(m_page IsNot Nothing AndAlso String.Equals(file, m_page.Filename, StringComparison.OrdinalIgnoreCase), m_page, ReadPage(file)))
             Next
+        End Sub
+
+        ''' <summary>Writes one page's HTML file into the web folder.</summary>
+        Friend Sub GeneratePage(file As String, page As CLMPage)
+            Dim target = HtmlFileFor(file, page.WebExtension)
+            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(target))
+            IO.File.WriteAllText(target, PageHtml(page, IO.Path.GetDirectoryName(target)), System.Text.Encoding.UTF8)
         End Sub
 
         Private Function PageHtml(page As CLMPage, targetDir As String) As String
@@ -108,9 +112,9 @@ Namespace Global.LMHypKernelWrp11
         End Function
 
         Private Function WebUrl(targetDir As String, file As String) As String
-            If Not file.StartsWith(WebPath & IO.Path.DirectorySeparatorChar, StringComparison.OrdinalIgnoreCase) Then Return IO.Path.GetFileName(file)
-            Dim up = String.Concat(Enumerable.Repeat("../", targetDir.Substring(WebPath.Length).Split(New Char() {IO.Path.DirectorySeparatorChar}, StringSplitOptions.RemoveEmptyEntries).Length))
-            Return If(up = "", "./", up) & file.Substring(WebPath.Length + 1).Replace(IO.Path.DirectorySeparatorChar, "/"c)
+            If Not file.StartsWith(WebPath, StringComparison.OrdinalIgnoreCase) Then Return IO.Path.GetFileName(file)
+            Dim up = String.Concat(Enumerable.Repeat("../", (targetDir & IO.Path.DirectorySeparatorChar).Substring(WebPath.Length).Split(New Char() {IO.Path.DirectorySeparatorChar}, StringSplitOptions.RemoveEmptyEntries).Length))
+            Return If(up = "", "./", up) & file.Substring(WebPath.Length).Replace(IO.Path.DirectorySeparatorChar, "/"c)
         End Function
 
         ''' <summary>Strips comments and needless whitespace from the .css and .js files of a folder.</summary>

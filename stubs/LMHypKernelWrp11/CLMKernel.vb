@@ -124,7 +124,7 @@ Namespace Global.LMHypKernelWrp11
             names = {m_page.objectname}.Concat(m_page.Objects.Select(Function(o) o.objectname)).ToArray()
         End Sub
 
-        ''' <summary>Page first, then each object after its parent (depth first, back to front).</summary>
+        ''' <summary>Page first, then each object after its parent (depth first, front to back).</summary>
         Public Sub GetListObjectNameTree(ByRef names As String(), ByRef editVisible As Integer(), ByRef locked As Integer(), ByRef bitmaps As Integer(), width As Integer, height As Integer, ByRef parents As String(), ByRef groupNames As String(), ByRef isGroup As Integer())
             If m_page Is Nothing Then
                 names = Nothing
@@ -320,6 +320,11 @@ Namespace Global.LMHypKernelWrp11
                 WriteObject(sb, o)
             Next
             m_clipboard = sb.ToString()
+            Try
+                System.Windows.Forms.Clipboard.SetData("LMHypObjects", m_clipboard)
+                If QuaroTor.KernelCtx.HasInstance AndAlso QuaroTor.KernelCtx.FormApp IsNot Nothing Then QuaroTor.KernelCtx.FormApp.m_clipboardFormatID = "LMHypObjects"
+            Catch
+            End Try
         End Sub
 
         Friend Function CanPaste() As Boolean
@@ -586,7 +591,6 @@ Namespace Global.LMHypKernelWrp11
         Public Sub KeyPress(key As Keys)
             If key = Keys.Escape Then
                 ActiveParent = ""
-                UnSelectAll()
             End If
         End Sub
 

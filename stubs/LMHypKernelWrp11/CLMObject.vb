@@ -279,7 +279,7 @@ Namespace Global.LMHypKernelWrp11
 
         Friend Function Children() As List(Of CLMObject)
             If m_kernel Is Nothing OrElse m_kernel.Page Is Nothing Then Return New List(Of CLMObject)
-            Return m_kernel.Page.Objects.Where(Function(o) If(IsRoot, o.ParentName = "", String.Equals(o.ParentName, objectname, StringComparison.OrdinalIgnoreCase))).ToList()
+            Return m_kernel.Page.Objects.Where(Function(o) If(IsRoot, o.ParentName = "", String.Equals(o.ParentName, objectname, StringComparison.OrdinalIgnoreCase))).Reverse().ToList()
         End Function
 
         Public Function ChildCount() As Integer

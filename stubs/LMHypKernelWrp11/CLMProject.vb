@@ -13,6 +13,8 @@ Namespace Global.LMHypKernelWrp11
         Public Property fillPct As Integer
         Public Property GenPag As Integer
         Public Property UseAdmin As Integer
+        Public Property AdminUser As String = ""
+        Public Property AdminPassword As String = ""
         Public Property MetaTags As String = ""
         Public Property GoogleAnalytics As String = ""
         Public Property CookieBannerPage As String = ""

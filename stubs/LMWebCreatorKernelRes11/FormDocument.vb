@@ -239,6 +239,9 @@ Namespace Global.LMWebCreatorKernelRes11
             If String.Join(vbTab, names) <> m_lastSelection Then
                 m_lastSelection = String.Join(vbTab, names)
                 Context.RaiseSelectionChanged(names)
+                Dim app = If(QuaroTor.KernelCtx.HasInstance, QuaroTor.KernelCtx.FormApp, Nothing)
+                If app IsNot Nothing AndAlso app.FormDocument Is Me AndAlso app.m_FormBarListElements IsNot Nothing Then app.m_FormBarListElements.UcObjectTree1.SelectionChanged(names)
+                If app IsNot Nothing AndAlso app.FormDocument Is Me AndAlso app.m_UcElement IsNot Nothing Then app.m_UcElement.SwapSelectedObject(If(names.Length = 1, names(0), Nothing))
                 Context.RaiseMustRefreshTextToolBar()
             End If
         End Sub

@@ -73,6 +73,8 @@ Public Class AppFixture
             LMWebCreatorCommon.CoreCtx.Initialize(True)
             Runner.InitApplication()
             KernelCtx.InitBidon()
+            Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
+            GetType(KernelCtx).GetProperty("Licence", flags).SetValue(Nothing, GetType(KernelCtx).GetMethod("GetLicence", flags).Invoke(Nothing, {KernelCtx.BidonKernel}))
             Dim timer As New System.Windows.Forms.Timer With {.Interval = 100}
             AddHandler timer.Tick, AddressOf Watch
             timer.Start()
@@ -260,9 +262,9 @@ Public Class AppFixture
                          f.m_kernel.SetupjQTempDir()
                          If Not f.LoadFile(projectFile, "") Then Throw New InvalidOperationException("Cannot load " & projectFile)
                          App.m_FormBarListElements.UcObjectTree1.SetKernel(f.m_kernel)
-                         App.UpdateProjectRibbon()
                          LMWebCreatorCommon.Context.AppCtx.Preference.SetKenelPreference(f.m_kernel)
                          f.UpdateListPages()
+                         App.UpdateProjectRibbon()
                          App.UpdateRibPages()
                          App.m_FormBarBlocs.Init()
                          App.UpdateRibPalette()

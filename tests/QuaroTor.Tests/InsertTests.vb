@@ -1,0 +1,107 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports LMWebCreatorKernelRes11
+
+' J33-J37: elements from the object bar and the Elements gallery, reusable blocks, new pages.
+<Collection(AppCollection.Name)>
+Public Class InsertTests
+    Inherits EditTestBase
+
+    Public Sub New(app As AppFixture)
+        MyBase.New(app)
+    End Sub
+
+    <Fact>
+    Public Sub ObjectBarAddsOnlyAfterThePress()
+        WithDoc(Sub(doc)
+                    Press(m_app.App.ribObjPanel)
+                    Assert.Empty(Names(doc))
+                    m_app.Click(m_app.App.ribObjPanel)
+                    Assert.Equal({"Panel1"}, Names(doc))
+                    Assert.Equal("LMPANEL", m_app.UIGet(Function() Obj(doc, "Panel1").ObjType))
+                End Sub)
+    End Sub
+
+    <Theory>
+    <InlineData("ribObjAccordion", "LMACCORDION", 1)>
+    <InlineData("ribObjDiaporama", "LMDiaporama", 1)>
+    <InlineData("ribObjTabCtl", "LMTABCTL", 1)>
+    <InlineData("ribObjForm", "LMSimpleForm", 0)>
+    <InlineData("ribObjFooter", "LMFooter", 0)>
+    Public Sub ObjectBarElementAddsItsTypeAndFirstSection(button As String, type As String, sections As Integer)
+        WithDoc(Sub(doc)
+                    m_app.Click(Rib(button))
+                    Dim made = m_app.UIGet(Function() doc.m_kernel.Page.Objects.Where(Function(o) o.ParentName = "").ToList())
+                    Assert.Equal(type, Assert.Single(made).ObjType)
+                    Assert.Equal(sections, m_app.UIGet(Function() made(0).ChildCount()))
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SecondHeaderIsRefusedWithAWarning()
+        WithDoc(Sub(doc)
+                    m_app.Click(m_app.App.ribObjHeader)
+                    Dim answered = m_app.Answered.Count
+                    m_app.AnswerNextDialog(DialogResult.OK)
+                    m_app.Click(m_app.App.ribObjHeader)
+                    Assert.Single(Names(doc))
+                    Assert.Equal(answered + 1, m_app.Answered.Count)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ElementsGalleryItemAddsItsElement()
+        WithDoc(Sub(doc)
+                    m_app.UI(Sub()
+                                 Dim gallery = m_app.App.GalleryElements
+                                 If gallery.Items.Count = 0 Then m_app.App.FillRibElements(True)
+                                 gallery.ItemClicked(gallery.Items.First(Function(i) i.Data Is m_app.App.ribObjImage))
+                             End Sub)
+                    Threading.Thread.Sleep(700)
+                    m_app.WaitIdle()
+                    Assert.Equal("LMIMG", m_app.UIGet(Function() Assert.Single(doc.m_kernel.Page.Objects).ObjType))
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CustomBlockIsSavedAddedToThePageAndDeleted()
+        WithDoc(Sub(doc)
+                    Dim blocs As QuaroTor.UserBlocs = m_app.App.m_FormBarBlocs.UserBlocs1
+                    Add(doc, "LMPANEL")
+                    Add(doc, "LMBOX")
+                    m_app.Click(m_app.App.ribHomeSelectAll)
+                    ShowPanel(blocs.ButAddCustom)
+                    m_app.UI(Sub() blocs.ButAddCustom.PerformClick())
+                    Dim dir As String = m_app.UIGet(Function() Assert.Single(blocs.ListViewCustom.Items.Cast(Of ListViewItem)).Tag.dir)
+                    Assert.True(File.Exists(Path.Combine(dir, "objects.lmb")))
+                    m_app.UI(Sub() blocs.ButAddToPageFromCustom.PerformClick())
+                    Assert.Equal({"Panel1", "Box1", "Panel2", "Box2"}, Names(doc))
+                    m_app.UI(Sub() blocs.ListViewCustom.Items(0).Selected = True)
+                    m_app.UI(Sub() blocs.ButDelCustom.PerformClick())
+                    Assert.False(Directory.Exists(dir))
+                    Assert.Equal(0, m_app.UIGet(Function() blocs.ListViewCustom.Items.Count))
+                End Sub)
+    End Sub
+
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub NewPageIsCreatedSavedAndShown(fromPagesPanel As Boolean)
+        WithDoc(Sub(doc)
+                    m_app.AnswerNextDialog(Sub(f)
+                                               f.Controls.OfType(Of TextBox)().First().Text = "about"
+                                               CType(f.AcceptButton, Button).PerformClick()
+                                           End Sub)
+                    If fromPagesPanel Then
+                        ShowPanel(m_app.App.m_FormBarPages)
+                        m_app.UI(Sub() m_app.App.m_FormBarPages.butNewPage.PerformClick())
+                    Else
+                        m_app.Click(m_app.App.ButtonNewPage)
+                    End If
+                    m_app.WaitIdle()
+                    Dim page As String = m_app.UIGet(Function() doc.m_kernel.GetCurrentPageFilename())
+                    Assert.Equal("about.pag", Path.GetFileName(page.Replace("\"c, "/"c)))
+                    Assert.True(File.Exists(page.Replace("\"c, "/"c)))
+                End Sub)
+    End Sub
+End Class
