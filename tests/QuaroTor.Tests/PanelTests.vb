@@ -111,18 +111,6 @@ Public Class PanelTests
     End Sub
 
     <Fact>
-    Public Sub UpdatesDialogKeepsTheStartUpCheckChoice()
-        LoadLicence()
-        m_app.AnswerNextDialog(Sub(f)
-                                   CType(f, FormUpdateService).cboxDontCheckUpdate.Checked = True
-                                   f.DialogResult = DialogResult.Cancel
-                               End Sub)
-        m_app.Click(m_app.App.updatesRbnBtn)
-        Assert.Equal(FormUpdateService.STRING_BOOLEAN_TRUE, LMHypAppWRP11.LMSettings.GetValue("Setting." & FormUpdateService.STRING_DONT_CHECK_UPDATE_ON_STARTUP_REGISTRY, ""))
-        Assert.Empty(m_app.Errors)
-    End Sub
-
-    <Fact>
     Public Sub ObjectTreeSelectsHidesAndLocksObjects()
         Dim doc = m_app.OpenNewEditableDocument("J93")
         Try

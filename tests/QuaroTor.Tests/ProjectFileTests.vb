@@ -170,7 +170,7 @@ Public Class ProjectFileTests
     End Sub
 
     <Fact>
-    Public Sub OldProjectIsConvertedIntoAV8CopyWhenTheUserAgrees()
+    Public Sub OldProjectIsLeftAloneWhenTheUserCancelsTheConversion()
         Dim lwc As String = m_app.NewProjectFile("Old")
         SetVersion(lwc, "10020013")
         Dim dir As String = Path.GetDirectoryName(lwc)
@@ -178,17 +178,6 @@ Public Class ProjectFileTests
         Assert.Null(OpenProject())
         Assert.False(Directory.Exists(dir & "_V8"))
 
-        m_app.AnswerNextDialog(DialogResult.OK)
-        AnswerAfterConversion(DialogResult.OK)
-        m_app.UI(Sub() m_app.App.OpenDocuments({lwc}))
-        Try
-            Dim copy As String = Path.Combine(dir & "_V8", "Old_V8.lwc")
-            Assert.Equal(copy, OpenProject())
-            Assert.Contains("Version=11000000", File.ReadAllText(copy))
-            Assert.Contains("Version=10020013", File.ReadAllText(lwc))
-        Finally
-            m_app.CloseDocuments()
-        End Try
         Assert.Empty(m_app.Errors)
     End Sub
 

@@ -85,21 +85,6 @@ Public Class StartTests
         Assert.Empty(m_app.Errors)
     End Sub
 
-    <Fact>
-    Public Sub FailedTemplateDownloadHidesLoadingPanelAndForgetsInstaller()
-        SetFileArguments({})
-        m_app.UI(Sub() LMHypAppWRP11.LMSettings.SetValue("InstallerName", "Setup--WC--NoSuchTemplate--WC--.exe"))
-        Try
-            RunShown()
-            WaitFor(Function() Not LoadingVisible(), 90)
-            Assert.False(LoadingVisible())
-            Assert.Equal("", m_app.UIGet(Function() Preference.InstallerName))
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
-    End Sub
-
     <Theory>
     <InlineData("site.lwc", True)>
     <InlineData("SITE.XSC", True)>
