@@ -72,7 +72,7 @@ Partial Public Class RibFormApp
             formApp.timerAutosave.Start()
         End If
 
-        pageTab.m_FormBarPages = New FormToolPages(KernelCtx.BidonKernel)
+        pageTab.m_FormBarPages = New FormToolPages
         formApp.m_ctpages = formApp.m_manager.Contents.Add(pageTab.m_FormBarPages, Context.CoreCtx.ResManString.GetString("RES_BARPAGES"), formApp.ImageList1, 1)
         formApp.m_ctpages.DisplaySize = New System.Drawing.Size(550, 500)
         formApp.m_ctpages.AutoHideSize = New System.Drawing.Size(550, 500)
@@ -171,8 +171,8 @@ Partial Public Class RibFormApp
 
     Private Sub ribSelectLink_Click(sender As Object, e As EventArgs) Handles accueilTab.HomeLinkClick
         ' FormDocument can be Nothing when no document is open.
-        If KernelCtx.FormApp.FormDocument IsNot Nothing Then
-            KernelCtx.FormApp.FormDocument.MenuItemLink_Click(Nothing, Nothing)
+        If FormDocument IsNot Nothing Then
+            FormDocument.MenuItemLink_Click(Nothing, Nothing)
         End If
     End Sub
 
@@ -182,9 +182,9 @@ Partial Public Class RibFormApp
         Context.AppCtx.Preference.SaveSetting("AutoSave", ribAutoSave.Checked.ToString)
 
         If Me.ribAutoSave.Checked Then
-            KernelCtx.FormApp.timerAutosave.Start()
+            FormApp.timerAutosave.Start()
         Else
-            KernelCtx.FormApp.timerAutosave.Stop()
+            FormApp.timerAutosave.Stop()
         End If
 
 

@@ -9,7 +9,6 @@ Imports KernelManageObject
 Imports LMWebCreatorCommon.Context.CoreCtx
 Imports LMWebCreatorCommon.Context.Pages.ClassPages
 Imports QuaroTor.Controls.NavigationBars
-Imports QuaroTor.Common.UI
 ''' <summary>
 ''' Page tab of the ribbon. It holds the page list, page dialogs, element insertion and grid
 ''' preferences.
@@ -21,7 +20,7 @@ Public Class RibPageTab
     Public m_FormBarPages As FormToolPages
     Private m_formApp As FormApp
     Private Sub ButtonNewPage_Click(sender As Object, e As EventArgs) Handles ButtonNewPage.Click
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
+        AppCtx.Call(Sub(ctx)
                         m_formApp.CreateNewPage(ctx)
                     End Sub)
     End Sub
@@ -30,7 +29,7 @@ Public Class RibPageTab
     ''' Objects are regenerated before the thumbnails of all visible tree nodes are refreshed.
     ''' </summary>
     Private Sub ribHomeRefresh_Click(sender As Object, e As EventArgs) Handles ribHomeRefresh.Click
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
+        AppCtx.Call(Sub(ctx)
                         ctx.Kernel.Inner.RegenerateObjects()
                         m_formApp.m_FormBarListElements.UcObjectTree1.RefreshVisibleNodes(ThumbnailRefreshOptions.AllItems, False)
                     End Sub)
@@ -41,7 +40,7 @@ Public Class RibPageTab
     End Sub
 
     Private Sub ribHomeCustomCode_ButtonClick(sender As Object, e As EventArgs) Handles ribHomeCustomCode.Click
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
+        AppCtx.Call(Sub(ctx)
                         Dim formDlg As New FormEditCode(ctx.Kernel.Inner)
 
                         formDlg.ShowDialog()
@@ -55,26 +54,26 @@ Public Class RibPageTab
     ''' </summary>
     Private Sub ribHomeGridVisible_PressedChanged(sender As Object, e As System.EventArgs) Handles ribHomeGridVisible.PressedChanged
         If (ribHomeGridVisible.Pressed) Then
-            LMWebCreatorCommon.Context.AppCtx.Preference.GridVisible = -1
+            AppCtx.Preference.GridVisible = -1
         Else
-            LMWebCreatorCommon.Context.AppCtx.Preference.GridVisible = 0
+            AppCtx.Preference.GridVisible = 0
         End If
-        LMWebCreatorCommon.Context.AppCtx.Preference.Save()
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
-                        LMWebCreatorCommon.Context.AppCtx.Preference.SetKenelPreference(ctx.Kernel.Inner)
+        AppCtx.Preference.Save()
+        AppCtx.Call(Sub(ctx)
+                        AppCtx.Preference.SetKenelPreference(ctx.Kernel.Inner)
                         ctx.Form.panelPlay.Refresh()
                     End Sub)
     End Sub
 
     Private Sub ribHomeGridActive_PressedChanged(sender As Object, e As System.EventArgs) Handles ribHomeGridActive.PressedChanged
         If (ribHomeGridActive.Pressed) Then
-            LMWebCreatorCommon.Context.AppCtx.Preference.GridActive = -1
+            AppCtx.Preference.GridActive = -1
         Else
-            LMWebCreatorCommon.Context.AppCtx.Preference.GridActive = 0
+            AppCtx.Preference.GridActive = 0
         End If
-        LMWebCreatorCommon.Context.AppCtx.Preference.Save()
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
-                        LMWebCreatorCommon.Context.AppCtx.Preference.SetKenelPreference(ctx.Kernel.Inner)
+        AppCtx.Preference.Save()
+        AppCtx.Call(Sub(ctx)
+                        AppCtx.Preference.SetKenelPreference(ctx.Kernel.Inner)
                         ctx.Form.panelPlay.Refresh()
                     End Sub)
     End Sub
@@ -95,13 +94,13 @@ Public Class RibPageTab
         ' 0 and negative values all fail here. The box then shows the stored preference again and
         ' nothing is saved. For example, "abc" or "-4" puts back the last saved width.
         If (Not Integer.TryParse(ribHomeGridWidth.Text, width) Or (width < 1)) Then
-            Me.ribHomeGridWidth.Text = LMWebCreatorCommon.Context.AppCtx.Preference.GridW().ToString()
+            Me.ribHomeGridWidth.Text = AppCtx.Preference.GridW().ToString()
             Return
         End If
-        LMWebCreatorCommon.Context.AppCtx.Preference.GridW = width
-        LMWebCreatorCommon.Context.AppCtx.Preference.Save()
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
-                        LMWebCreatorCommon.Context.AppCtx.Preference.SetKenelPreference(ctx.Kernel.Inner)
+        AppCtx.Preference.GridW = width
+        AppCtx.Preference.Save()
+        AppCtx.Call(Sub(ctx)
+                        AppCtx.Preference.SetKenelPreference(ctx.Kernel.Inner)
                         ctx.Form.panelPlay.Refresh()
                     End Sub)
     End Sub
@@ -118,13 +117,13 @@ Public Class RibPageTab
         Dim height As Integer
 
         If (Not Integer.TryParse(ribHomeGridHeight.Text, height) Or (height < 1)) Then
-            Me.ribHomeGridHeight.Text = LMWebCreatorCommon.Context.AppCtx.Preference.GridH().ToString()
+            Me.ribHomeGridHeight.Text = AppCtx.Preference.GridH().ToString()
             Return
         End If
-        LMWebCreatorCommon.Context.AppCtx.Preference.GridH = height
-        LMWebCreatorCommon.Context.AppCtx.Preference.Save()
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
-                        LMWebCreatorCommon.Context.AppCtx.Preference.SetKenelPreference(ctx.Kernel.Inner)
+        AppCtx.Preference.GridH = height
+        AppCtx.Preference.Save()
+        AppCtx.Call(Sub(ctx)
+                        AppCtx.Preference.SetKenelPreference(ctx.Kernel.Inner)
                         ctx.Form.panelPlay.Refresh()
                     End Sub)
     End Sub
@@ -197,12 +196,12 @@ Public Class RibPageTab
         If StartUpContext.UpdateToolbar.IsProcessing Then Return
         If (ribHomeGridColor.SelectedIndex = -1) Then Return
         selected = ribHomeGridColor.SelectedItem()
-        LMWebCreatorCommon.Context.AppCtx.Preference.GridColorR = selected.r
-        LMWebCreatorCommon.Context.AppCtx.Preference.GridColorG = selected.g
-        LMWebCreatorCommon.Context.AppCtx.Preference.GridColorB = selected.b
-        LMWebCreatorCommon.Context.AppCtx.Preference.Save()
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
-                        LMWebCreatorCommon.Context.AppCtx.Preference.SetKenelPreference(ctx.Kernel.Inner)
+        AppCtx.Preference.GridColorR = selected.r
+        AppCtx.Preference.GridColorG = selected.g
+        AppCtx.Preference.GridColorB = selected.b
+        AppCtx.Preference.Save()
+        AppCtx.Call(Sub(ctx)
+                        AppCtx.Preference.SetKenelPreference(ctx.Kernel.Inner)
                         ctx.Form.panelPlay.Refresh()
                     End Sub)
     End Sub
@@ -256,7 +255,7 @@ Public Class RibPageTab
         Dim item As Elegant.Ui.GalleryItem = CType(e.Item(), Elegant.Ui.GalleryItem)
         Dim textRect As Rectangle
 
-        Dim pageInfo As ClassPages.PageInfo = item.Data
+        Dim pageInfo As PageInfo = item.Data
 
         If (IO.File.Exists(pageInfo.m_thumbnail)) Then
             Dim bmp As CBmp = pageInfo.CreateThumbnail()
@@ -292,7 +291,7 @@ Public Class RibPageTab
     ''' </summary>
     Private Async Sub GalleryElements_ItemClick(sender As Object, e As Elegant.Ui.GalleryItemClickEventArgs) Handles GalleryElements.ItemClick
         m_GalleryItemSelect = e.Item
-        Await LMWebCreatorCommon.Context.AppCtx.CallAfter(400, Function(ctx)
+        Await AppCtx.CallAfter(400, Function(ctx)
                                         GalleryElementsClick()
                                         Return Task.CompletedTask
                                     End Function)
@@ -301,7 +300,7 @@ Public Class RibPageTab
     Private Async Sub GalleryElements_SelectedItemChanged(sender As Object, e As Elegant.Ui.GallerySelectedItemChangedEventArgs) Handles GalleryElements.SelectedItemChanged
         If Not GalleryElements.SelectedItem Is Nothing Then
             m_GalleryItemSelect = GalleryElements.SelectedItem
-            Await LMWebCreatorCommon.Context.AppCtx.CallAfter(400, Function(ctx)
+            Await AppCtx.CallAfter(400, Function(ctx)
                                             GalleryElementsClick()
                                             Return Task.CompletedTask
                                         End Function)
@@ -312,11 +311,11 @@ Public Class RibPageTab
     ''' The popup is hidden before the switch. Data must be the PageInfo set in UpdateRibPages.
     ''' </summary>
     Private Sub GallerySelectPage_SelectedItemChanged(sender As Object, e As Elegant.Ui.GallerySelectedItemChangedEventArgs) Handles GallerySelectPage.SelectedItemChanged
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
+        AppCtx.Call(Sub(ctx)
                         GallerySelectPage.Popup.Hide(False)
 
                         If Not GallerySelectPage.SelectedItem Is Nothing Then
-                            Dim pageInfo As ClassPages.PageInfo
+                            Dim pageInfo As PageInfo
 
                             pageInfo = CType(GallerySelectPage.SelectedItem, Elegant.Ui.GalleryItem).Data()
                             m_formApp.SwitchToPage(pageInfo.m_physiquename, 0)
@@ -329,8 +328,8 @@ Public Class RibPageTab
     ''' refreshed, in that order.
     ''' </summary>
     Private Sub ButtonManagePage_Click(sender As Object, e As EventArgs) Handles ButtonManagePage.Click
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
-                        Dim formPages As New FormPages2(ctx.Kernel.Inner)
+        AppCtx.Call(Sub(ctx)
+                        Dim formPages As New FormPages2
 
                         formPages.ShowDialog(Me)
                         ctx.Form.UpdateListPages()
@@ -340,7 +339,7 @@ Public Class RibPageTab
     End Sub
 
     Private Sub ButPassword_Click(sender As Object, e As EventArgs) Handles ButPassword.Click
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
+        AppCtx.Call(Sub(ctx)
                         Dim FormDialog As New LMWebCreatorPageRes11.FormPassword(ctx.Kernel.GetPageObject())
 
                         FormDialog.ShowDialog(Me)
@@ -348,7 +347,7 @@ Public Class RibPageTab
     End Sub
 
     Private Sub ButDeviceDetection_Click(sender As Object, e As EventArgs) Handles ButDeviceDetection.Click
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
+        AppCtx.Call(Sub(ctx)
                         ' On mobile, an information dialog replaces device detection.
                         If (CoreCtx.IsMobile()) Then
                             Dim formExplication As New LMFTP.FormMobileInfo(GetBuyNowUrl()(300))
@@ -363,7 +362,7 @@ Public Class RibPageTab
     End Sub
 
     Private Sub ButPageProperties_Click(sender As Object, e As EventArgs) Handles ButPageProperties.Click
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
+        AppCtx.Call(Sub(ctx)
                         ctx.Form.ShowPageProperties()
 
 
@@ -382,13 +381,13 @@ Public Class RibPageTab
     ''' </summary>
     Public Sub UpdateRibPages()
         Dim nCmpteGroups As Integer
-        Dim groupinfo As ClassPages.FolderInfo
+        Dim groupinfo As FolderInfo
         Dim FirstGroup As Boolean
-        Dim pageInfo As ClassPages.PageInfo
+        Dim pageInfo As PageInfo
         Dim pageCurrent As String
 
         ' A missing Doc yields Nothing here, so the method returns.
-        If (LMWebCreatorCommon.Context.AppCtx.Doc?.Form Is Nothing) Then Return
+        If (AppCtx.Doc?.Form Is Nothing) Then Return
 
         Call m_FormBarPages.LoadPagesList()
 
@@ -396,15 +395,15 @@ Public Class RibPageTab
         GallerySelectPage.ItemCategories.Clear()
         GallerySelectPage.InvalidateItems()
 
-        nCmpteGroups = LMWebCreatorCommon.Context.AppCtx.Doc.Form.FolderPages.m_folders_files.Count
+        nCmpteGroups = AppCtx.Doc.Form.FolderPages.m_folders_files.Count
 
         If (nCmpteGroups <= 0) Then Return
 
-        pageCurrent = LMWebCreatorCommon.Context.AppCtx.Kernel.GetCurrentPageFilename()
+        pageCurrent = AppCtx.Kernel.GetCurrentPageFilename()
 
         If (nCmpteGroups <> 1) Then
             FirstGroup = True
-            For Each groupinfo In LMWebCreatorCommon.Context.AppCtx.Doc.Form.FolderPages.m_folders_files
+            For Each groupinfo In AppCtx.Doc.Form.FolderPages.m_folders_files
                 Dim category As Elegant.Ui.GalleryItemCategory
                 If (FirstGroup) Then
                     ' Items name their category by groupinfo.m_name. Only the first folder passes
@@ -430,7 +429,7 @@ Public Class RibPageTab
         Else
             Dim category As Elegant.Ui.GalleryItemCategory
 
-            groupinfo = LMWebCreatorCommon.Context.AppCtx.Doc.Form.FolderPages.m_folders_files.First()
+            groupinfo = AppCtx.Doc.Form.FolderPages.m_folders_files.First()
             category = New Elegant.Ui.GalleryItemCategory(groupinfo.m_name, groupinfo.m_path)
             GallerySelectPage.ItemCategories.Add(category)
 
@@ -452,7 +451,7 @@ Public Class RibPageTab
     ''' "C:\Sites\WC8LOAD.LOG". The project filename must contain a backslash, or Remove(-1) throws.
     ''' </summary>
     Public Sub RefreshMenuItem()
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx)
+        AppCtx.Call(Sub(ctx)
                         Dim nomlog As String
 
                         nomlog = ctx.Project.Filename
@@ -548,7 +547,7 @@ Public Class RibPageTab
 
             currentColor = ribHomeGridColor.Items(i)
             ' Only an exact RGB match with the saved grid colour selects an entry.
-            If (currentColor.r = LMWebCreatorCommon.Context.AppCtx.Preference.GridColorR And currentColor.g = LMWebCreatorCommon.Context.AppCtx.Preference.GridColorG And currentColor.b = LMWebCreatorCommon.Context.AppCtx.Preference.GridColorB) Then
+            If (currentColor.r = AppCtx.Preference.GridColorR And currentColor.g = AppCtx.Preference.GridColorG And currentColor.b = AppCtx.Preference.GridColorB) Then
                 ribHomeGridColor.SelectedIndex = i
                 Exit For
             End If

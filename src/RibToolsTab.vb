@@ -60,10 +60,10 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
         Dim idx As Integer
         ' Entries whose executable no longer exists on disk are skipped and get no buttons. They
         ' stay in the preferences.
-        For idx = 0 To LMWebCreatorCommon.Context.AppCtx.Preference.GetBrowserCount() - 1
+        For idx = 0 To AppCtx.Preference.GetBrowserCount() - 1
             Dim nameBrowser As String = vbNullString
             Dim pathBrowser As String = vbNullString
-            LMWebCreatorCommon.Context.AppCtx.Preference.GetBrowser(idx, nameBrowser, pathBrowser)
+            AppCtx.Preference.GetBrowser(idx, nameBrowser, pathBrowser)
             ' Nous testons si le fichier existe
             If System.IO.File.Exists(pathBrowser) Then
 
@@ -190,7 +190,7 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
         ' Preview only runs when IsSave is non-zero. Mobile projects open the mobile viewer URL.
         ' Desktop projects rebuild the core JS bundle first, so the preview loads the current
         ' script.
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
+        AppCtx.Call(Sub(ctx As DocumentContext)
                         If ctx.Kernel.Inner.IsSave <> 0 Then
                             If CoreCtx.IsMobile Then
                                 ctx.ViewPageInBrowser(exe, ctx.GetMobileViewerURL())
@@ -212,7 +212,7 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
 
     Friend Sub OnParentFormActivated()
 
-        Dim strNavbarVisible As String = LMWebCreatorCommon.Context.AppCtx.Preference.GetSetting("NavBarVisible", "True")
+        Dim strNavbarVisible As String = AppCtx.Preference.GetSetting("NavBarVisible", "True")
         ' An unparsable setting makes TryParse write False, which unpresses the toggle and raises
         ' PressedChanged. A missing setting defaults to pressed.
         Boolean.TryParse(strNavbarVisible, ribToolsToggleNavbar.Pressed)
@@ -220,7 +220,7 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
 
     Friend Sub UpdateEnabled(ByVal gotProject As Boolean)
 
-        Dim cBrowsersCnt As Integer = LMWebCreatorCommon.Context.AppCtx.Preference.GetBrowserCount() - 1
+        Dim cBrowsersCnt As Integer = AppCtx.Preference.GetBrowserCount() - 1
         ' The loop is bounded by the control count so it cannot index past browserGrp. The add,
         ' edit and remove buttons are set after it, so their state never depends on this loop.
         For nIdx As Integer = 0 To cBrowsersCnt
@@ -230,8 +230,8 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
         Next
         ribWebAddBrowser.Enabled = True
         ' Edit and remove need at least one stored browser to offer.
-        ribWebEditBrowser.Enabled = LMWebCreatorCommon.Context.AppCtx.Preference.GetBrowserCount() > 0
-        ribWebRemoveBrowser.Enabled = LMWebCreatorCommon.Context.AppCtx.Preference.GetBrowserCount() > 0
+        ribWebEditBrowser.Enabled = AppCtx.Preference.GetBrowserCount() > 0
+        ribWebRemoveBrowser.Enabled = AppCtx.Preference.GetBrowserCount() > 0
 
         ribWebMinify.Enabled = gotProject
         ribWebOptimize.Enabled = gotProject
@@ -249,20 +249,20 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
     End Sub
 
     Private Sub ribWebAddBrowser_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ribWebAddBrowser.Click
-        Dim frmBrowser As New FormBrowser(LMWebCreatorCommon.Context.AppCtx.BidonKernel)
+        Dim frmBrowser As New FormBrowser(AppCtx.BidonKernel)
         frmBrowser.ShowDialog()
         ' Only an OK result stores the browser. It is saved and the menus are rebuilt at once so
         ' the new entry shows up.
         If frmBrowser.DialogResult = DialogResult.OK Then
-            LMWebCreatorCommon.Context.AppCtx.Preference.AddBrowser(frmBrowser.txtBrowserName.Text, frmBrowser.txtFilename.Text)
-            LMWebCreatorCommon.Context.AppCtx.Preference.SaveBrowsers()
+            AppCtx.Preference.AddBrowser(frmBrowser.txtBrowserName.Text, frmBrowser.txtFilename.Text)
+            AppCtx.Preference.SaveBrowsers()
             RefreshBrowserMenu()
         End If
     End Sub
 
 
     Private Sub ribWebOptimize_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ribWebOptimize.Click
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
+        AppCtx.Call(Sub(ctx As DocumentContext)
                         Using frmOptim As New FormSiteOptimizationNew(ctx.Kernel.Inner)
                             frmOptim.ShowDialog()
                         End Using
@@ -270,14 +270,14 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
     End Sub
 
     Private Sub ribWebRebuild_Click(sender As Object, e As EventArgs) Handles ribWebRebuild.Click
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
+        AppCtx.Call(Sub(ctx As DocumentContext)
                         If ctx.Kernel.Inner.IsSave <> 0 Then
                             Dim project_filename As String = ctx.Project.Filename
                             Dim gotLicence As Boolean = CoreCtx.LicenseIsValid
                             Dim fileInfo As New FileInfo(project_filename)
                             Dim di_Origine As DirectoryInfo = New DirectoryInfo(fileInfo.DirectoryName)
 
-                            Dim frmGenerate As New FormConvertProject(ctx.Form, ctx.Kernel.Inner _
+                            Dim frmGenerate As New FormConvertProject(ctx.Kernel.Inner.WebPath _
                                                                      , di_Origine)
                             frmGenerate.Text = CoreCtx.ResManString.GetString("RES_WEB_REGENERATING")
                             Dim retUpload As DialogResult = frmGenerate.ShowDialog()
@@ -293,7 +293,7 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
     End Sub
 
     Private Sub ribWebUpload_Click(sender As Object, e As EventArgs) Handles ribWebUpload.Click
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
+        AppCtx.Call(Sub(ctx As DocumentContext)
                         If ctx.Kernel.Inner.IsSave <> 0 Then
                             'FTP et connexion réseaux
                             Dim uploader As New LMFTP.LMUploader
@@ -304,7 +304,7 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
     End Sub
 
     Private Sub ribWebMetatags_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ribWebMetatags.Click
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
+        AppCtx.Call(Sub(ctx As DocumentContext)
                         Using frm As New FormMetatags(ctx.Project, ctx.Kernel.GetPageObject())
                             frm.ShowDialog()
                         End Using
@@ -313,7 +313,7 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
     End Sub
 
     Private Sub ribWebGoogleAnalytics_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ribWebGoogleAnalytics.Click
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
+        AppCtx.Call(Sub(ctx As DocumentContext)
                         Using frm As New FormGoogleAnalytics(ctx.Project, ctx.Kernel.GetPageObject())
                             frm.ShowDialog()
                         End Using
@@ -321,7 +321,7 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
     End Sub
 
     Public Sub ribWebHeaders_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ribWebHeaders.Click
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
+        AppCtx.Call(Sub(ctx As DocumentContext)
                         Using frm As New FormTagHn(ctx.Project, ctx.Kernel.GetPageObject())
                             frm.ShowDialog()
                         End Using
@@ -329,7 +329,7 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
     End Sub
 
     Private Sub ribWebSitemap_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ribWebSitemap.Click
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
+        AppCtx.Call(Sub(ctx As DocumentContext)
                         Using frm As New FormSiteMap(ctx.Kernel.Inner, ctx.Kernel.Inner.WebPath)
                             frm.ShowDialog()
                         End Using
@@ -339,7 +339,7 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
 
 
     Private Sub ribHomePageWeight_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ribHomePageWeight.Click
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
+        AppCtx.Call(Sub(ctx As DocumentContext)
                         Using frmDownloadTime As New FormDownloadTime(ctx.Kernel.Inner)
                             frmDownloadTime.ShowDialog()
                         End Using
@@ -355,8 +355,8 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
             m_formApp.m_manager.Contents.RemoveAt(0)
         End While
         '3°) Ajout nouveau content
-        m_formApp.m_FormBarListElements = New FormListElements(LMWebCreatorCommon.Context.AppCtx.BidonKernel)
-        m_formApp.m_UcElement.Init(KernelCtx.BidonKernel)
+        m_formApp.m_FormBarListElements = New FormListElements(AppCtx.BidonKernel)
+        m_formApp.m_UcElement.Init()
         m_formApp.m_clistelements = m_formApp.m_manager.Contents.Add(m_formApp.m_FormBarListElements, CoreCtx.ResManString.GetString("RES_BARELEMENTS"), m_formApp.ImageList1, 0)
         m_formApp.m_clistelements.DisplaySize = New System.Drawing.Size(550, 500)
         '
@@ -389,7 +389,7 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
             m_formApp.m_cblocs.CloseButton = False
             m_formApp.m_cblocs.HideButton = False
         End If
-        m_formApp.ribFormApp.m_FormBarPages = New FormToolPages(KernelCtx.BidonKernel)
+        m_formApp.ribFormApp.m_FormBarPages = New FormToolPages
         m_formApp.m_ctpages = m_formApp.m_manager.Contents.Add(m_formApp.ribFormApp.m_FormBarPages, CoreCtx.ResManString.GetString("RES_BARPAGES"), m_formApp.ImageList1, 1)
         m_formApp.m_ctpages.DisplaySize = New System.Drawing.Size(550, 500)
         m_formApp.m_ctpages.AutoHideSize = New System.Drawing.Size(550, 500)
@@ -404,14 +404,14 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
         m_formApp.m_ctpages.HideButton = False
         ' This is the same regeneration as ribWebRebuild_Click. It runs before LoadPagesList so
         ' the rebuilt page list is the one loaded.
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
+        AppCtx.Call(Sub(ctx As DocumentContext)
                         If ctx.Kernel.Inner.IsSave <> 0 Then
                             Dim project_filename As String = ctx.Project.Filename
                             Dim gotLicence As Boolean = CoreCtx.LicenseIsValid
                             Dim fileInfo As New FileInfo(project_filename)
                             Dim di_Origine As DirectoryInfo = New DirectoryInfo(fileInfo.DirectoryName)
 
-                            Dim frmGenerate As New FormConvertProject(ctx.Form, ctx.Kernel.Inner _
+                            Dim frmGenerate As New FormConvertProject(ctx.Kernel.Inner.WebPath _
                                                                      , di_Origine)
                             frmGenerate.Text = CoreCtx.ResManString.GetString("RES_WEB_REGENERATING")
                             Dim retUpload As DialogResult = frmGenerate.ShowDialog()
@@ -453,7 +453,7 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
 
 
     Private Sub ribToolsWebService_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribToolsWebService.Click
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
+        AppCtx.Call(Sub(ctx As DocumentContext)
                         Dim wsMngr As New LMWebCreatorKernelRes11.WebServicesManager(ctx.Kernel.Inner)
                         Using frmWebSrv As New LMWebCreatorKernelRes11.WebServiceLoginForm(wsMngr)
                             frmWebSrv.ShowDialog()
@@ -491,7 +491,7 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
 
     Private Sub ribWebMinfy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribWebMinify.Click
 
-        LMWebCreatorCommon.Context.AppCtx.Call(Sub(ctx As DocumentContext)
+        AppCtx.Call(Sub(ctx As DocumentContext)
                         ' Any exception from minifying is caught and dropped, so the click ends
                         ' with no message.
                         Try
@@ -512,7 +512,7 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
             ' The preference is only written once the main form is initialised, so states applied
             ' during startup are not saved back.
             If m_formApp.m_initialise Then
-                LMWebCreatorCommon.Context.AppCtx.Preference.SaveSetting("NavBarVisible", ribToolsToggleNavbar.Pressed.ToString)
+                AppCtx.Preference.SaveSetting("NavBarVisible", ribToolsToggleNavbar.Pressed.ToString)
             End If
         End If
     End Sub
@@ -524,8 +524,8 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
 
     Public Sub BrowserDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim ouiBtn As Elegant.Ui.Button = sender
-        Dim pathBrowser(LMWebCreatorCommon.Context.AppCtx.Preference.GetBrowserCount() - 1) As String
-        Dim nameBrowser(LMWebCreatorCommon.Context.AppCtx.Preference.GetBrowserCount() - 1) As String
+        Dim pathBrowser(AppCtx.Preference.GetBrowserCount() - 1) As String
+        Dim nameBrowser(AppCtx.Preference.GetBrowserCount() - 1) As String
         Dim indBrowser As Integer = 0
         Dim indFinal As Integer = 0
         ' Entries are compacted in place. Each entry is read into slot indFinal, and the slot only
@@ -533,18 +533,18 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
         ' by the next. Example: paths A, B, A, deleting A: A goes to slot 0 (kept back), B to slot
         ' 0 (advance to 1), A to slot 1 (kept back); indFinal = 1, leaving only B. Every duplicate
         ' of the path is removed.
-        For indBrowser = 0 To LMWebCreatorCommon.Context.AppCtx.Preference.GetBrowserCount() - 1
-            LMWebCreatorCommon.Context.AppCtx.Preference.GetBrowser(indBrowser, nameBrowser(indFinal), pathBrowser(indFinal))
+        For indBrowser = 0 To AppCtx.Preference.GetBrowserCount() - 1
+            AppCtx.Preference.GetBrowser(indBrowser, nameBrowser(indFinal), pathBrowser(indFinal))
             If pathBrowser(indFinal) <> CStr(ouiBtn.Tag) Then
                 indFinal = indFinal + 1
             End If
         Next
 
-        LMWebCreatorCommon.Context.AppCtx.Preference.ClearBrowsers()
+        AppCtx.Preference.ClearBrowsers()
         For ind As Integer = 0 To indFinal - 1
-            LMWebCreatorCommon.Context.AppCtx.Preference.AddBrowser(nameBrowser(ind), pathBrowser(ind))
+            AppCtx.Preference.AddBrowser(nameBrowser(ind), pathBrowser(ind))
         Next
-        LMWebCreatorCommon.Context.AppCtx.Preference.SaveBrowsers()
+        AppCtx.Preference.SaveBrowsers()
 
         m_ribFormApp.RefreshBrowserMenu()
     End Sub
@@ -552,34 +552,34 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
 
     Public Sub BrowserEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim ouiBtn As Elegant.Ui.Button = sender
-        Dim pathBrowser(LMWebCreatorCommon.Context.AppCtx.Preference.GetBrowserCount() - 1) As String
-        Dim nameBrowser(LMWebCreatorCommon.Context.AppCtx.Preference.GetBrowserCount() - 1) As String
+        Dim pathBrowser(AppCtx.Preference.GetBrowserCount() - 1) As String
+        Dim nameBrowser(AppCtx.Preference.GetBrowserCount() - 1) As String
         Dim indBrowser As Integer = 0
         ' -1 means no match. If several entries share the path, the last one found is edited.
         Dim indEdit As Integer = -1
 
-        For indBrowser = 0 To LMWebCreatorCommon.Context.AppCtx.Preference.GetBrowserCount() - 1
-            LMWebCreatorCommon.Context.AppCtx.Preference.GetBrowser(indBrowser, nameBrowser(indBrowser), pathBrowser(indBrowser))
+        For indBrowser = 0 To AppCtx.Preference.GetBrowserCount() - 1
+            AppCtx.Preference.GetBrowser(indBrowser, nameBrowser(indBrowser), pathBrowser(indBrowser))
             If pathBrowser(indBrowser) = CStr(ouiBtn.Tag) Then
                 indEdit = indBrowser
             End If
         Next
 
         If indEdit <> -1 Then
-            Dim fBrowser As New FormBrowser(LMWebCreatorCommon.Context.AppCtx.BidonKernel)
+            Dim fBrowser As New FormBrowser(AppCtx.BidonKernel)
             fBrowser.txtBrowserName.Text = nameBrowser(indEdit)
             fBrowser.txtFilename.Text = pathBrowser(indEdit)
             fBrowser.ShowDialog()
             If fBrowser.DialogResult = Windows.Forms.DialogResult.OK Then
                 nameBrowser(indEdit) = fBrowser.txtBrowserName.Text
                 pathBrowser(indEdit) = fBrowser.txtFilename.Text
-                LMWebCreatorCommon.Context.AppCtx.Preference.ClearBrowsers()
+                AppCtx.Preference.ClearBrowsers()
                 ' The full list is rewritten in its original order, with the edited entry left in
                 ' its place.
                 For indBrowser = 0 To UBound(nameBrowser)
-                    LMWebCreatorCommon.Context.AppCtx.Preference.AddBrowser(nameBrowser(indBrowser), pathBrowser(indBrowser))
+                    AppCtx.Preference.AddBrowser(nameBrowser(indBrowser), pathBrowser(indBrowser))
                 Next
-                LMWebCreatorCommon.Context.AppCtx.Preference.SaveBrowsers()
+                AppCtx.Preference.SaveBrowsers()
 
                 m_ribFormApp.RefreshBrowserMenu()
             End If

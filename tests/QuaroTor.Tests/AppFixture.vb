@@ -44,7 +44,7 @@ Public Class AppFixture
         Directory.CreateDirectory(Root)
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Root, "config"))
         Environment.SetEnvironmentVariable("HOME", Root)
-        CopyData(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Lib"), Path.Combine(AppFolder, "Lib"))
+        CopyData(Path.Combine(Path.GetDirectoryName(GetType(AppFixture).Assembly.Location), "Lib"), Path.Combine(AppFolder, "Lib"))
         Dim ready As New ManualResetEventSlim()
         m_thread = New Thread(Sub() RunApp(ready))
         m_thread.SetApartmentState(ApartmentState.STA)
@@ -56,7 +56,7 @@ Public Class AppFixture
 
     ''' <summary>
     ''' The program reads its data (Lib\) beside Application.ExecutablePath, which in a test run is the
-    ''' test host's folder, not QuaroTor.exe's: the shipped data files are copied there when newer.
+    ''' test host's folder, not QuaroTor.exe's: the shipped data files, beside the test assembly, are copied there when newer.
     ''' </summary>
     Private Shared Sub CopyData(source As String, target As String)
         If String.Equals(Path.GetFullPath(source), Path.GetFullPath(target), StringComparison.Ordinal) Then Return
