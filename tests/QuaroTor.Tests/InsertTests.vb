@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports LMWebCreatorKernelRes11
 
-' J33-J37: elements from the object bar and the Elements gallery, reusable blocks, new pages.
+' J33-J37: elements from the object bar, the Elements gallery and the library galleries, reusable blocks, new pages.
 <Collection(AppCollection.Name)>
 Public Class InsertTests
     Inherits EditTestBase
@@ -60,6 +60,37 @@ Public Class InsertTests
                     Threading.Thread.Sleep(700)
                     m_app.WaitIdle()
                     Assert.Equal("LMIMG", m_app.UIGet(Function() Assert.Single(doc.m_kernel.Page.Objects).ObjType))
+                End Sub)
+    End Sub
+
+    <Theory>
+    <InlineData("GalleryFlashs", "LMFLASH", "Flashs", "Banner.swf")>
+    <InlineData("GalleryVideos", "LMFLV", "Videos", "Clip.flv")>
+    <InlineData("GallerySounds", "LMSnd", "Sounds", "Chime.mp3")>
+    Public Sub LibraryGalleryItemAddsItsObjectAndCopiesItsFile(galleryName As String, type As String, folder As String, fileName As String)
+        WithDoc(Sub(doc)
+                    Dim gallery = CType(Rib(galleryName), Elegant.Ui.Gallery)
+                    m_app.UI(Sub() gallery.ItemClicked(Assert.Single(gallery.Items)))
+                    Threading.Thread.Sleep(700)
+                    m_app.WaitIdle()
+                    Dim made = m_app.UIGet(Function() Assert.Single(doc.m_kernel.Page.Objects))
+                    Dim copy = Path.Combine(m_app.UIGet(Function() doc.m_kernel.Project.Folder), folder, fileName)
+                    Assert.Equal(type, made.ObjType)
+                    Assert.Equal(copy, made.Source)
+                    Assert.True(File.Exists(copy))
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ShippedBlockThemeIsListedAndItsBlockAddedToThePage()
+        WithDoc(Sub(doc)
+                    Dim blocs As QuaroTor.UserBlocs = m_app.App.m_FormBarBlocs.UserBlocs1
+                    ShowPanel(blocs.ComboListTheme)
+                    m_app.UI(Sub() blocs.ComboListTheme.SelectedItem = "Simple")
+                    m_app.UI(Sub() Assert.Single(blocs.ListViewLibrary.Items.Cast(Of ListViewItem)).Selected = True)
+                    m_app.UI(Sub() blocs.ButAddToPageFromLib.PerformClick())
+                    Assert.Equal({"Panel1", "Label1"}, Names(doc))
+                    Assert.Equal("Panel1", m_app.UIGet(Function() Obj(doc, "Label1").ParentName))
                 End Sub)
     End Sub
 
