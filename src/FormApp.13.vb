@@ -147,6 +147,10 @@ Partial Public Class FormApp
                 Exit Sub
             End If
             Dim newproject As String = IO.Path.Combine(IO.Path.GetDirectoryName(dlg.FileName), IO.Path.GetFileNameWithoutExtension(dlg.FileName), IO.Path.GetFileName(dlg.FileName))
+            If IO.Directory.Exists(IO.Path.GetDirectoryName(newproject)) Then
+                MsgBox(AppCtx.ResManString.GetString("RES_PROJECT_EXISTS"), MsgBoxStyle.Exclamation, AppCtx.ResManString.GetString("RES_WARNING"))
+                Exit Sub
+            End If
             FormDocument.Context.SavePageAndProject()
             If SaveProjectAs(curproject, newproject) Then
                 OpenDocument(newproject, VBHelpers.OpenDocumentOption.None)

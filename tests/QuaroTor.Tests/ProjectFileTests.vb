@@ -114,6 +114,30 @@ Public Class ProjectFileTests
     End Sub
 
     <Fact>
+    Public Sub SaveAsOntoAnExistingProjectSaysSoAndCopiesNothing()
+        Dim doc = m_app.OpenNewEditableDocument("Original")
+        Dim taken As String = Path.Combine(m_app.Root, "taken_" & Guid.NewGuid().ToString("N"), "Taken")
+        Directory.CreateDirectory(taken)
+        File.WriteAllText(Path.Combine(taken, "index.pag"), "kept")
+        File.WriteAllText(Path.Combine(taken, "Taken.lwc"), "kept")
+        m_app.AnswerNextDialog(Sub(f)
+                                   Controls(Of ComboBox)(f).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = taken & ".lwc"
+                                   Controls(Of Button)(f).First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
+                               End Sub)
+        m_app.AnswerNextDialog(DialogResult.OK)
+        Try
+            m_app.Click(m_app.App.ribFileSaveAs2)
+            Assert.Contains("already exists", m_app.Answered.Last())
+            Assert.Equal({"index.pag", "Taken.lwc"}, Directory.GetFiles(taken).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(n) n).ToArray())
+            Assert.Equal("kept", File.ReadAllText(Path.Combine(taken, "index.pag")))
+            Assert.Equal(doc.Context.Project.Filename, OpenProject())
+        Finally
+            m_app.CloseDocuments()
+        End Try
+        Assert.Empty(m_app.Errors)
+    End Sub
+
+    <Fact>
     Public Sub CloseClosesTheDocumentButKeepsARefusingOne()
         Dim doc = m_app.OpenNewEditableDocument("Closing")
         m_app.UI(Sub() doc.m_allowClose = False)
