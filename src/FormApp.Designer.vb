@@ -906,6 +906,7 @@ Partial Class FormApp
         Me.RibbonGroup27.Text = "Display"
         Me.ribToolsToggleNavbar.Name = "ribToolsToggleNavbar"
         Me.ribToolsToggleNavbar.Text = "Object bar"
+        Me.ribToolsToggleNavbar.Pressed = True
         Me.ribHomeResetToolbars.Name = "ribHomeResetToolbars"
         Me.ribHomeResetToolbars.Text = "Reset panels"
         Me.ribGridPanel.Controls.AddRange(New System.Windows.Forms.Control() {Me.ribHomeGridVisible, Me.ribHomeGridActive, Me.ribHomeGridColor, Me.Panel2})

@@ -94,6 +94,29 @@ Public Class PanelTests
         Assert.Empty(m_app.Errors)
     End Sub
 
+    ''' <summary>
+    ''' A restart: the main window as its designer code builds it (the first step of every start; the rest of
+    ''' the constructor sets up the running program), then the saved "False" restored as FormApp.8 does.
+    ''' </summary>
+    <Fact>
+    Public Sub ObjectBarHiddenBeforeARestartStaysHidden()
+        Dim states = m_app.UIGet(Function()
+                                     Dim f = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(FormApp)), FormApp)
+                                     GetType(Form).GetConstructor(Type.EmptyTypes).Invoke(f, Nothing)
+                                     GetType(FormApp).GetMethod("InitializeComponent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
+                                     ' Out of the window, which is never shown here, the bar's Visible is its own.
+                                     f.Controls.Remove(f.Panel3)
+                                     Dim atStart = {f.ribToolsToggleNavbar.Pressed, f.Panel3.Visible}
+                                     Boolean.TryParse("False", f.ribToolsToggleNavbar.Pressed)
+                                     Dim restored = {f.ribToolsToggleNavbar.Pressed, f.Panel3.Visible}
+                                     f.Panel3.Dispose()
+                                     f.Dispose()
+                                     Return {atStart, restored}
+                                 End Function)
+        Assert.Equal({True, True}, states(0))
+        Assert.Equal({False, False}, states(1))
+    End Sub
+
     <Fact>
     Public Sub AboutShowsTheLicenceAsNotRegistered()
         LoadLicence()
