@@ -471,6 +471,7 @@ Partial Class FormApp
         Me.Label13.Text = "Width"
         Me.ribWidth.Location = New System.Drawing.Point(52, 2)
         Me.ribWidth.Name = "ribWidth"
+        Me.ribWidth.Maximum = New Decimal(New Integer() {100000, 0, 0, 0})
         Me.ribWidth.Size = New System.Drawing.Size(76, 22)
         Me.Label17.Location = New System.Drawing.Point(0, 32)
         Me.Label17.Name = "Label17"
@@ -478,6 +479,7 @@ Partial Class FormApp
         Me.Label17.Text = "Height"
         Me.ribHeight.Location = New System.Drawing.Point(52, 30)
         Me.ribHeight.Name = "ribHeight"
+        Me.ribHeight.Maximum = New Decimal(New Integer() {100000, 0, 0, 0})
         Me.ribHeight.Size = New System.Drawing.Size(76, 22)
         Me.RibbonGroupParentAlignment.Controls.AddRange(New System.Windows.Forms.Control() {Me.ribParentAlignmentLabel, Me.ribParentAlignmentNone, Me.ribParentAlignmentCenter, Me.Label12, Me.ribParentAlignmentLeft, Me.ribParentAlignmentRight})
         Me.RibbonGroupParentAlignment.Name = "RibbonGroupParentAlignment"
@@ -552,6 +554,7 @@ Partial Class FormApp
         Me.Label3.Text = "Left"
         Me.ribMarginLeft.Location = New System.Drawing.Point(50, 2)
         Me.ribMarginLeft.Name = "ribMarginLeft"
+        Me.ribMarginLeft.Maximum = New Decimal(New Integer() {1000, 0, 0, 0})
         Me.ribMarginLeft.Size = New System.Drawing.Size(66, 22)
         Me.Label4.Location = New System.Drawing.Point(120, 4)
         Me.Label4.Name = "Label4"
@@ -559,6 +562,7 @@ Partial Class FormApp
         Me.Label4.Text = "Right"
         Me.ribMarginRight.Location = New System.Drawing.Point(170, 2)
         Me.ribMarginRight.Name = "ribMarginRight"
+        Me.ribMarginRight.Maximum = New Decimal(New Integer() {1000, 0, 0, 0})
         Me.ribMarginRight.Size = New System.Drawing.Size(66, 22)
         Me.Label5.Location = New System.Drawing.Point(0, 32)
         Me.Label5.Name = "Label5"
@@ -566,6 +570,7 @@ Partial Class FormApp
         Me.Label5.Text = "Top"
         Me.ribMarginTop.Location = New System.Drawing.Point(50, 30)
         Me.ribMarginTop.Name = "ribMarginTop"
+        Me.ribMarginTop.Maximum = New Decimal(New Integer() {1000, 0, 0, 0})
         Me.ribMarginTop.Size = New System.Drawing.Size(66, 22)
         Me.Label6.Location = New System.Drawing.Point(120, 32)
         Me.Label6.Name = "Label6"
@@ -573,6 +578,7 @@ Partial Class FormApp
         Me.Label6.Text = "Bottom"
         Me.ribMarginBottom.Location = New System.Drawing.Point(170, 30)
         Me.ribMarginBottom.Name = "ribMarginBottom"
+        Me.ribMarginBottom.Maximum = New Decimal(New Integer() {1000, 0, 0, 0})
         Me.ribMarginBottom.Size = New System.Drawing.Size(66, 22)
         Me.RibbonGroupPadding.Controls.AddRange(New System.Windows.Forms.Control() {Me.Panel5})
         Me.RibbonGroupPadding.Name = "RibbonGroupPadding"
@@ -589,6 +595,7 @@ Partial Class FormApp
         Me.Label8.Text = "Left"
         Me.ribPaddingLeft.Location = New System.Drawing.Point(50, 2)
         Me.ribPaddingLeft.Name = "ribPaddingLeft"
+        Me.ribPaddingLeft.Maximum = New Decimal(New Integer() {1000, 0, 0, 0})
         Me.ribPaddingLeft.Size = New System.Drawing.Size(66, 22)
         Me.Label9.Location = New System.Drawing.Point(120, 4)
         Me.Label9.Name = "Label9"
@@ -596,6 +603,7 @@ Partial Class FormApp
         Me.Label9.Text = "Right"
         Me.ribPaddingRight.Location = New System.Drawing.Point(170, 2)
         Me.ribPaddingRight.Name = "ribPaddingRight"
+        Me.ribPaddingRight.Maximum = New Decimal(New Integer() {1000, 0, 0, 0})
         Me.ribPaddingRight.Size = New System.Drawing.Size(66, 22)
         Me.Label10.Location = New System.Drawing.Point(0, 32)
         Me.Label10.Name = "Label10"
@@ -603,6 +611,7 @@ Partial Class FormApp
         Me.Label10.Text = "Top"
         Me.ribPaddingTop.Location = New System.Drawing.Point(50, 30)
         Me.ribPaddingTop.Name = "ribPaddingTop"
+        Me.ribPaddingTop.Maximum = New Decimal(New Integer() {1000, 0, 0, 0})
         Me.ribPaddingTop.Size = New System.Drawing.Size(66, 22)
         Me.Label11.Location = New System.Drawing.Point(120, 32)
         Me.Label11.Name = "Label11"
@@ -610,6 +619,7 @@ Partial Class FormApp
         Me.Label11.Text = "Bottom"
         Me.ribPaddingBottom.Location = New System.Drawing.Point(170, 30)
         Me.ribPaddingBottom.Name = "ribPaddingBottom"
+        Me.ribPaddingBottom.Maximum = New Decimal(New Integer() {1000, 0, 0, 0})
         Me.ribPaddingBottom.Size = New System.Drawing.Size(66, 22)
         Me.RibbonGroup32.Controls.AddRange(New System.Windows.Forms.Control() {Me.ribHomeLink, Me.ribTextNextLink, Me.Separator5, Me.ribTextStripEncoding, Me.PictureBox1})
         Me.RibbonGroup32.Name = "RibbonGroup32"

@@ -1,4 +1,5 @@
 Imports System.Drawing
+Imports System.Windows.Forms
 Imports LMWebCreatorKernelRes11
 
 ' J43-J49: the Format tab's arrange commands, their enable rules, and z-order.
@@ -71,6 +72,22 @@ Public Class ArrangeTests
         WithTwo(Sub(doc, a, b)
                     m_app.Click(Rib(button))
                     Assert.Equal(New Size(w, h), Box(doc, b).Size)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LayoutBoxesKeepPageSizedValuesTypedIntoThem()
+        WithDoc(Sub(doc)
+                    Dim app = m_app.App
+                    Dim typed = m_app.UIGet(Function() {app.ribWidth, app.ribHeight, app.ribMarginLeft, app.ribPaddingBottom}.Select(
+                                                Function(box)
+                                                    Dim editor = box.Controls.OfType(Of NumericUpDown)().Single()
+                                                    editor.Controls.OfType(Of TextBox)().Single().Text = "333"
+                                                    ' Leaving the box takes what was typed.
+                                                    GetType(UpDownBase).GetMethod("ValidateEditText", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(editor, Nothing)
+                                                    Return box.Value
+                                                End Function).ToArray())
+                    Assert.Equal({333D, 333D, 333D, 333D}, typed)
                 End Sub)
     End Sub
 
