@@ -1100,7 +1100,7 @@ Public Class FormToolPages
     Private Sub butFindNext_Click(sender As Object, e As EventArgs) Handles butFindNext.Click
         Dim charat As Integer = 0
         If ListBoxPages.SelectedIndex >= 0 Then
-            charat = ListBoxPages.SelectedIndex + 1
+            charat = (ListBoxPages.SelectedIndex + 1) Mod ListBoxPages.Items.Count
             ListBoxPages.Invalidate(ListBoxPages.GetItemRectangle(ListBoxPages.SelectedIndex))
         End If
         Dim startat As Integer = charat

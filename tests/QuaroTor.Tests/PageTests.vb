@@ -215,7 +215,7 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub PagesPanelFindNextSelectsTheMatchingPage()
+    Public Sub PagesPanelFindNextSelectsTheMatchingPageAndWrapsFromTheLast()
         Dim doc = m_app.OpenNewEditableDocument("J64c")
         Try
             Site.AddPage(m_app, doc, "contact")
@@ -224,6 +224,15 @@ Public Class PageTests
             m_app.UI(Sub() panel.txtFind.Text = "ZEB")
             m_app.Click(panel.butFindNext)
             Assert.EndsWith("zebra.pag", m_app.UIGet(Function() CStr(panel.ListBoxPages.SelectedItem)))
+            ' From the last page the search wraps to the top, here to the first page.
+            Dim first = m_app.UIGet(Function()
+                                        panel.ListBoxPages.ClearSelected()
+                                        panel.ListBoxPages.SelectedIndex = panel.ListBoxPages.Items.Count - 1
+                                        panel.txtFind.Text = Path.GetFileNameWithoutExtension(CStr(panel.ListBoxPages.Items(0)))
+                                        Return CStr(panel.ListBoxPages.Items(0))
+                                    End Function)
+            m_app.Click(panel.butFindNext)
+            Assert.Equal(first, m_app.UIGet(Function() CStr(panel.ListBoxPages.SelectedItem)))
         Finally
             m_app.CloseDocuments()
         End Try
