@@ -17,8 +17,6 @@ Public Class FormActivation2
     Private _isOk As Boolean
 
 
-    Private Declare Function GetTickCount Lib "Kernel32" () As Integer
-
     Public Sub New(ByVal lic As LMHypAppWRP11.CLMLicence, ByRef kern As LMHypKernelWrp11.CLMKernel, resManApp As Resources.ResourceManager)
         MyBase.New()
 
@@ -103,7 +101,7 @@ Public Class FormActivation2
     End Sub
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         ' Milliseconds since the check started, e.g. 1500 after three 500 ms ticks.
-        Dim diff As Integer = GetTickCount() - m_start
+        Dim diff As Integer = Environment.TickCount - m_start
         'set progress bar
         Try
             ' Setting Value above Maximum throws once diff passes CHK_TIMEOUT; that exception is
@@ -171,7 +169,7 @@ Public Class FormActivation2
             Dim res As LMWebCreatorKernelRes11.ApiClient = New LMWebCreatorKernelRes11.ApiClient()
             Dim isOk As Task(Of Boolean) = res.CheckOk()
 
-            m_start = GetTickCount()
+            m_start = Environment.TickCount
 
             Timer1.Start()
 

@@ -14,10 +14,6 @@ Public Class FormRegLogin
 
     Public m_ResMan As New ResourceManager("QuaroTor.strings", [GetType]().Assembly)
 
-    ' The GetTickCount Function measures the time, in milliseconds, 
-    ' that has elapsed since Windows was started.
-    Private Declare Function GetTickCount Lib "Kernel32" () As Integer
-
     Public Sub New(ByRef kern As LMHypKernelWrp11.CLMKernel)
 
         ' Cet appel est requis par le concepteur.
@@ -108,10 +104,10 @@ Public Class FormRegLogin
         End Try
 
         Cursor = Cursors.WaitCursor
-        Dim wt = GetTickCount()
+        Dim wt = Environment.TickCount
         Do Until commDone
             Application.DoEvents()
-            If GetTickCount() - wt > 15000 Then Exit Do
+            If Environment.TickCount - wt > 15000 Then Exit Do
         Loop
         Cursor = Cursors.Default
 

@@ -35,13 +35,18 @@ Public Class LicenceTests
     End Sub
 
     <Fact>
-    Public Sub OnlineActivationFindsNoServiceAndSkipCloses()
-        m_app.AnswerNextDialog(Sub(f) RaiseClick(CType(f, FormActivation2).butSkip))
+    Public Sub OnlineActivationWaitsForTheServiceAndSkipCloses()
+        Dim checking As Boolean
+        m_app.AnswerNextDialog(Sub(f)
+                                   checking = CType(f, FormActivation2).panCheckCon.Visible
+                                   RaiseClick(CType(f, FormActivation2).butSkip)
+                               End Sub)
         Dim result As DialogResult = m_app.UIGet(Function()
                                                      Using f As New FormActivation2(KernelCtx.Licence, KernelCtx.BidonKernel, AppCtx.ResManApp)
                                                          Return f.ShowDialog(m_app.App)
                                                      End Using
                                                  End Function)
+        Assert.True(checking)
         Assert.Equal(DialogResult.Cancel, result)
         Assert.False(CoreCtx.LicenseIsValid)
     End Sub
@@ -64,6 +69,32 @@ Public Class LicenceTests
                                                  End Function)
         Assert.Equal(DialogResult.None, result)
         Assert.Contains(Res(messageKey), m_app.Answered.Last())
+        Assert.False(CoreCtx.LicenseIsValid)
+    End Sub
+
+    <Fact>
+    Public Sub RetrieveMyActivationShowsTheRefusal()
+        Dim errors = m_app.Errors.Count
+        Dim nested = Site.Nested.Count
+        Site.AnswerLater(m_app, Sub(f)
+                                    Dim login = CType(f, FormRegLogin)
+                                    login.TextSERIALNO1.Text = "ABCD"
+                                    login.TextSERIALNO2.Text = "1234"
+                                    login.TextSERIALNO3.Text = "5678"
+                                    login.TextEmail.Text = "john@example.com"
+                                    Using Site.AnswerNested(login, DialogResult.OK)
+                                        Site.Press(login.ButOK)
+                                    End Using
+                                    login.DialogResult = DialogResult.Cancel
+                                End Sub)
+        m_app.UI(Sub()
+                     Using f As New FormRegister(KernelCtx.BidonKernel, KernelCtx.Licence, AppCtx.ResManApp)
+                         GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.LinkLabel1, {New LinkLabelLinkClickedEventArgs(f.LinkLabel1.Links(0))})
+                     End Using
+                 End Sub)
+        Assert.Equal(nested + 1, Site.Nested.Count)
+        Assert.Contains(Res("RES_SERIAL_EMAIL_NOTFOUND"), Site.Nested.Last())
+        Assert.Equal(errors, m_app.Errors.Count)
         Assert.False(CoreCtx.LicenseIsValid)
     End Sub
 
