@@ -28,7 +28,7 @@ Public Class FormAbout
         LMWebCreatorKernelRes11.VBHelpers.LMInitControls(Me.Controls, m_kernel)
         ' Mid keeps the trailing backslash, so "C:\App\x.exe" becomes "C:\App\logo mobile
         ' small.jpg".
-        Dim PosB As Object = InStrRev(Application.ExecutablePath, "\")
+        Dim PosB As Object = InStrRev(Application.ExecutablePath, IO.Path.DirectorySeparatorChar)
         Dim strLogoPath As Object = Mid(Application.ExecutablePath, 1, PosB) + "logo mobile small.jpg"
         If LMWebCreatorCommon.CoreCtx.IsMobile Then
             PictureBox1.Image = System.Drawing.Image.FromFile(strLogoPath)

@@ -48,7 +48,7 @@ Public Class FormActivation2
         ' Async Sub, so the constructor returns at the first Await while the check is still
         ' pending.
         DoActivate()
-        Dim InstallDir = InStrRev(Application.ExecutablePath, "\")
+        Dim InstallDir = InStrRev(Application.ExecutablePath, IO.Path.DirectorySeparatorChar)
         Dim strimage = Mid(Application.ExecutablePath, 1, InstallDir) + "logo mobile small.jpg"
 
 

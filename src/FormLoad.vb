@@ -18,7 +18,7 @@ Public Class FormLoad
     Public Sub New(ByVal ismobile As Boolean)
         InitializeComponent()
         ' The index includes the backslash, so "C:\App\x.exe" gives "C:\App\logo mobile.jpg".
-        Dim index = InStrRev(Application.ExecutablePath, "\")
+        Dim index = InStrRev(Application.ExecutablePath, IO.Path.DirectorySeparatorChar)
         Dim fic = Mid(Application.ExecutablePath, 1, index) + "logo mobile.jpg"
         If (ismobile) Then
             ' Image.FromFile throws if the logo file is missing.
