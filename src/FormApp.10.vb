@@ -607,6 +607,7 @@ Partial Public Class FormApp
         UpdateToolbarPadding()
         UpdateToolbarDimensions()
         UpdateToolbarDocking()
+        UpdateToolbarParentAlignment()
         UpdateToolbarAddToParent()
 
         If Me.FormDocument Is Nothing Then

@@ -13,6 +13,8 @@ Namespace Global.LMHypAppWRP11
 
         Public Sub Initialise(owner As Object, regBaseKey As String, environment As String, exePath As String, appName As String, comName As String, wrpName As String, flags As Integer, isMobile As Boolean, versionTag As String)
             LMSettings.SetRegKeyBase(regBaseKey)
+            ' The engine makes its environment key, where the program's dialogs keep their settings.
+            Microsoft.Win32.Registry.CurrentUser.CreateSubKey(LMSettings.RegKeyBase & environment).Close()
             Me.AppName = appName
             Me.Environment = environment
             Me.ExecutablePath = exePath

@@ -268,8 +268,9 @@ Namespace Global.LMHypKernelWrp11
             Dim ax = fx, ay = fy, aw = fw, ah = fh
             ex = ax + CInt(margin_left)
             ey = ay + CInt(margin_top)
-            ew = Math.Max(1, aw - CInt(padding_left + padding_right))
-            eh = Math.Max(1, ah - CInt(padding_top + padding_bottom))
+            ew = aw - CInt(padding_left + padding_right)
+            eh = ah - CInt(padding_top + padding_bottom)
+            If ew < 1 OrElse eh < 1 Then Throw New ArgumentOutOfRangeException(If(ew < 1, NameOf(fw), NameOf(fh)), "The element's width and height must be at least 1.")
         End Sub
 
         Public Function GetParentObject() As CLMObject
