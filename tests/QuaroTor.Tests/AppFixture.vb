@@ -44,7 +44,10 @@ Public Class AppFixture
         Directory.CreateDirectory(Root)
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Root, "config"))
         Environment.SetEnvironmentVariable("HOME", Root)
-        CopyData(Path.Combine(Path.GetDirectoryName(GetType(AppFixture).Assembly.Location), "Lib"), Path.Combine(AppFolder, "Lib"))
+        Dim shipped As String = Path.GetDirectoryName(GetType(AppFixture).Assembly.Location)
+        CopyData(Path.Combine(shipped, "Lib"), Path.Combine(AppFolder, "Lib"))
+        CopyData(shipped, AppFolder, "*.ico", SearchOption.TopDirectoryOnly)
+        CopyData(shipped, AppFolder, "logo *.jpg", SearchOption.TopDirectoryOnly)
         Dim ready As New ManualResetEventSlim()
         m_thread = New Thread(Sub() RunApp(ready))
         m_thread.SetApartmentState(ApartmentState.STA)
@@ -55,12 +58,12 @@ Public Class AppFixture
     End Sub
 
     ''' <summary>
-    ''' The program reads its data (Lib\) beside Application.ExecutablePath, which in a test run is the
+    ''' The program reads its data (Lib\, the mobile edition's icon and logos) beside Application.ExecutablePath, which in a test run is the
     ''' test host's folder, not QuaroTor.exe's: the shipped data files, beside the test assembly, are copied there when newer.
     ''' </summary>
-    Private Shared Sub CopyData(source As String, target As String)
+    Private Shared Sub CopyData(source As String, target As String, Optional pattern As String = "*", Optional depth As SearchOption = SearchOption.AllDirectories)
         If String.Equals(Path.GetFullPath(source), Path.GetFullPath(target), StringComparison.Ordinal) Then Return
-        For Each file As String In Directory.GetFiles(source, "*", SearchOption.AllDirectories)
+        For Each file As String In Directory.GetFiles(source, pattern, depth)
             Dim dest As String = Path.Combine(target, file.Substring(source.Length + 1))
             If IO.File.Exists(dest) AndAlso IO.File.GetLastWriteTimeUtc(dest) >= IO.File.GetLastWriteTimeUtc(file) Then Continue For
             Directory.CreateDirectory(Path.GetDirectoryName(dest))
@@ -266,7 +269,7 @@ Public Class AppFixture
                          f.UpdateListPages()
                          App.UpdateProjectRibbon()
                          App.UpdateRibPages()
-                         App.m_FormBarBlocs.Init()
+                         If Not LMWebCreatorCommon.CoreCtx.IsMobile Then App.m_FormBarBlocs.Init()
                          App.UpdateRibPalette()
                          Return f
                      End Function)
