@@ -277,9 +277,19 @@ Public Class AppFixture
         Return OpenEditableDocument(NewProjectFile(name))
     End Function
 
-    ''' <summary>Closes every document window through the program's File > Close handler.</summary>
+    ''' <summary>Closes every document window through the program's File > Close handler, dropping unsaved changes.</summary>
     Public Sub CloseDocuments()
-        UI(Sub() App.ribFileClose_Click(Nothing, EventArgs.Empty))
+        UI(Sub()
+               AnswerUnsaved()
+               App.ribFileClose_Click(Nothing, EventArgs.Empty)
+           End Sub)
+    End Sub
+
+    ''' <summary>Answers No to the save question of each document window that will ask it when closed.</summary>
+    Private Sub AnswerUnsaved()
+        For Each f As FormDocument In App.MdiChildren.OfType(Of FormDocument)().Where(Function(d) d.m_allowClose AndAlso d.m_kernel.NeedSave)
+            AnswerNextDialog(DialogResult.No)
+        Next
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -290,6 +300,7 @@ Public Class AppFixture
                                                For Each f As FormDocument In App.MdiChildren.OfType(Of FormDocument)()
                                                    f.m_allowClose = True
                                                Next
+                                               AnswerUnsaved()
                                                App.Close()
                                            End Sub))
             End If
