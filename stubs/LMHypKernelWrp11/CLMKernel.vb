@@ -395,12 +395,12 @@ Namespace Global.LMHypKernelWrp11
             Next
         End Sub
 
-        ''' <summary>Saves the selection as a new block folder (objects, meta.txt, thumbnail.png) under a folder; returns the block folder.</summary>
+        ''' <summary>Saves the selection as a new block folder (objects, meta.txt, thumbnail.png) under a project folder's Blocs; returns the block folder.</summary>
         Public Function CopyToRepository(folder As String) As String
             Dim sel = Selected()
             CopySelection()
             If sel.Count = 0 Then Return ""
-            Dim block = IO.Path.Combine(LocalPath(folder), "Bloc" & DateTime.Now.ToString("yyyyMMddHHmmss"))
+            Dim block = IO.Path.Combine(LocalPath(folder), "Blocs", "Bloc" & DateTime.Now.ToString("yyyyMMddHHmmss"))
             IO.Directory.CreateDirectory(block)
             Dim left = sel.Min(Function(o) o.x), top = sel.Min(Function(o) o.y)
             Dim tmp = IO.Path.GetTempFileName()

@@ -65,19 +65,11 @@ Namespace Global.LMHypKernelWrp11
             m_kernel.PushUndo()
         End Sub
 
-        ''' <summary>Reads a project file; a missing one is created there as a one-page project.</summary>
+        ''' <summary>Reads a project file; a missing one leaves Version 0 (not loaded).</summary>
         Public Sub LoadFile(file As String)
             file = CLMKernel.LocalPath(file)
             m_version = 0
-            If Not IO.File.Exists(file) Then
-                Try
-                    CreateMinimal(file)
-                Catch ex As IO.IOException
-                    Return
-                Catch ex As UnauthorizedAccessException
-                    Return
-                End Try
-            End If
+            If Not IO.File.Exists(file) Then Return
             m_filename = file
             Dim sections = LMHypAppWRP11.TextFormat.ReadSections(m_filename)
             Dim project = sections.FirstOrDefault(Function(s) s.Key = "project").Value
@@ -110,13 +102,5 @@ Namespace Global.LMHypKernelWrp11
             If path <> "" AndAlso Folder <> "" AndAlso path.StartsWith(Folder & IO.Path.DirectorySeparatorChar, StringComparison.OrdinalIgnoreCase) Then Return path.Substring(Folder.Length + 1)
             Return path
         End Function
-
-        Private Sub CreateMinimal(file As String)
-            Dim folder = IO.Path.GetDirectoryName(file)
-            Dim page As New LMHypPageWRP11.CLMPage(Nothing, IO.Path.Combine(folder, "index.pag"))
-            CLMKernel.WritePage(page, page.Filename)
-            Dim p As New CLMProject(Nothing) With {.FirstPageFilename = page.Filename, .startPage = "index.html"}
-            p.SaveFile(file)
-        End Sub
     End Class
 End Namespace

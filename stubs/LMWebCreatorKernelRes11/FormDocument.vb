@@ -242,7 +242,9 @@ Namespace Global.LMWebCreatorKernelRes11
                 Dim app = If(QuaroTor.KernelCtx.HasInstance, QuaroTor.KernelCtx.FormApp, Nothing)
                 If app IsNot Nothing AndAlso app.FormDocument Is Me AndAlso app.m_FormBarListElements IsNot Nothing Then app.m_FormBarListElements.UcObjectTree1.SelectionChanged(names)
                 If app IsNot Nothing AndAlso app.FormDocument Is Me AndAlso app.m_UcElement IsNot Nothing Then app.m_UcElement.SwapSelectedObject(If(names.Length = 1, names(0), Nothing))
+                If app IsNot Nothing AndAlso app.FormDocument Is Me AndAlso app.m_FormBarListElements IsNot Nothing Then app.m_FormBarListElements.RefreshListCOMs()
                 Context.RaiseMustRefreshTextToolBar()
+                If app IsNot Nothing AndAlso app.FormDocument Is Me Then app.UpdateToolbarEditText()
             End If
         End Sub
 
@@ -251,8 +253,25 @@ Namespace Global.LMWebCreatorKernelRes11
             LMWebCreatorCommon.Context.AppCtx.Doc = Context
         End Sub
 
+        ''' <summary>
+        ''' With unsaved changes, asks whether to save them: Yes saves, No drops them, Cancel keeps the window.
+        ''' Closing with the main window (Exit), a kept window refuses until the main window's own closing,
+        ''' which reads m_allowClose, is over.
+        ''' </summary>
         Protected Overrides Sub OnFormClosing(e As FormClosingEventArgs)
             e.Cancel = Not m_allowClose
+            If Not e.Cancel AndAlso m_kernel.NeedSave Then
+                Select Case MsgBox("Save the changes to " & Text & "?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, LMWebCreatorCommon.Context.CoreCtx.ResManApp.GetString("RES_APPNAME"))
+                    Case MsgBoxResult.Yes
+                        e.Cancel = m_kernel.IsSave() = 0
+                    Case MsgBoxResult.Cancel
+                        e.Cancel = True
+                End Select
+                If e.Cancel AndAlso e.CloseReason = CloseReason.MdiFormClosing Then
+                    m_allowClose = False
+                    BeginInvoke(New Action(Sub() m_allowClose = True))
+                End If
+            End If
             MyBase.OnFormClosing(e)
         End Sub
 
@@ -375,7 +394,7 @@ Namespace Global.LMWebCreatorKernelRes11
             AddObject("LMIMG")
         End Sub
         Public Sub MenuItemAddButton_Click(sender As Object, e As EventArgs)
-            AddObject("LMBut")
+            AddObject("LMBUTTON")
         End Sub
         Public Sub MenuItemAddMenuSystemDeprecated_Click(sender As Object, e As EventArgs)
             AddObject("LMMENUSYSTEM")
@@ -398,15 +417,17 @@ Namespace Global.LMWebCreatorKernelRes11
         Public Sub MenuItemAddLine_Click(sender As Object, e As EventArgs)
             AddObject("LMLINE")
         End Sub
-        ' The web object, gallery, calendar and blog buttons name no object type; their later
-        ' handlers (NavbarGroupData, NavbarGroupDeprecated) insert nothing either.
         Public Sub MenuItemAddWebObject_Click(sender As Object, e As EventArgs)
+            AddObject("LMWEBOBJECT")
         End Sub
         Public Sub MenuItemAddGalerieDeprecated_Click(sender As Object, e As EventArgs)
+            AddObject("LMGALLERY")
         End Sub
         Public Sub MenuItemAddBlogCalendarDeprecated_Click(sender As Object, e As EventArgs)
+            AddObject("LMCALENDAR")
         End Sub
         Public Sub MenuItemAddBlogDeprecated_Click(sender As Object, e As EventArgs)
+            AddObject("LMBLOG")
         End Sub
 
         Public Sub MenuItemUndo_Click(sender As Object, e As EventArgs)

@@ -28,6 +28,11 @@ Public Class InsertTests
     <InlineData("ribObjTabCtl", "LMTABCTL", 1)>
     <InlineData("ribObjForm", "LMSimpleForm", 0)>
     <InlineData("ribObjFooter", "LMFooter", 0)>
+    <InlineData("ribObjButton", "LMBUTTON", 0)>
+    <InlineData("ribObjWeb", "LMWEBOBJECT", 0)>
+    <InlineData("ribObjGalleryDeprecated", "LMGALLERY", 0)>
+    <InlineData("ribObjCalendarDeprecated", "LMCALENDAR", 0)>
+    <InlineData("ribObjBlogDeprecated", "LMBLOG", 0)>
     Public Sub ObjectBarElementAddsItsTypeAndFirstSection(button As String, type As String, sections As Integer)
         WithDoc(Sub(doc)
                     m_app.Click(Rib(button))
@@ -64,7 +69,7 @@ Public Class InsertTests
     End Sub
 
     <Fact>
-    Public Sub CustomBlockIsSavedAddedToThePageAndDeleted()
+    Public Sub CustomBlockIsSavedKeptWithTheProjectAddedToThePageAndDeleted()
         WithDoc(Sub(doc)
                     Dim blocs As QuaroTor.UserBlocs = m_app.App.m_FormBarBlocs.UserBlocs1
                     Add(doc, "LMPANEL")
@@ -72,8 +77,10 @@ Public Class InsertTests
                     m_app.Click(m_app.App.ribHomeSelectAll)
                     ShowPanel(blocs.ButAddCustom)
                     m_app.UI(Sub() blocs.ButAddCustom.PerformClick())
+                    m_app.UI(Sub() m_app.App.m_FormBarBlocs.Init())
                     Dim dir As String = m_app.UIGet(Function() Assert.Single(blocs.ListViewCustom.Items.Cast(Of ListViewItem)).Tag.dir)
                     Assert.True(File.Exists(Path.Combine(dir, "objects.lmb")))
+                    m_app.UI(Sub() blocs.ListViewCustom.Items(0).Selected = True)
                     m_app.UI(Sub() blocs.ButAddToPageFromCustom.PerformClick())
                     Assert.Equal({"Panel1", "Box1", "Panel2", "Box2"}, Names(doc))
                     m_app.UI(Sub() blocs.ListViewCustom.Items(0).Selected = True)

@@ -150,6 +150,30 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub PropertiesTabShowsTheSelectedObjectAndTakesAnEdit()
+        Dim doc = m_app.OpenNewEditableDocument("J94b")
+        Try
+            Dim objs = AddTexts(doc, 2)
+            SelectInTree(objs(0).objectname)
+            Dim grid = m_app.App.m_UcElement.PropertyGrid
+            m_app.UI(Sub()
+                         m_app.App.m_UcElement.TabControl1.SelectedTab = m_app.App.m_UcElement.TabPropertyGrid
+                         Dim item As GridItem = grid.SelectedGridItem
+                         While item.Parent IsNot Nothing
+                             item = item.Parent
+                         End While
+                         Dim text = item.GridItems.Cast(Of GridItem)().SelectMany(Function(g) {g}.Concat(g.GridItems.Cast(Of GridItem)())).First(Function(g) g.Label = "Text")
+                         Assert.Equal(objs(0).objectname, CStr(text.Value))
+                         text.GetType().GetMethod("SetValue").Invoke(text, {"Edited", Nothing})
+                     End Sub)
+            Assert.Equal("Edited", m_app.UIGet(Function() objs(0).Text))
+        Finally
+            m_app.CloseDocuments()
+        End Try
+        Assert.Empty(m_app.Errors)
+    End Sub
+
+    <Fact>
     Public Sub DocumentMenuOffersTheObjectsUnderTheCursor()
         Dim doc = m_app.OpenNewEditableDocument("J95")
         Try

@@ -126,6 +126,26 @@ Public Class ProjectFileTests
     End Sub
 
     <Fact>
+    Public Sub ExitAndCloseAskToSaveUnsavedChanges()
+        Dim doc = m_app.OpenNewEditableDocument("Unsaved")
+        Dim pag As String = Path.Combine(Path.GetDirectoryName(doc.Context.Project.Filename), "index.pag")
+        Try
+            m_app.Click(m_app.App.ribObjText)
+            m_app.AnswerNextDialog(DialogResult.Cancel)
+            m_app.Click(m_app.App.ribFileExit2)
+            Assert.Contains("Save the changes", m_app.Answered.Last())
+            Assert.True(m_app.UIGet(Function() m_app.App.Visible AndAlso Not doc.IsDisposed))
+            m_app.AnswerNextDialog(DialogResult.Yes)
+            m_app.Click(m_app.App.ribFileClose2)
+            Assert.True(m_app.UIGet(Function() doc.IsDisposed))
+            Assert.Contains("ObjType=LMTXT", File.ReadAllText(pag))
+        Finally
+            m_app.CloseDocuments()
+        End Try
+        Assert.Empty(m_app.Errors)
+    End Sub
+
+    <Fact>
     Public Sub PrintAsksForAPrinterAndDrawsTheOpenPage()
         m_app.OpenNewEditableDocument("Print")
         Dim preview As New PreviewPrintController()
@@ -178,6 +198,16 @@ Public Class ProjectFileTests
         Assert.Null(OpenProject())
         Assert.False(Directory.Exists(dir & "_V8"))
 
+        Assert.Empty(m_app.Errors)
+    End Sub
+
+    <Fact>
+    Public Sub MissingProjectFileIsReportedNotCreated()
+        Dim lwc As String = Path.Combine(m_app.Root, "missing_" & Guid.NewGuid().ToString("N"), "Typo.lwc")
+        OpenWithPrompt(lwc, DialogResult.No)
+        Assert.Contains(strings.RES_ERROR_LOADING_PROJECT_FILE_TEXT, m_app.Answered.Last())
+        Assert.Null(OpenProject())
+        Assert.False(File.Exists(lwc))
         Assert.Empty(m_app.Errors)
     End Sub
 

@@ -112,6 +112,20 @@ Public Class TextFormatTests
     End Sub
 
     <Fact>
+    Public Sub SelectingATextShowsItsFontInTheRibbon()
+        WithText(Sub(doc, o)
+                     m_app.UI(Sub()
+                                  o.RaiseTextToolbarEvent(5, "Georgia")
+                                  o.RaiseTextToolbarEvent(6, "24")
+                              End Sub)
+                     Add(doc, "LMTXT")
+                     Assert.Equal({"* Arial", "12"}, m_app.UIGet(Function() {m_app.App.ribTextFontCombo.Text, m_app.App.ribTextFontSizeCombo.Text}))
+                     SelectOnly(doc, o.objectname)
+                     Assert.Equal({"* Georgia", "24"}, m_app.UIGet(Function() {m_app.App.ribTextFontCombo.Text, m_app.App.ribTextFontSizeCombo.Text}))
+                 End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ColourComboSendsTheColourComponents()
         WithText(Sub(doc, o)
                      m_app.UI(Sub() m_app.App.ribTextColorCombo.SelectedIndex = 2)
