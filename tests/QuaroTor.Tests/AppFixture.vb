@@ -202,6 +202,51 @@ Public Class AppFixture
         End SyncLock
     End Sub
 
+    ''' <summary>The next modal dialog that opens is activated, as the window manager activates a new window, which
+    ''' starts the work a progress dialog (FormConvertProject) runs from Activated on a worker thread; the UI thread
+    ''' then waits, at most a minute, until that work has ended. That worker loads the pages into the
+    ''' document window, whose controls, under Mono's X11 driver, hang or crash the program while the UI thread reads X
+    ''' events at the same time: so the answer runs at the dialog's first activation, before its Activated handler,
+    ''' when that comes before the answering tick.</summary>
+    Public Sub AnswerNextProgressDialog()
+        Dim filter As ActivationFilter = Nothing
+        Dim answer As Action(Of Form) = Sub(f)
+                                            App.BeginInvoke(New Action(Sub() Application.RemoveMessageFilter(filter)))
+                                            Dim worked As New ManualResetEventSlim()
+                                            For Each field In f.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(System.ComponentModel.BackgroundWorker))
+                                                AddHandler CType(field.GetValue(f), System.ComponentModel.BackgroundWorker).DoWork, Sub() worked.Set()
+                                            Next
+                                            GetType(Form).GetMethod("OnActivated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {EventArgs.Empty})
+                                            worked.Wait(TimeSpan.FromMinutes(1))
+                                        End Sub
+        filter = New ActivationFilter(Sub(f)
+                                          SyncLock m_answers
+                                              If m_answers.Count = 0 OrElse m_answers.Peek() IsNot answer Then Return
+                                              m_answers.Dequeue()
+                                          End SyncLock
+                                          Answered.Add(TextOf(f))
+                                          answer(f)
+                                      End Sub)
+        AnswerNextDialog(answer)
+        UI(Sub() Application.AddMessageFilter(filter))
+    End Sub
+
+    ''' <summary>Calls activated with a modal dialog that has no result yet when its WM_ACTIVATE arrives.</summary>
+    Private Class ActivationFilter
+        Implements IMessageFilter
+        Private ReadOnly m_activated As Action(Of Form)
+
+        Public Sub New(activated As Action(Of Form))
+            m_activated = activated
+        End Sub
+
+        Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+            Dim f As Form = TryCast(Control.FromHandle(m.HWnd), Form)
+            If m.Msg = &H6 AndAlso m.WParam <> IntPtr.Zero AndAlso f IsNot Nothing AndAlso f.Modal AndAlso f.DialogResult = DialogResult.None Then m_activated(f)
+            Return False
+        End Function
+    End Class
+
     Private Sub Watch(sender As Object, e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If Not f.Modal OrElse Not f.Visible OrElse f.DialogResult <> DialogResult.None Then Continue For

@@ -1,4 +1,7 @@
 ' Save as / convert: BackupManager copies a project's folder and renames its main file.
+' In the app's collection: its Form, when it is the first control of the run, would bind Windows Forms' posting
+' (BackgroundWorker completions) to this test thread, which never reads them.
+<Collection(AppCollection.Name)>
 Public Class BackupManagerTests
     <Fact>
     Public Sub SaveAsCopiesFolderAndRenamesMainFile()

@@ -32,18 +32,6 @@ Public Class ProjectFileTests
         m_app.UI(Sub() m_app.App.OpenDocuments({lwc}))
     End Sub
 
-    ''' <summary>Answers the next dialog after the conversion progress window, which runs once activated and closes itself.</summary>
-    Private Sub AnswerAfterConversion(result As DialogResult, Optional ticks As Integer = 300)
-        m_app.AnswerNextDialog(Sub(f)
-                                   If Not TypeOf f Is FormConvertProject Then
-                                       f.DialogResult = result
-                                   ElseIf ticks > 0 Then
-                                       f.Activate()
-                                       AnswerAfterConversion(result, ticks - 1)
-                                   End If
-                               End Sub)
-    End Sub
-
     Private Shared Sub SetVersion(lwc As String, version As String)
         ' Version belongs to the [project] section, which [mask] sections may follow.
         File.WriteAllLines(lwc, File.ReadAllLines(lwc).Where(Function(l) Not l.StartsWith("Version=")).SelectMany(Function(l) If(l = "[project]" AndAlso version IsNot Nothing, {l, "Version=" & version}, {l})))
@@ -170,7 +158,7 @@ Public Class ProjectFileTests
     End Sub
 
     <Fact>
-    Public Sub OldProjectIsLeftAloneWhenTheUserCancelsTheConversion()
+    Public Sub OldProjectIsConvertedIntoAV8CopyWhenTheUserAgrees()
         Dim lwc As String = m_app.NewProjectFile("Old")
         SetVersion(lwc, "10020013")
         Dim dir As String = Path.GetDirectoryName(lwc)
@@ -178,6 +166,18 @@ Public Class ProjectFileTests
         Assert.Null(OpenProject())
         Assert.False(Directory.Exists(dir & "_V8"))
 
+        m_app.AnswerNextDialog(DialogResult.OK)
+        m_app.AnswerNextProgressDialog()
+        m_app.AnswerNextDialog(DialogResult.OK)
+        m_app.UI(Sub() m_app.App.OpenDocuments({lwc}))
+        Try
+            Dim copy As String = Path.Combine(dir & "_V8", "Old_V8.lwc")
+            Assert.Equal(copy, OpenProject())
+            Assert.Contains("Version=11000000", File.ReadAllText(copy))
+            Assert.Contains("Version=10020013", File.ReadAllText(lwc))
+        Finally
+            m_app.CloseDocuments()
+        End Try
         Assert.Empty(m_app.Errors)
     End Sub
 

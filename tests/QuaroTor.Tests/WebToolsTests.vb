@@ -83,6 +83,7 @@ Public Class WebToolsTests
         Try
             Site.AddPage(m_app, doc, "other")
             m_app.Click(m_app.App.ribObjText)
+            m_app.AnswerNextProgressDialog()
             m_app.Click(m_app.App.ribWebRebuild)
             Site.AnswerLater(m_app, Sub(f)
                                         Dim s = CType(f, FormSiteMap)
@@ -101,10 +102,32 @@ Public Class WebToolsTests
     End Sub
 
     <Fact>
+    Public Sub MinifyShrinksStyleSheetsAndScripts()
+        Dim doc = m_app.OpenNewEditableDocument("J80")
+        Try
+            Directory.CreateDirectory(Web(doc, ""))
+            Dim css = "/* note */" & vbLf & "body  {" & vbLf & "  color : red;" & vbLf & "}" & vbLf
+            Dim js = "// note" & vbLf & "var  a = 1 ;" & vbLf & "/* block */ var b = ""x  y"";" & vbLf
+            File.WriteAllText(Web(doc, "site.css"), css)
+            File.WriteAllText(Web(doc, "site.js"), js)
+            m_app.Click(Site.Part(m_app, "ribWebMinify"))
+            Dim css2 = File.ReadAllText(Web(doc, "site.css"))
+            Dim js2 = File.ReadAllText(Web(doc, "site.js"))
+            Assert.True(css2.Length < css.Length AndAlso js2.Length < js.Length)
+            Assert.DoesNotContain("note", css2 & js2)
+            Assert.Contains("""x  y""", js2)
+        Finally
+            m_app.CloseDocuments()
+        End Try
+        Assert.Empty(m_app.Errors)
+    End Sub
+
+    <Fact>
     Public Sub UnusedWebFilesAreListedAndTheSelectedDeleted()
         Dim doc = m_app.OpenNewEditableDocument("J81")
         Try
             m_app.Click(m_app.App.ribObjText)
+            m_app.AnswerNextProgressDialog()
             m_app.Click(m_app.App.ribWebRebuild)
             Dim unused = Web(doc, "unused.png")
             File.WriteAllText(unused, "x")
@@ -127,6 +150,22 @@ Public Class WebToolsTests
             Assert.Contains(listed, Function(s) s.EndsWith("unused.png"))
             Assert.False(File.Exists(unused))
             Assert.True(File.Exists(Web(doc, "index.html")))
+        Finally
+            m_app.CloseDocuments()
+        End Try
+        Assert.Empty(m_app.Errors)
+    End Sub
+
+    <Fact>
+    Public Sub RebuildRegeneratesEveryPage()
+        Dim doc = m_app.OpenNewEditableDocument("J82")
+        Try
+            Site.AddPage(m_app, doc, "other")
+            m_app.Click(m_app.App.ribObjText)
+            m_app.AnswerNextProgressDialog()
+            m_app.Click(m_app.App.ribWebRebuild)
+            Assert.True(File.Exists(Web(doc, "index.html")))
+            Assert.True(File.Exists(Web(doc, "other.html")))
         Finally
             m_app.CloseDocuments()
         End Try
