@@ -166,6 +166,7 @@ Public Class MobileTests
     Public Sub RebuildWritesThePagesClosesItsProgressAndKeepsTheDocument()
         WithDoc(Sub(doc)
                     m_app.Click(m_app.App.ribFileSave2)
+                    m_app.AnswerNextProgressDialog()
                     m_app.Click(m_app.App.ribMCRegenerate)
                     m_app.WaitIdle()
                     Assert.False(m_app.UIGet(Function() Application.OpenForms.OfType(Of FormConvertProject)().Any()))
