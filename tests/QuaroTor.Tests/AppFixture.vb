@@ -325,6 +325,18 @@ Public Class AppFixture
         Return OpenEditableDocument(NewProjectFile(name))
     End Function
 
+    ''' <summary>Runs body on a fresh project opened editable (OpenNewEditableDocument), then closes it
+    ''' (CloseDocuments); no error dialog may have shown in the test run.</summary>
+    Public Sub WithNewDocument(name As String, body As Action(Of FormDocument))
+        Dim doc = OpenNewEditableDocument(name)
+        Try
+            body(doc)
+        Finally
+            CloseDocuments()
+        End Try
+        Assert.Empty(Errors)
+    End Sub
+
     ''' <summary>Closes every document window through the program's File > Close handler, dropping unsaved changes.</summary>
     Public Sub CloseDocuments()
         UI(Sub()

@@ -22,21 +22,17 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub TextAddedFromObjectBarIsSavedToThePage()
-        Dim doc = m_app.OpenNewEditableDocument("Issue7")
-        Try
-            Dim pag As String = Path.Combine(Path.GetDirectoryName(doc.Context.Project.Filename), "index.pag")
-            Assert.DoesNotContain("LMTXT", File.ReadAllText(pag))
+        m_app.WithNewDocument("Issue7", Sub(doc)
+                                            Dim pag As String = Path.Combine(Path.GetDirectoryName(doc.Context.Project.Filename), "index.pag")
+                                            Assert.DoesNotContain("LMTXT", File.ReadAllText(pag))
 
-            Assert.Same(doc, m_app.UIGet(Function() m_app.App.FormDocument))
-            m_app.Click(m_app.App.ribObjText)
-            Assert.Equal(1, m_app.UIGet(Function() doc.m_kernel.Page.Objects.Count))
-            Assert.DoesNotContain("LMTXT", File.ReadAllText(pag))
-            m_app.Click(m_app.App.ribFileSave2)
+                                            Assert.Same(doc, m_app.UIGet(Function() m_app.App.FormDocument))
+                                            m_app.Click(m_app.App.ribObjText)
+                                            Assert.Equal(1, m_app.UIGet(Function() doc.m_kernel.Page.Objects.Count))
+                                            Assert.DoesNotContain("LMTXT", File.ReadAllText(pag))
+                                            m_app.Click(m_app.App.ribFileSave2)
 
-            Assert.Contains("ObjType=LMTXT", File.ReadAllText(pag))
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+                                            Assert.Contains("ObjType=LMTXT", File.ReadAllText(pag))
+                                        End Sub)
     End Sub
 End Class

@@ -83,16 +83,12 @@ Public Class PageTests
 
     <Fact>
     Public Sub SwitchToPageWarnsOfAMissingFile()
-        Dim doc = m_app.OpenNewEditableDocument("J62")
-        Try
-            m_app.AnswerNextDialog(DialogResult.OK)
-            m_app.UI(Sub() m_app.App.SwitchToPage(Path.Combine(Site.Folder(doc), "gone.pag")))
-            Assert.Equal("index.pag", Site.CurrentPage(m_app, doc))
-            Assert.Contains(QuaroTor.AppCtx.ResManString.GetString("RES_PAGE_NOT_FOUND"), m_app.Answered.Last())
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithNewDocument("J62", Sub(doc)
+                                         m_app.AnswerNextDialog(DialogResult.OK)
+                                         m_app.UI(Sub() m_app.App.SwitchToPage(Path.Combine(Site.Folder(doc), "gone.pag")))
+                                         Assert.Equal("index.pag", Site.CurrentPage(m_app, doc))
+                                         Assert.Contains(QuaroTor.AppCtx.ResManString.GetString("RES_PAGE_NOT_FOUND"), m_app.Answered.Last())
+                                     End Sub)
     End Sub
 
     <Fact>
@@ -114,31 +110,27 @@ Public Class PageTests
 
     <Fact>
     Public Sub ManagePagesDialogDeletesThePageAndItsWebFiles()
-        Dim doc = m_app.OpenNewEditableDocument("J63")
-        Try
-            Dim other = Site.AddPage(m_app, doc, "other")
-            m_app.Click(m_app.App.ribObjText)
-            m_app.Click(m_app.App.ribWebRebuild)
-            Dim html = Path.Combine(Site.Folder(doc), "web", "other.html")
-            Assert.True(File.Exists(html))
-            Site.AnswerLater(m_app, Sub(f)
-                                   Dim p = CType(f, FormPages2)
-                                   For Each i As ListViewItem In p.ListViewPages.Items
-                                       i.Selected = i.Text.StartsWith("other")
-                                   Next
-                                   Using Site.AnswerNested(p, DialogResult.Yes)
-                                       Site.Press(p.butDeletePage)
-                                   End Using
-                                   p.DialogResult = DialogResult.OK
-                               End Sub)
-            m_app.Click(m_app.App.ButtonManagePage)
-            Assert.False(File.Exists(other))
-            Assert.False(File.Exists(html))
-            Assert.True(File.Exists(Path.Combine(Site.Folder(doc), "index.pag")))
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithNewDocument("J63", Sub(doc)
+                                         Dim other = Site.AddPage(m_app, doc, "other")
+                                         m_app.Click(m_app.App.ribObjText)
+                                         m_app.Click(m_app.App.ribWebRebuild)
+                                         Dim html = Path.Combine(Site.Folder(doc), "web", "other.html")
+                                         Assert.True(File.Exists(html))
+                                         Site.AnswerLater(m_app, Sub(f)
+                                                                Dim p = CType(f, FormPages2)
+                                                                For Each i As ListViewItem In p.ListViewPages.Items
+                                                                    i.Selected = i.Text.StartsWith("other")
+                                                                Next
+                                                                Using Site.AnswerNested(p, DialogResult.Yes)
+                                                                    Site.Press(p.butDeletePage)
+                                                                End Using
+                                                                p.DialogResult = DialogResult.OK
+                                                            End Sub)
+                                         m_app.Click(m_app.App.ButtonManagePage)
+                                         Assert.False(File.Exists(other))
+                                         Assert.False(File.Exists(html))
+                                         Assert.True(File.Exists(Path.Combine(Site.Folder(doc), "index.pag")))
+                                     End Sub)
     End Sub
 
     Private Sub SelectPanelPage(name As String)
@@ -163,55 +155,43 @@ Public Class PageTests
     <InlineData("x.pag", "RES_RENPAG_PAGEXT")>
     <InlineData("index", "RES_RENPAG_EXISTS")>
     Public Sub PagesPanelRenameRefusesBadNames(name As String, message As String)
-        Dim doc = m_app.OpenNewEditableDocument("J64r")
-        Try
-            Dim other = Site.AddPage(m_app, doc, "other")
-            SelectPanelPage("other.pag")
-            m_app.Click(m_app.App.m_FormBarPages.butRenamePage)
-            m_app.AnswerNextDialog(DialogResult.OK)
-            LeaveRenameBox(name)
-            Assert.Contains(QuaroTor.AppCtx.ResManString.GetString(message), m_app.Answered.Last())
-            Assert.True(File.Exists(other))
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithNewDocument("J64r", Sub(doc)
+                                          Dim other = Site.AddPage(m_app, doc, "other")
+                                          SelectPanelPage("other.pag")
+                                          m_app.Click(m_app.App.m_FormBarPages.butRenamePage)
+                                          m_app.AnswerNextDialog(DialogResult.OK)
+                                          LeaveRenameBox(name)
+                                          Assert.Contains(QuaroTor.AppCtx.ResManString.GetString(message), m_app.Answered.Last())
+                                          Assert.True(File.Exists(other))
+                                      End Sub)
     End Sub
 
     <Fact>
     Public Sub PagesPanelRenamesInline()
-        Dim doc = m_app.OpenNewEditableDocument("J64")
-        Try
-            Dim other = Site.AddPage(m_app, doc, "other")
-            SelectPanelPage("other.pag")
-            m_app.Click(m_app.App.m_FormBarPages.butRenamePage)
-            LeaveRenameBox("renamed")
-            Assert.False(File.Exists(other))
-            Assert.True(File.Exists(Path.Combine(Site.Folder(doc), "renamed.pag")))
-            Assert.EndsWith("renamed.pag", m_app.UIGet(Function() CStr(m_app.App.m_FormBarPages.ListBoxPages.SelectedItem)))
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithNewDocument("J64", Sub(doc)
+                                         Dim other = Site.AddPage(m_app, doc, "other")
+                                         SelectPanelPage("other.pag")
+                                         m_app.Click(m_app.App.m_FormBarPages.butRenamePage)
+                                         LeaveRenameBox("renamed")
+                                         Assert.False(File.Exists(other))
+                                         Assert.True(File.Exists(Path.Combine(Site.Folder(doc), "renamed.pag")))
+                                         Assert.EndsWith("renamed.pag", m_app.UIGet(Function() CStr(m_app.App.m_FormBarPages.ListBoxPages.SelectedItem)))
+                                     End Sub)
     End Sub
 
     <Fact>
     Public Sub PagesPanelDeletesOnlyAfterConfirmation()
-        Dim doc = m_app.OpenNewEditableDocument("J64b")
-        Try
-            Dim other = Site.AddPage(m_app, doc, "other")
-            SelectPanelPage("other.pag")
-            m_app.AnswerNextDialog(DialogResult.No)
-            m_app.Click(m_app.App.m_FormBarPages.butDeletePage)
-            Assert.True(File.Exists(other))
-            m_app.AnswerNextDialog(DialogResult.Yes)
-            m_app.Click(m_app.App.m_FormBarPages.butDeletePage)
-            Assert.False(File.Exists(other))
-            Assert.Equal("index.pag", Site.CurrentPage(m_app, doc))
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithNewDocument("J64b", Sub(doc)
+                                          Dim other = Site.AddPage(m_app, doc, "other")
+                                          SelectPanelPage("other.pag")
+                                          m_app.AnswerNextDialog(DialogResult.No)
+                                          m_app.Click(m_app.App.m_FormBarPages.butDeletePage)
+                                          Assert.True(File.Exists(other))
+                                          m_app.AnswerNextDialog(DialogResult.Yes)
+                                          m_app.Click(m_app.App.m_FormBarPages.butDeletePage)
+                                          Assert.False(File.Exists(other))
+                                          Assert.Equal("index.pag", Site.CurrentPage(m_app, doc))
+                                      End Sub)
     End Sub
 
     <Fact>
@@ -242,96 +222,76 @@ Public Class PageTests
     <InlineData("var a = 1;" & vbCrLf & "var b = ;", False)>
     <InlineData("var a = 1;" & vbCrLf & "function f() { return a; }", True)>
     Public Sub CustomCodeIsCheckedWithJintBeforeItIsSaved(code As String, valid As Boolean)
-        Dim doc = m_app.OpenNewEditableDocument("J69")
-        Try
-            Dim before = Site.Nested.Count
-            Site.AnswerLater(m_app, Sub(f)
-                                        Dim c = CType(f, FormEditCode)
-                                        c.TextLMDOM.Text = code
-                                        Using Site.AnswerNested(c, DialogResult.OK)
-                                            Site.Press(c.ButOk)
-                                        End Using
-                                        If c.Visible Then c.DialogResult = DialogResult.Cancel
-                                    End Sub)
-            m_app.Click(m_app.App.ribHomeCustomCode)
-            Assert.Equal(If(valid, code, ""), m_app.UIGet(Function() doc.m_kernel.LMScript))
-            If Not valid Then Assert.Contains(QuaroTor.AppCtx.ResManString.GetString("RES_JS_ERROR"), Site.Nested.Last())
-            Assert.Equal(If(valid, before, before + 1), Site.Nested.Count)
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithNewDocument("J69", Sub(doc)
+                                         Dim before = Site.Nested.Count
+                                         Site.AnswerLater(m_app, Sub(f)
+                                                                     Dim c = CType(f, FormEditCode)
+                                                                     c.TextLMDOM.Text = code
+                                                                     Using Site.AnswerNested(c, DialogResult.OK)
+                                                                         Site.Press(c.ButOk)
+                                                                     End Using
+                                                                     If c.Visible Then c.DialogResult = DialogResult.Cancel
+                                                                 End Sub)
+                                         m_app.Click(m_app.App.ribHomeCustomCode)
+                                         Assert.Equal(If(valid, code, ""), m_app.UIGet(Function() doc.m_kernel.LMScript))
+                                         If Not valid Then Assert.Contains(QuaroTor.AppCtx.ResManString.GetString("RES_JS_ERROR"), Site.Nested.Last())
+                                         Assert.Equal(If(valid, before, before + 1), Site.Nested.Count)
+                                     End Sub)
     End Sub
 
     <Fact>
     Public Sub PageWeightListsThePageAndItsFiles()
-        Dim doc = m_app.OpenNewEditableDocument("J70")
-        Try
-            m_app.Click(m_app.App.ribObjText)
-            Dim files As New List(Of String)
-            Dim size As String = Nothing
-            m_app.AnswerNextDialog(Sub(f)
-                                       Dim w = CType(f, FormDownloadTime)
-                                       files.AddRange(w.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
-                                       size = w.lblPageSize.Text
-                                       Site.Press(w.ButClose)
-                                   End Sub)
-            m_app.Click(m_app.App.ribHomePageWeight)
-            Assert.Contains("index.html", files)
-            Assert.EndsWith(QuaroTor.AppCtx.ResManString.GetString("RES_KB"), size)
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithNewDocument("J70", Sub(doc)
+                                         m_app.Click(m_app.App.ribObjText)
+                                         Dim files As New List(Of String)
+                                         Dim size As String = Nothing
+                                         m_app.AnswerNextDialog(Sub(f)
+                                                                    Dim w = CType(f, FormDownloadTime)
+                                                                    files.AddRange(w.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                                                                    size = w.lblPageSize.Text
+                                                                    Site.Press(w.ButClose)
+                                                                End Sub)
+                                         m_app.Click(m_app.App.ribHomePageWeight)
+                                         Assert.Contains("index.html", files)
+                                         Assert.EndsWith(QuaroTor.AppCtx.ResManString.GetString("RES_KB"), size)
+                                     End Sub)
     End Sub
 
     <Fact>
     Public Sub PagePropertiesSetTheTitle()
-        Dim doc = m_app.OpenNewEditableDocument("J65")
-        Try
-            m_app.AnswerNextDialog(Sub(f)
-                                       f.Controls.OfType(Of TextBox)().First().Text = "Welcome"
-                                       Site.Press(f.AcceptButton)
-                                   End Sub)
-            m_app.Click(m_app.App.ButPageProperties)
-            Assert.Equal("Welcome", m_app.UIGet(Function() doc.m_kernel.Page.CaptionTitle))
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithNewDocument("J65", Sub(doc)
+                                         m_app.AnswerNextDialog(Sub(f)
+                                                                    f.Controls.OfType(Of TextBox)().First().Text = "Welcome"
+                                                                    Site.Press(f.AcceptButton)
+                                                                End Sub)
+                                         m_app.Click(m_app.App.ButPageProperties)
+                                         Assert.Equal("Welcome", m_app.UIGet(Function() doc.m_kernel.Page.CaptionTitle))
+                                     End Sub)
     End Sub
 
     <Fact>
     Public Sub PagePasswordIsKeptOnThePage()
-        Dim doc = m_app.OpenNewEditableDocument("J66")
-        Try
-            m_app.AnswerNextDialog(Sub(f)
-                                       For Each t In f.Controls.OfType(Of TextBox)()
-                                           t.Text = "secret"
-                                       Next
-                                       Site.Press(f.AcceptButton)
-                                   End Sub)
-            m_app.Click(m_app.App.ButPassword)
-            Assert.Equal("secret", m_app.UIGet(Function() doc.m_kernel.Page.PagePassword))
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithNewDocument("J66", Sub(doc)
+                                         m_app.AnswerNextDialog(Sub(f)
+                                                                    For Each t In f.Controls.OfType(Of TextBox)()
+                                                                        t.Text = "secret"
+                                                                    Next
+                                                                    Site.Press(f.AcceptButton)
+                                                                End Sub)
+                                         m_app.Click(m_app.App.ButPassword)
+                                         Assert.Equal("secret", m_app.UIGet(Function() doc.m_kernel.Page.PagePassword))
+                                     End Sub)
     End Sub
 
     <Fact>
     Public Sub DeviceDetectionKeepsTheMobilePage()
-        Dim doc = m_app.OpenNewEditableDocument("J67")
-        Try
-            m_app.AnswerNextDialog(Sub(f)
-                                       f.Controls.OfType(Of TextBox)().First().Text = "mobile.html"
-                                       Site.Press(f.AcceptButton)
-                                   End Sub)
-            m_app.Click(m_app.App.ButDeviceDetection)
-            Assert.Equal("mobile.html", m_app.UIGet(Function() doc.m_kernel.Page.MobileRedirect))
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithNewDocument("J67", Sub(doc)
+                                         m_app.AnswerNextDialog(Sub(f)
+                                                                    f.Controls.OfType(Of TextBox)().First().Text = "mobile.html"
+                                                                    Site.Press(f.AcceptButton)
+                                                                End Sub)
+                                         m_app.Click(m_app.App.ButDeviceDetection)
+                                         Assert.Equal("mobile.html", m_app.UIGet(Function() doc.m_kernel.Page.MobileRedirect))
+                                     End Sub)
     End Sub
 End Class

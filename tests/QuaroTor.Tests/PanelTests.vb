@@ -64,19 +64,15 @@ Public Class PanelTests
 
     <Fact>
     Public Sub ResetPanelsRebuildsThePagesAndElementsPanels()
-        Dim doc = m_app.OpenNewEditableDocument("J87")
-        Try
-            Dim oldPages = m_app.App.m_FormBarPages
-            Dim oldElements = m_app.App.m_FormBarListElements
-            m_app.Click(m_app.App.ribHomeResetToolbars)
-            Assert.NotSame(oldPages, m_app.App.m_FormBarPages)
-            Assert.NotSame(oldElements, m_app.App.m_FormBarListElements)
-            Assert.Contains(m_app.UIGet(Function() m_app.App.m_FormBarPages.ListBoxPages.Items.Cast(Of String).ToList()), Function(s) s.EndsWith("index.pag"))
-            Assert.True(m_app.UIGet(Function() m_app.App.m_FormBarListElements.Visible))
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithNewDocument("J87", Sub(doc)
+                                         Dim oldPages = m_app.App.m_FormBarPages
+                                         Dim oldElements = m_app.App.m_FormBarListElements
+                                         m_app.Click(m_app.App.ribHomeResetToolbars)
+                                         Assert.NotSame(oldPages, m_app.App.m_FormBarPages)
+                                         Assert.NotSame(oldElements, m_app.App.m_FormBarListElements)
+                                         Assert.Contains(m_app.UIGet(Function() m_app.App.m_FormBarPages.ListBoxPages.Items.Cast(Of String).ToList()), Function(s) s.EndsWith("index.pag"))
+                                         Assert.True(m_app.UIGet(Function() m_app.App.m_FormBarListElements.Visible))
+                                     End Sub)
     End Sub
 
     <Fact>
@@ -135,65 +131,53 @@ Public Class PanelTests
 
     <Fact>
     Public Sub ObjectTreeSelectsHidesAndLocksObjects()
-        Dim doc = m_app.OpenNewEditableDocument("J93")
-        Try
-            Dim objs = AddTexts(doc, 2)
-            SelectInTree(objs(0).objectname)
-            Assert.Equal({objs(0).objectname}, Selection(doc))
-            m_app.Click(Tree().VisibleButton)
-            Assert.False(m_app.UIGet(Function() objs(0).IsEditVisible))
-            SelectInTree(objs(1).objectname)
-            m_app.Click(Tree().LockButton)
-            Assert.True(m_app.UIGet(Function() objs(1).IsLock))
-            Assert.True(m_app.UIGet(Function() objs(0).IsEditVisible = False AndAlso Not objs(0).IsLock))
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithNewDocument("J93", Sub(doc)
+                                         Dim objs = AddTexts(doc, 2)
+                                         SelectInTree(objs(0).objectname)
+                                         Assert.Equal({objs(0).objectname}, Selection(doc))
+                                         m_app.Click(Tree().VisibleButton)
+                                         Assert.False(m_app.UIGet(Function() objs(0).IsEditVisible))
+                                         SelectInTree(objs(1).objectname)
+                                         m_app.Click(Tree().LockButton)
+                                         Assert.True(m_app.UIGet(Function() objs(1).IsLock))
+                                         Assert.True(m_app.UIGet(Function() objs(0).IsEditVisible = False AndAlso Not objs(0).IsLock))
+                                     End Sub)
     End Sub
 
     <Fact>
     Public Sub PositionPanelResizesTheSelectedObject()
-        Dim doc = m_app.OpenNewEditableDocument("J94")
-        Try
-            Dim obj = AddTexts(doc, 1)(0)
-            SelectInTree(obj.objectname)
-            m_app.Click(Tree().VisibleButton)
-            m_app.Click(Tree().VisibleButton)
-            m_app.UI(Sub()
-                         m_app.App.m_UcElement.TabControl1.SelectedTab = m_app.App.m_UcElement.TabPosition
-                         Dim fields = m_app.App.m_UcElement.TabPosition.Controls(0).Controls.OfType(Of NumericUpDown)().ToArray()
-                         fields(2).Value = 321
-                     End Sub)
-            Assert.Equal(321, m_app.UIGet(Function() obj.w))
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithNewDocument("J94", Sub(doc)
+                                         Dim obj = AddTexts(doc, 1)(0)
+                                         SelectInTree(obj.objectname)
+                                         m_app.Click(Tree().VisibleButton)
+                                         m_app.Click(Tree().VisibleButton)
+                                         m_app.UI(Sub()
+                                                      m_app.App.m_UcElement.TabControl1.SelectedTab = m_app.App.m_UcElement.TabPosition
+                                                      Dim fields = m_app.App.m_UcElement.TabPosition.Controls(0).Controls.OfType(Of NumericUpDown)().ToArray()
+                                                      fields(2).Value = 321
+                                                  End Sub)
+                                         Assert.Equal(321, m_app.UIGet(Function() obj.w))
+                                     End Sub)
     End Sub
 
     <Fact>
     Public Sub PropertiesTabShowsTheSelectedObjectAndTakesAnEdit()
-        Dim doc = m_app.OpenNewEditableDocument("J94b")
-        Try
-            Dim objs = AddTexts(doc, 2)
-            SelectInTree(objs(0).objectname)
-            Dim grid = m_app.App.m_UcElement.PropertyGrid
-            m_app.UI(Sub()
-                         m_app.App.m_UcElement.TabControl1.SelectedTab = m_app.App.m_UcElement.TabPropertyGrid
-                         Dim item As GridItem = grid.SelectedGridItem
-                         While item.Parent IsNot Nothing
-                             item = item.Parent
-                         End While
-                         Dim text = item.GridItems.Cast(Of GridItem)().SelectMany(Function(g) {g}.Concat(g.GridItems.Cast(Of GridItem)())).First(Function(g) g.Label = "Text")
-                         Assert.Equal(objs(0).objectname, CStr(text.Value))
-                         text.GetType().GetMethod("SetValue").Invoke(text, {"Edited", Nothing})
-                     End Sub)
-            Assert.Equal("Edited", m_app.UIGet(Function() objs(0).Text))
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithNewDocument("J94b", Sub(doc)
+                                          Dim objs = AddTexts(doc, 2)
+                                          SelectInTree(objs(0).objectname)
+                                          Dim grid = m_app.App.m_UcElement.PropertyGrid
+                                          m_app.UI(Sub()
+                                                       m_app.App.m_UcElement.TabControl1.SelectedTab = m_app.App.m_UcElement.TabPropertyGrid
+                                                       Dim item As GridItem = grid.SelectedGridItem
+                                                       While item.Parent IsNot Nothing
+                                                           item = item.Parent
+                                                       End While
+                                                       Dim text = item.GridItems.Cast(Of GridItem)().SelectMany(Function(g) {g}.Concat(g.GridItems.Cast(Of GridItem)())).First(Function(g) g.Label = "Text")
+                                                       Assert.Equal(objs(0).objectname, CStr(text.Value))
+                                                       text.GetType().GetMethod("SetValue").Invoke(text, {"Edited", Nothing})
+                                                   End Sub)
+                                          Assert.Equal("Edited", m_app.UIGet(Function() objs(0).Text))
+                                      End Sub)
     End Sub
 
     <Fact>
@@ -225,19 +209,15 @@ Public Class PanelTests
 
     <Fact>
     Public Sub RefreshObjectsLeavesTheSelectionInPlace()
-        Dim doc = m_app.OpenNewEditableDocument("J95b")
-        Try
-            Dim objs = AddTexts(doc, 2)
-            m_app.UI(Sub()
-                         objs(0).x = 10 : objs(1).x = 300
-                         doc.m_kernel.SetListNameSelect(objs.Select(Function(o) o.objectname).ToArray())
-                         doc.m_contextMenus.CmdRefreshObjects.PerformClick()
-                     End Sub)
-            Assert.Equal({10, 300}, m_app.UIGet(Function() objs.Select(Function(o) o.x).ToArray()))
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithNewDocument("J95b", Sub(doc)
+                                          Dim objs = AddTexts(doc, 2)
+                                          m_app.UI(Sub()
+                                                       objs(0).x = 10 : objs(1).x = 300
+                                                       doc.m_kernel.SetListNameSelect(objs.Select(Function(o) o.objectname).ToArray())
+                                                       doc.m_contextMenus.CmdRefreshObjects.PerformClick()
+                                                   End Sub)
+                                          Assert.Equal({10, 300}, m_app.UIGet(Function() objs.Select(Function(o) o.x).ToArray()))
+                                      End Sub)
     End Sub
 
     <Fact>

@@ -40,20 +40,16 @@ Public Class ProjectSettingsTests
 
     <Fact>
     Public Sub GridSnapAndShowAreSaved()
-        Dim doc = m_app.OpenNewEditableDocument("J68b")
-        Try
-            Dim before = m_app.UIGet(Function() doc.m_kernel.GridActive)
-            m_app.Click(m_app.App.ribHomeGridActive)
-            Assert.NotEqual(before, m_app.UIGet(Function() doc.m_kernel.GridActive))
-            m_app.Click(m_app.App.ribHomeGridVisible)
-            Dim shown = m_app.UIGet(Function() m_app.App.ribHomeGridVisible.Pressed)
-            Assert.Equal(If(shown, "-1", "0"), LMHypAppWRP11.LMSettings.GetValue("Pref.GridVisible", ""))
-            m_app.Click(m_app.App.ribHomeGridActive)
-            m_app.Click(m_app.App.ribHomeGridVisible)
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithNewDocument("J68b", Sub(doc)
+                                          Dim before = m_app.UIGet(Function() doc.m_kernel.GridActive)
+                                          m_app.Click(m_app.App.ribHomeGridActive)
+                                          Assert.NotEqual(before, m_app.UIGet(Function() doc.m_kernel.GridActive))
+                                          m_app.Click(m_app.App.ribHomeGridVisible)
+                                          Dim shown = m_app.UIGet(Function() m_app.App.ribHomeGridVisible.Pressed)
+                                          Assert.Equal(If(shown, "-1", "0"), LMHypAppWRP11.LMSettings.GetValue("Pref.GridVisible", ""))
+                                          m_app.Click(m_app.App.ribHomeGridActive)
+                                          m_app.Click(m_app.App.ribHomeGridVisible)
+                                      End Sub)
     End Sub
 
     <Fact>
@@ -75,36 +71,28 @@ Public Class ProjectSettingsTests
 
     <Fact>
     Public Sub HomePageAndIndexNameAreSavedInTheProject()
-        Dim doc = m_app.OpenNewEditableDocument("J71")
-        Try
-            Dim other = Site.AddPage(m_app, doc, "other")
-            m_app.UI(Sub()
-                         m_app.App.UpdateProjectRibbon()
-                         m_app.App.ribProjectHomepage.SelectedItem = other
-                         m_app.App.ribProjectIndex.SelectedItem = "index.php"
-                     End Sub)
-            Assert.Contains("FirstPageFilename=other.pag", ProjectText(doc))
-            Assert.Contains("startPage=index.php", ProjectText(doc))
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithNewDocument("J71", Sub(doc)
+                                         Dim other = Site.AddPage(m_app, doc, "other")
+                                         m_app.UI(Sub()
+                                                      m_app.App.UpdateProjectRibbon()
+                                                      m_app.App.ribProjectHomepage.SelectedItem = other
+                                                      m_app.App.ribProjectIndex.SelectedItem = "index.php"
+                                                  End Sub)
+                                         Assert.Contains("FirstPageFilename=other.pag", ProjectText(doc))
+                                         Assert.Contains("startPage=index.php", ProjectText(doc))
+                                     End Sub)
     End Sub
 
     <Theory>
     <InlineData("ribProjectLeft", 5)>
     <InlineData("ribProjectRight", 6)>
     Public Sub PagePositionIsSavedInTheProject(button As String, alignment As Integer)
-        Dim doc = m_app.OpenNewEditableDocument("J72")
-        Try
-            m_app.Click(Site.Part(m_app, button))
-            Assert.Contains("projectAlignment=" & alignment, ProjectText(doc))
-            m_app.Click(m_app.App.ribProjectCenter)
-            Assert.Contains("projectAlignment=2", ProjectText(doc))
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithNewDocument("J72", Sub(doc)
+                                         m_app.Click(Site.Part(m_app, button))
+                                         Assert.Contains("projectAlignment=" & alignment, ProjectText(doc))
+                                         m_app.Click(m_app.App.ribProjectCenter)
+                                         Assert.Contains("projectAlignment=2", ProjectText(doc))
+                                     End Sub)
     End Sub
 
     <Fact>
@@ -127,38 +115,30 @@ Public Class ProjectSettingsTests
 
     <Fact>
     Public Sub CookieBannerOkSavesTheProjectAndWritesTheScript()
-        Dim doc = m_app.OpenNewEditableDocument("J74")
-        Try
-            m_app.Click(m_app.App.ribWebRebuild)
-            Site.AnswerLater(m_app, Sub(f)
-                                   Dim c = CType(f, FormCookiesBanner)
-                                   c.TxtPageCookiesBanner.Text = "index.pag"
-                                   c.ChkShowOnEveryPage.Checked = True
-                                   Site.Press(c.ButOk)
-                               End Sub)
-            m_app.Click(m_app.App.ButCookiesBanner)
-            Assert.Contains("CookieBannerPage=index.pag", ProjectText(doc))
-            Assert.Contains("isAccepted('ALL')", File.ReadAllText(Path.Combine(Site.Folder(doc), "web", "lmcookiesbanner.js")))
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithNewDocument("J74", Sub(doc)
+                                         m_app.Click(m_app.App.ribWebRebuild)
+                                         Site.AnswerLater(m_app, Sub(f)
+                                                                Dim c = CType(f, FormCookiesBanner)
+                                                                c.TxtPageCookiesBanner.Text = "index.pag"
+                                                                c.ChkShowOnEveryPage.Checked = True
+                                                                Site.Press(c.ButOk)
+                                                            End Sub)
+                                         m_app.Click(m_app.App.ButCookiesBanner)
+                                         Assert.Contains("CookieBannerPage=index.pag", ProjectText(doc))
+                                         Assert.Contains("isAccepted('ALL')", File.ReadAllText(Path.Combine(Site.Folder(doc), "web", "lmcookiesbanner.js")))
+                                     End Sub)
     End Sub
 
     <Fact>
     Public Sub AdminUserAndPasswordAreSavedInTheProject()
-        Dim doc = m_app.OpenNewEditableDocument("J75")
-        Try
-            m_app.UI(Sub() m_app.App.ribProjectAdminEnabled.Checked = True)
-            m_app.UI(Sub() m_app.App.ribProjectAdminPassword.Text = "pw1")
-            Leave(m_app.App.ribProjectAdminUser, "boss")
-            Dim text = ProjectText(doc)
-            Assert.Contains("UseAdmin=1", text)
-            Assert.Contains("AdminUser=boss", text)
-            Assert.Contains("AdminPassword=pw1", text)
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithNewDocument("J75", Sub(doc)
+                                         m_app.UI(Sub() m_app.App.ribProjectAdminEnabled.Checked = True)
+                                         m_app.UI(Sub() m_app.App.ribProjectAdminPassword.Text = "pw1")
+                                         Leave(m_app.App.ribProjectAdminUser, "boss")
+                                         Dim text = ProjectText(doc)
+                                         Assert.Contains("UseAdmin=1", text)
+                                         Assert.Contains("AdminUser=boss", text)
+                                         Assert.Contains("AdminPassword=pw1", text)
+                                     End Sub)
     End Sub
 End Class

@@ -253,17 +253,13 @@ Public Class StartTests
 
     <Fact>
     Public Sub CtrlSSavesTheOpenProject()
-        Dim doc = m_app.OpenNewEditableDocument("Keys")
-        Try
-            Dim pag As String = Path.Combine(Path.GetDirectoryName(doc.Context.Project.Filename), "index.pag")
-            m_app.Click(m_app.App.ribObjText)
-            m_app.WaitIdle()
-            Assert.True(PressKeys(Keys.Control Or Keys.S))
-            Assert.Contains("ObjType=LMTXT", File.ReadAllText(pag))
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithNewDocument("Keys", Sub(doc)
+                                          Dim pag As String = Path.Combine(Path.GetDirectoryName(doc.Context.Project.Filename), "index.pag")
+                                          m_app.Click(m_app.App.ribObjText)
+                                          m_app.WaitIdle()
+                                          Assert.True(PressKeys(Keys.Control Or Keys.S))
+                                          Assert.Contains("ObjType=LMTXT", File.ReadAllText(pag))
+                                      End Sub)
     End Sub
 
     <Fact>
