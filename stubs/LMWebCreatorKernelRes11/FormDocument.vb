@@ -126,6 +126,10 @@ Namespace Global.LMWebCreatorKernelRes11
         End Sub
 
         Public Sub UpdateCaptionTitle()
+            If InvokeRequired Then
+                BeginInvoke(New Action(AddressOf UpdateCaptionTitle))
+                Return
+            End If
             Text = IO.Path.GetFileNameWithoutExtension(Local(Context.Project.Filename)) & " - " & IO.Path.GetFileName(Local(m_kernel.GetCurrentPageFilename()))
         End Sub
 
@@ -153,9 +157,15 @@ Namespace Global.LMWebCreatorKernelRes11
 
 #Region "Display"
         ''' <summary>
-        ''' Sizes the page area to the page (and to the objects reaching past it).
+        ''' Sizes the page area to the page (and to the objects reaching past it). The window belongs to the UI
+        ''' thread, as the engine's did: called from a worker (the site conversion), this and the other view
+        ''' updates are posted there.
         ''' </summary>
         Public Sub UpdatePlayerPanel()
+            If InvokeRequired Then
+                BeginInvoke(New Action(AddressOf UpdatePlayerPanel))
+                Return
+            End If
             Dim w As Integer = 100, h As Integer = 100
             If m_kernel.Page IsNot Nothing Then
                 w = Math.Max(w, CInt(m_kernel.Page.w))
@@ -234,17 +244,22 @@ Namespace Global.LMWebCreatorKernelRes11
         End Function
 
         Private Sub OnModelChanged(sender As Object, e As EventArgs)
+            If InvokeRequired Then
+                BeginInvoke(New EventHandler(AddressOf OnModelChanged), sender, e)
+                Return
+            End If
             UpdatePlayerPanel()
             Dim names As String() = SelectedNames()
             If String.Join(vbTab, names) <> m_lastSelection Then
                 m_lastSelection = String.Join(vbTab, names)
                 Context.RaiseSelectionChanged(names)
-                Dim app = If(QuaroTor.KernelCtx.HasInstance, QuaroTor.KernelCtx.FormApp, Nothing)
-                If app IsNot Nothing AndAlso app.FormDocument Is Me AndAlso app.m_FormBarListElements IsNot Nothing Then app.m_FormBarListElements.UcObjectTree1.SelectionChanged(names)
-                If app IsNot Nothing AndAlso app.FormDocument Is Me AndAlso app.m_UcElement IsNot Nothing Then app.m_UcElement.SwapSelectedObject(If(names.Length = 1, names(0), Nothing))
-                If app IsNot Nothing AndAlso app.FormDocument Is Me AndAlso app.m_FormBarListElements IsNot Nothing Then app.m_FormBarListElements.RefreshListCOMs()
+                ' The main window's panels and text toolbar follow the selection of its active document.
+                Dim app = If(QuaroTor.KernelCtx.HasInstance AndAlso QuaroTor.KernelCtx.FormApp IsNot Nothing AndAlso QuaroTor.KernelCtx.FormApp.FormDocument Is Me, QuaroTor.KernelCtx.FormApp, Nothing)
+                If app IsNot Nothing AndAlso app.m_FormBarListElements IsNot Nothing Then app.m_FormBarListElements.UcObjectTree1.SelectionChanged(names)
+                If app IsNot Nothing AndAlso app.m_UcElement IsNot Nothing Then app.m_UcElement.SwapSelectedObject(If(names.Length = 1, names(0), Nothing))
+                If app IsNot Nothing AndAlso app.m_FormBarListElements IsNot Nothing Then app.m_FormBarListElements.RefreshListCOMs()
                 Context.RaiseMustRefreshTextToolBar()
-                If app IsNot Nothing AndAlso app.FormDocument Is Me Then app.UpdateToolbarEditText()
+                If app IsNot Nothing Then app.UpdateToolbarEditText()
             End If
         End Sub
 
