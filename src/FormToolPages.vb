@@ -1093,7 +1093,7 @@ Public Class FormToolPages
 #Enable Warning BC42105 ' Function doesn't return a value on all code paths
 
     ''' <summary>
-    ''' Searches file names only (text after the last backslash), case-insensitively. It starts
+    ''' Searches file names only (text after the last path separator), case-insensitively. It starts
     ''' after the selected item and wraps once to the top. Empty search text matches every name, so
     ''' it just steps to the next page.
     ''' </summary>
@@ -1108,7 +1108,7 @@ Public Class FormToolPages
             Dim onepage As String
             onepage = ListBoxPages.Items(charat)
             Dim pos2 As Integer
-            pos2 = InStrRev(onepage, "\")
+            pos2 = InStrRev(onepage, IO.Path.DirectorySeparatorChar)
 
             If InStr(Mid(onepage, pos2 + 1, Len(onepage) - pos2).ToLower, txtFind.Text.ToLower) > 0 Then
                 ' Resetting to -1 first clears other selected items in the multi-select list and

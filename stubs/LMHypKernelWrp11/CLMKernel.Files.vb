@@ -308,6 +308,13 @@ Namespace Global.LMHypKernelWrp11
             End Get
             Set(value As String)
                 m_project.PaletteFilename = value
+                ' The mask colours come from the chosen .lmpal file: "MASKCOLOR {", then lines "name transparency r g b"
+                ' (t is 100 - transparency, as ClassPalettes reads them).
+                Dim file As String = LocalPath(value)
+                If IO.File.Exists(file) Then
+                    m_project.MaskColors = IO.File.ReadAllLines(file).Select(Function(l) l.Trim().Split(" "c)).Where(Function(f) f.Length = 5).
+                        Select(Function(f) String.Join(",", f(2), f(3), f(4), 100 - CInt(f(1)), f(0))).ToList()
+                End If
                 Changed()
             End Set
         End Property

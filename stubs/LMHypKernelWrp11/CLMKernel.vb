@@ -184,10 +184,8 @@ Namespace Global.LMHypKernelWrp11
                     o.x = 0
                     o.w = p.w
                 End If
-                If o.DockInParent <> 0 Then
-                    o.y = 0
-                    o.h = p.h
-                End If
+                ' Docked at the top (1) or the bottom (2) of the parent, with its own height.
+                If o.DockInParent <> 0 Then o.y = If(o.DockInParent = 2, p.h - o.h, 0)
             Next
             SelectionChanged()
         End Sub

@@ -54,7 +54,17 @@ Namespace Global.LMHypKernelWrp11
         Public Property DockInParent As Integer
         Public Property floating As Integer
         Public Property IsChildsAlign As Integer
+        Private m_isFullWidth As Integer
+
+        ''' <summary>The engine's flags are 0/1: any non-zero value is stored as 1.</summary>
         Public Property IsFullWidth As Integer
+            Get
+                Return m_isFullWidth
+            End Get
+            Set(value As Integer)
+                m_isFullWidth = If(value <> 0, 1, 0)
+            End Set
+        End Property
         Public Property IsGroupOpen As Boolean = True
         Public Property selfappearance As Boolean
         Public Property AppearanceBorderBackground_left As Integer
@@ -151,7 +161,7 @@ Namespace Global.LMHypKernelWrp11
 
         Public ReadOnly Property IsMaximize As Boolean
             Get
-                Return IsFullWidth <> 0 OrElse DockInParent <> 0
+                Return IsWidthResizable() = 0 AndAlso IsHeightResizable() = 0
             End Get
         End Property
 
@@ -228,7 +238,8 @@ Namespace Global.LMHypKernelWrp11
         End Property
 
         Public Function IsWidthResizable() As Integer
-            Return If(IsRoot OrElse isGroup OrElse IsFullWidth <> 0, 0, 1)
+            ' Full width and docking take the width from the parent.
+            Return If(IsRoot OrElse isGroup OrElse IsFullWidth <> 0 OrElse DockInParent <> 0, 0, 1)
         End Function
 
         Public Function IsHeightResizable() As Integer

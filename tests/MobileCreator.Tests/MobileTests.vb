@@ -141,16 +141,23 @@ Public Class MobileTests
                 End Sub)
     End Sub
 
-    ' J55, and a width the element cannot take (its padding is wider): the program's message.
+    ' J55: a full-width object takes a height but no width, and full width turns off again; and a width the element
+    ' cannot take (its padding is wider): the program's message.
     <Fact>
     Public Sub DimensionsSetWidthHeightFullWidthAndAutoHeight()
         WithDoc(Sub(doc)
                     SetValue(m_app.App.ribWidth, 80)
                     SetValue(m_app.App.ribHeight, 60)
-                    m_app.Click(Rib("ribDimensionsAutoHeight"))
                     m_app.Click(Rib("ribDimensionsFullWidth"))
+                    m_app.WaitIdle()
+                    Assert.Equal({False, True}, m_app.UIGet(Function() {m_app.App.ribWidth.Enabled, m_app.App.ribHeight.Enabled}))
+                    SetValue(m_app.App.ribHeight, 90)
                     Dim box = Saved(doc, "Box1")
-                    Assert.Equal({"80", "60", "True", "-1"}, {box("prev_w"), box("h"), box("autoheight"), box("IsFullWidth")})
+                    Assert.Equal({"80", "90", "1"}, {box("prev_w"), box("h"), box("IsFullWidth")})
+                    m_app.Click(Rib("ribDimensionsFullWidth"))
+                    m_app.Click(Rib("ribDimensionsAutoHeight"))
+                    box = Saved(doc, "Box1")
+                    Assert.Equal({"80", "True", "0"}, {box("w"), box("autoheight"), box("IsFullWidth")})
                     m_app.UI(Sub() doc.m_kernel.SetListNameSelect({"Panel1"}))
                     SetValue(m_app.App.ribPaddingLeft, 30)
                     Dim answered = m_app.Answered.Count

@@ -213,6 +213,10 @@ Public Class PageTests
                                     End Function)
             m_app.Click(panel.butFindNext)
             Assert.Equal(first, m_app.UIGet(Function() CStr(panel.ListBoxPages.SelectedItem)))
+            ' Only the file names are searched, not the project's folder ("projects" is in every page's path).
+            m_app.UI(Sub() panel.txtFind.Text = "projects")
+            m_app.Click(panel.butFindNext)
+            Assert.Equal(first, m_app.UIGet(Function() CStr(panel.ListBoxPages.SelectedItem)))
         Finally
             m_app.CloseDocuments()
         End Try

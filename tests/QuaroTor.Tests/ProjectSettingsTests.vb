@@ -113,6 +113,24 @@ Public Class ProjectSettingsTests
         Assert.Empty(m_app.Errors)
     End Sub
 
+    ' The palette file Lib/Classic.lmpal holds the colours of the gallery's Grey palette: choosing it in Manage
+    ' palettes gives the page those colours, so the gallery then shows Grey.
+    <Fact>
+    Public Sub ManagePalettesAppliesTheChosenPaletteFilesColours()
+        Dim doc = m_app.OpenEditableDocument(Site.NewProjectWithPalette(m_app, "J73m"))
+        Try
+            m_app.AnswerNextDialog(Sub(f)
+                                       CType(f, LMWebCreatorKernelRes11.FormSelectPalette).ListBoxPalettes.SelectedItem = Path.Combine(m_app.AppFolder, "Lib", "Classic.lmpal")
+                                       f.DialogResult = DialogResult.OK
+                                   End Sub)
+            m_app.Click(m_app.App.ButManagePalette)
+            Assert.Equal("Grey", m_app.UIGet(Function() CType(CType(m_app.App.GalleryPalette.SelectedItem, Elegant.Ui.GalleryItem).Data, ClassPalettes.PaletteStyle).m_styleName))
+        Finally
+            m_app.CloseDocuments()
+        End Try
+        Assert.Empty(m_app.Errors)
+    End Sub
+
     <Fact>
     Public Sub CookieBannerOkSavesTheProjectAndWritesTheScript()
         m_app.WithNewDocument("J74", Sub(doc)
