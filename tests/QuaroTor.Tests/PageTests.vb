@@ -113,6 +113,7 @@ Public Class PageTests
         m_app.WithNewDocument("J63", Sub(doc)
                                          Dim other = Site.AddPage(m_app, doc, "other")
                                          m_app.Click(m_app.App.ribObjText)
+                                         m_app.AnswerNextProgressDialog()
                                          m_app.Click(m_app.App.ribWebRebuild)
                                          Dim html = Path.Combine(Site.Folder(doc), "web", "other.html")
                                          Assert.True(File.Exists(html))

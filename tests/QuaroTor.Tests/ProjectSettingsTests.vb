@@ -134,6 +134,7 @@ Public Class ProjectSettingsTests
     <Fact>
     Public Sub CookieBannerOkSavesTheProjectAndWritesTheScript()
         m_app.WithNewDocument("J74", Sub(doc)
+                                         m_app.AnswerNextProgressDialog()
                                          m_app.Click(m_app.App.ribWebRebuild)
                                          Site.AnswerLater(m_app, Sub(f)
                                                                 Dim c = CType(f, FormCookiesBanner)
