@@ -327,10 +327,15 @@ Public Class AppFixture
         Return OpenEditableDocument(NewProjectFile(name))
     End Function
 
-    ''' <summary>Runs body on a fresh project opened editable (OpenNewEditableDocument), then closes it
-    ''' (CloseDocuments); no error dialog may have shown in the test run.</summary>
+    ''' <summary>Runs body on a fresh project (NewProjectFile) as WithDocument does.</summary>
     Public Sub WithNewDocument(name As String, body As Action(Of FormDocument))
-        Dim doc = OpenNewEditableDocument(name)
+        WithDocument(NewProjectFile(name), body)
+    End Sub
+
+    ''' <summary>Runs body on projectFile opened editable (OpenEditableDocument), then closes it
+    ''' (CloseDocuments); no error dialog may have shown in the test run.</summary>
+    Public Sub WithDocument(projectFile As String, body As Action(Of FormDocument))
+        Dim doc = OpenEditableDocument(projectFile)
         Try
             body(doc)
         Finally

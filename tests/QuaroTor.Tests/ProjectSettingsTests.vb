@@ -97,38 +97,30 @@ Public Class ProjectSettingsTests
 
     <Fact>
     Public Sub PaletteColoursDialogAddsACustomColour()
-        Dim doc = m_app.OpenEditableDocument(Site.NewProjectWithPalette(m_app, "J73"))
-        Try
-            Dim count = m_app.UIGet(Function() doc.m_kernel.GetNMaskColor())
-            Site.AnswerLater(m_app, Sub(f)
-                                   Dim p = CType(f, FormPalettes)
-                                   Site.Press(p.butAddColor)
-                                   Site.Press(p.ButOK)
-                               End Sub)
-            m_app.Click(m_app.App.ButModifyPaletteColors)
-            Assert.Equal(count + 1, m_app.UIGet(Function() doc.m_kernel.GetNMaskColor()))
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithDocument(Site.NewProjectWithPalette(m_app, "J73"), Sub(doc)
+                                                                        Dim count = m_app.UIGet(Function() doc.m_kernel.GetNMaskColor())
+                                                                        Site.AnswerLater(m_app, Sub(f)
+                                                                                                    Dim p = CType(f, FormPalettes)
+                                                                                                    Site.Press(p.butAddColor)
+                                                                                                    Site.Press(p.ButOK)
+                                                                                                End Sub)
+                                                                        m_app.Click(m_app.App.ButModifyPaletteColors)
+                                                                        Assert.Equal(count + 1, m_app.UIGet(Function() doc.m_kernel.GetNMaskColor()))
+                                                                    End Sub)
     End Sub
 
     ' The palette file Lib/Classic.lmpal holds the colours of the gallery's Grey palette: choosing it in Manage
     ' palettes gives the page those colours, so the gallery then shows Grey.
     <Fact>
     Public Sub ManagePalettesAppliesTheChosenPaletteFilesColours()
-        Dim doc = m_app.OpenEditableDocument(Site.NewProjectWithPalette(m_app, "J73m"))
-        Try
-            m_app.AnswerNextDialog(Sub(f)
-                                       CType(f, LMWebCreatorKernelRes11.FormSelectPalette).ListBoxPalettes.SelectedItem = Path.Combine(m_app.AppFolder, "Lib", "Classic.lmpal")
-                                       f.DialogResult = DialogResult.OK
-                                   End Sub)
-            m_app.Click(m_app.App.ButManagePalette)
-            Assert.Equal("Grey", m_app.UIGet(Function() CType(CType(m_app.App.GalleryPalette.SelectedItem, Elegant.Ui.GalleryItem).Data, ClassPalettes.PaletteStyle).m_styleName))
-        Finally
-            m_app.CloseDocuments()
-        End Try
-        Assert.Empty(m_app.Errors)
+        m_app.WithDocument(Site.NewProjectWithPalette(m_app, "J73m"), Sub(doc)
+                                                                         m_app.AnswerNextDialog(Sub(f)
+                                                                                                    CType(f, LMWebCreatorKernelRes11.FormSelectPalette).ListBoxPalettes.SelectedItem = Path.Combine(m_app.AppFolder, "Lib", "Classic.lmpal")
+                                                                                                    f.DialogResult = DialogResult.OK
+                                                                                                End Sub)
+                                                                         m_app.Click(m_app.App.ButManagePalette)
+                                                                         Assert.Equal("Grey", m_app.UIGet(Function() CType(CType(m_app.App.GalleryPalette.SelectedItem, Elegant.Ui.GalleryItem).Data, ClassPalettes.PaletteStyle).m_styleName))
+                                                                     End Sub)
     End Sub
 
     <Fact>
