@@ -35,7 +35,7 @@ Public Class BackupManager
         'Now ensure that the file has been copied with destination names
         Dim destIndex As New IO.FileInfo(fiDestFile.DirectoryName & "\" & fiSourceFile.Name)
         ' The check is an exact string comparison. MoveTo throws if destFile already exists.
-        If destIndex.FullName <> destFile Then
+        If bOk AndAlso destIndex.FullName <> destFile Then
             destIndex.MoveTo(destFile)
         End If
 
