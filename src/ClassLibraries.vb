@@ -410,7 +410,7 @@ Public Class ClassLibraries
                                 rp = limage.Mask.Filename
                             Else
                                 If copyhelper.CopyFileSrcToDest(KernelCtx.FormApp, kernel, "Images", limage.Mask.Filename, rp) Then
-                                    Dim tb As Bitmap = New Bitmap(rp) : filesizex = tb.Width : filesizey = tb.Height
+                                    Dim tb As Bitmap = New Bitmap(rp) : filesizex = tb.Width : filesizey = tb.Height : tb.Dispose()
                                 Else : Exit Sub
                                 End If
                             End If
@@ -428,7 +428,7 @@ Public Class ClassLibraries
                                     If Not copyhelper.CopyFileSrcToDest(KernelCtx.FormApp, kernel, "Images", alpha.Filename, rpmask) Then Exit Sub
                                     ' The size comes from the first copied mask only if the
                                     ' source did not supply one.
-                                    If filesizex = -1 And filesizey = -1 Then : Dim tb As Bitmap = New Bitmap(rpmask) : filesizex = tb.Width : filesizey = tb.Height : End If
+                                    If filesizex = -1 And filesizey = -1 Then : Dim tb As Bitmap = New Bitmap(rpmask) : filesizex = tb.Width : filesizey = tb.Height : tb.Dispose() : End If
                                 End If
                                 cimg.m_masks(x - 1) = New LMUtilRes11.CMask() : cimg.m_masks(x - 1).filename = rpmask : cimg.m_masks(x - 1).maskcolor.name = alpha.Color
                             Next
