@@ -41,9 +41,9 @@ Public Class ClassProcessWebFiles
     Private Function IfFileExistInCollection(ByVal filequest As String) As Boolean
         '----
         For Each file As String In m_cfiles
-            ' Matching is by exact string, so a file is found only if every caller built its path
-            ' with FileToRelativePath from the web root.
-            If file = filequest Then
+            ' Matching ignores letter case, as Windows paths do, but a file is found only if every
+            ' caller built its path with FileToRelativePath from the web root.
+            If String.Equals(file, filequest, StringComparison.OrdinalIgnoreCase) Then
                 Return True
             End If
         Next
@@ -152,6 +152,7 @@ Public Class ClassProcessWebFiles
             '----
             While (Not EOF(nfile))
                 If m_mustexit Then
+                    FileClose(nfile)
                     Exit Sub
                 End If
 
@@ -221,6 +222,7 @@ Public Class ClassProcessWebFiles
             '----
             FileClose(nfile)
         Catch ex As Exception
+            FileClose(nfile)
             MsgBox(ex.Message)
         End Try
     End Sub
@@ -241,6 +243,7 @@ Public Class ClassProcessWebFiles
             '----
             While (Not EOF(nfile))
                 If m_mustexit Then
+                    FileClose(nfile)
                     Exit Sub
                 End If
 
@@ -381,6 +384,7 @@ Public Class ClassProcessWebFiles
             '----
             FileClose(nfile)
         Catch ex As Exception
+            FileClose(nfile)
             MsgBox(ex.Message)
         End Try
     End Sub
@@ -593,6 +597,9 @@ Public Class ClassProcessWebFiles
             For Each dinfo In tbldirectories
                 CleanEmptyFolders2(dinfo)
             Next dinfo
+            If startdir.GetFiles.Length = 0 And startdir.GetDirectories.Length = 0 Then
+                CleanEmptyFolders2(startdir)
+            End If
         End If
     End Sub
 
