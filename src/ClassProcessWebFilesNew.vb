@@ -98,6 +98,7 @@ Public Class ClassProcessWebFilesNew
     Private Sub CheckFilesInList(ByVal list_cfilesToParse As Collection, ByVal list_cfilesToFind As Collection)
         Dim count = list_cfilesToFind.Count
         For Each filePar As CFile In list_cfilesToParse
+            If m_mustexit = True Then Exit Sub
 
 
             Dim fileStream As IO.StreamReader
@@ -124,6 +125,10 @@ Public Class ClassProcessWebFilesNew
                 ' the window responsive.
                 RaiseEvent FileCompareEvent(filePar.filename) 'Call FileCompareEvent
                 Application.DoEvents()
+                If m_mustexit = True Then
+                    fileStream.Close()
+                    Exit Sub
+                End If
                 ' Removing an associated file can shrink the list below i, so the index is
                 ' checked again.
                 If list_cfilesToFind.Count >= i Then
@@ -263,6 +268,8 @@ Public Class ClassProcessWebFilesNew
         m_mustexit = False
         m_cfilesToParse.Clear()
         m_cfilesToFind.Clear()
+        m_cfilesToParseAndToFind.Clear()
+        m_cfilesAssociation.Clear()
 
         Dim startdir As New System.IO.DirectoryInfo(m_kernel.WebPath)
         Call TraverseFolders(startdir)
