@@ -49,11 +49,12 @@ Public Class ClassRibbonGroupTitle
         ' With no text nothing is drawn and the label is left as it is.
         If m_text = "" Then Exit Sub
         m_label.Text = ""
-        Dim sf As New System.Drawing.StringFormat
-        sf.Trimming = StringTrimming.EllipsisWord
-        ' 15 px high at (3,3), 18 px narrower than the group to leave room for the icon; a 120
-        ' px group gives 102 px, and overflow ends in an ellipsis.
-        e.Graphics.DrawString(m_text, m_label.Font, Brushes.Black, New Rectangle(3, 3, m_item.Width - 18, 15), sf)
+        Using sf As New System.Drawing.StringFormat
+            sf.Trimming = StringTrimming.EllipsisWord
+            ' 15 px high at (3,3), 18 px narrower than the group to leave room for the icon; a 120
+            ' px group gives 102 px, and overflow ends in an ellipsis.
+            e.Graphics.DrawString(m_text, m_label.Font, Brushes.Black, New Rectangle(3, 3, m_item.Width - 18, 15), sf)
+        End Using
         If m_isContainer Then
             If CInt(e.Graphics.MeasureString(m_item.Tag, m_item.Font).Width) > m_item.Width - 20 Then
                 Dim w = m_item.Width - 20
