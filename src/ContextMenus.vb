@@ -303,6 +303,7 @@ Public Class ContextMenus
         ' Follow link is offered only for a single selected object whose first branch links to a
         ' name ending in ".PAG", in any case, for example "home.pag".
         If m_kernel.GetNSelect() = 1 Then
+            CmdFollowLink.Enabled = False
             Dim list() As String
             m_kernel.GetListNameSelect(list)
 
@@ -783,7 +784,7 @@ Public Class ContextMenus
         ' selection.
         If Control.ModifierKeys And Keys.Control Then
             m_kernel.GetListNameSelect(list)
-            System.Array.Resize(list, list.Length + 1)
+            System.Array.Resize(list, If(list Is Nothing, 1, list.Length + 1))
             list(list.Length - 1) = (obj.objectname)
         Else
             m_kernel.UnSelectAll()
