@@ -125,10 +125,10 @@ Partial Friend Class NavbarGroupMultimedia
                     Dim szObjName As String = ctx.Kernel.Inner.AddObjectNoDlgDim0(
                         "LMSND")
                     m_formApp.m_FormBarListElements.AddElement(szObjName)
+                    ctx.Kernel.Inner.UndoPropertyMarkBegin(False)
                     Try
                         ' Any exception inside this Try is discarded without a message. Focus
                         ' still returns to the page after the Try.
-                        ctx.Kernel.Inner.UndoPropertyMarkBegin(False)
                         Dim tabPages = m_formApp.m_UcElement.TabControl1.TabPages
                         ' The first control of the element panel's first tab is typed Object.
                         ' butFNSelUp_Click is therefore resolved at run time, and a control
@@ -143,8 +143,9 @@ Partial Friend Class NavbarGroupMultimedia
                         ribObjSound.Invalidate()
                         ribObjSound.Update()
                         ribObjSound.Refresh()
-                        ctx.Kernel.Inner.UndoPropertyMarkEnd(False)
                     Catch
+                    Finally
+                        ctx.Kernel.Inner.UndoPropertyMarkEnd(False)
                     End Try
 
                     ctx.Form.panelPlay.Focus()
@@ -164,10 +165,10 @@ Partial Friend Class NavbarGroupMultimedia
                         "LMFLV")
                     m_formApp.m_FormBarListElements.AddElement(szObjName)
 
+                    ctx.Kernel.Inner.UndoPropertyMarkBegin(False)
                     Try
                         ' This is the same sequence as for sound, applied to the video element
                         ' just added.
-                        ctx.Kernel.Inner.UndoPropertyMarkBegin(False)
                         Dim swfControl As Object = m_formApp.m_UcElement.TabControl1.TabPages(
                             0).Controls(0)
                         If (swfControl IsNot Nothing) Then
@@ -177,9 +178,10 @@ Partial Friend Class NavbarGroupMultimedia
                         ribObjVideo.Invalidate()
                         ribObjVideo.Update()
                         ribObjVideo.Refresh()
-                        ctx.Kernel.Inner.UndoPropertyMarkEnd(False)
                     Catch
 
+                    Finally
+                        ctx.Kernel.Inner.UndoPropertyMarkEnd(False)
                     End Try
                     ctx.Form.panelPlay.Focus()
                 End Sub)
