@@ -12,13 +12,13 @@ Public Class FileArray
     End Sub
 
     Public Sub SaveAs(filename As String)
-        Dim sw As New StreamWriter(filename)
-        Dim s As String
-        For Each s In Me
-            ' Every line gets an ending, so a file lacking a final newline gains one.
-            sw.WriteLine(s)
-        Next
-        sw.Close()
+        Using sw As New StreamWriter(filename)
+            Dim s As String
+            For Each s In Me
+                ' Every line gets an ending, so a file lacking a final newline gains one.
+                sw.WriteLine(s)
+            Next
+        End Using
     End Sub
 
     Public Function LocateTag(tag As String) As Integer
