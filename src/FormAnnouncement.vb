@@ -140,6 +140,7 @@ Public Class FormAnnouncement
 
             requestContactUs.Timeout = dwTimeOutMs
 
+            allDone.Reset()
             requestContactUs.BeginGetRequestStream(New AsyncCallback(AddressOf GetRequestStreamCallBackCheckAnnouncement), requestState)
 
             ' WaitOne until GetRequestStreamCallBackCheckAnnouncement callback is completed.
@@ -180,19 +181,20 @@ Public Class FormAnnouncement
     End Function
 
     Private Sub FormAnnouncement_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        ' The save runs on a pool thread, so closing does not wait for it.
+        ' The save runs on a pool thread, and closing waits for it.
+        Dim isChecked As Boolean = cboxDontShowAgain.Checked
         Task.Run(Sub()
                      Dim isDontShowAnnouncementOnStartup As String = ""
 
                      isDontShowAnnouncementOnStartup = m_preference.GetSetting(FormAnnouncement.STRING_DONT_SHOW_ANNOUNCEMENT_ON_STARTUP_REGISTRY, isDontShowAnnouncementOnStartup)
                      ' This produces the same "True"/"False" strings that checkNewAnnouncement
                      ' compares. The setting is written only when it changes.
-                     Dim newValue As String = fromBooleanToString(cboxDontShowAgain.Checked)
+                     Dim newValue As String = fromBooleanToString(isChecked)
                      If (newValue <> isDontShowAnnouncementOnStartup) Then
                          ' Sauvgarde ds le registre
                          m_preference.SaveSetting(FormAnnouncement.STRING_DONT_SHOW_ANNOUNCEMENT_ON_STARTUP_REGISTRY, newValue)
                      End If
-                 End Sub)
+                 End Sub).Wait()
         MyBase.Dispose()
     End Sub
 
@@ -226,22 +228,23 @@ Public Class FormAnnouncement
             Dim dataStream As Stream = response.GetResponseStream()
             Dim sr As StreamReader = New StreamReader(dataStream)
             Dim text As String = sr.ReadToEnd()
-            m_announcement = LitJson.JsonMapper.ToObject(text)
 
             ' Close the stream object.
             dataStream.Close()
             sr.Close()
 
-            ' Set the ManualResetEvent so the main thread can exit.
-            allDone.Set()
-
             ' Close the response.
             response.Close()
+
+            m_announcement = LitJson.JsonMapper.ToObject(text)
+
+            ' Set the ManualResetEvent so the main thread can exit.
+            allDone.Set()
 
             Dim todayDate As Date = Date.Today
             ' The date is saved only after the JSON parses. A failed or malformed response leaves
             ' the old date, so the next call checks again.
-            m_preference.SaveSetting(FormAnnouncement.STRING_ANNOUNCEMENT_LAST_CHECK_DATE_REGISTRY, todayDate.ToString("yyyy-MM-dd"))
+            m_preference.SaveSetting(FormAnnouncement.STRING_ANNOUNCEMENT_LAST_CHECK_DATE_REGISTRY, todayDate.ToString("yyyy-MM-dd", CultureInfo.InvariantCulture))
 
             ' This is raised on the thread running the callback, not necessarily the UI thread.
             RaiseEvent ShowAnnouncement()
