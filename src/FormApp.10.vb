@@ -502,6 +502,10 @@ Partial Public Class FormApp
                     Else
                         ribSelectFollowLink.Enabled = False
                     End If
+                Else
+                    ribSelectFollowLink.Enabled = False
+                    ribSelectLink.Enabled = False
+                    ribHomeLink.Enabled = False
                 End If
             End If
         Else
