@@ -596,6 +596,7 @@ Partial Public Class FormApp
         Dim s() As String
         Dim o As Object
         s = e.Data.GetData(DataFormats.FileDrop)
+        If s Is Nothing Then Exit Sub
         For o = 0 To s.Length - 1
             Dim iDot As Integer
             iDot = InStrRev(s(o), ".")
@@ -828,7 +829,11 @@ Partial Public Class FormApp
             Dim buffer(512) As Char
             ' Only one read of at most 512 characters is appended to webResp; anything beyond that
             ' is not read.
-            Dim count As Integer = New StreamReader(response.GetResponseStream(), Encoding.UTF8).Read(buffer, 0, 512)
+            Dim count As Integer
+            Using reader As New StreamReader(response.GetResponseStream(), Encoding.UTF8)
+                count = reader.Read(buffer, 0, 512)
+            End Using
+            response.Close()
             If myRequest IsNot Nothing Then
                 myRequest.Abort()
             End If
