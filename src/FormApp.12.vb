@@ -43,10 +43,10 @@ Partial Public Class FormApp
         ' The tooltip line sits WM_PAINT (&HF = 15) pixels above the name line. For example,
         ' with a relative Y of 0 and an item height of 285, h_thumb = 250, the name box starts
         ' at 256 with a height of 26, and the tooltip box starts at 241.
-        Dim rect As New Rectangle(e.RelativeBounds.X + m_cellMarginX, e.RelativeBounds.Y + h_thumb + m_cellPaddingTextX + m_cellPaddingRoundCorn - WM_PAINT, e.RelativeBounds.Width - (m_cellMarginX + m_cellMarginY), (e.RelativeBounds.Y + sender.ItemHeight) - h_thumb - (m_cellPaddingTextX + m_cellPaddingRoundCorn + m_cellPaddingTextY))
+        Dim rect As New Rectangle(e.RelativeBounds.X + m_cellMarginX, e.RelativeBounds.Y + h_thumb + m_cellPaddingTextX + m_cellPaddingRoundCorn - WM_PAINT, e.RelativeBounds.Width - (m_cellMarginX + m_cellMarginY), sender.ItemHeight - h_thumb - (m_cellPaddingTextX + m_cellPaddingRoundCorn + m_cellPaddingTextY))
         TextRenderer.DrawText(e.Graphics, item_gallery.TooltipText, CType(sender.font, Font), rect, Color.Black, Color.Transparent, flags)
 
-        rect = New Rectangle(e.RelativeBounds.X + m_cellMarginX, e.RelativeBounds.Y + h_thumb + m_cellPaddingTextX + m_cellPaddingRoundCorn, e.RelativeBounds.Width - (m_cellMarginX + m_cellMarginY), (e.RelativeBounds.Y + sender.ItemHeight) - h_thumb - (m_cellPaddingTextX + m_cellPaddingRoundCorn + m_cellPaddingTextY))
+        rect = New Rectangle(e.RelativeBounds.X + m_cellMarginX, e.RelativeBounds.Y + h_thumb + m_cellPaddingTextX + m_cellPaddingRoundCorn, e.RelativeBounds.Width - (m_cellMarginX + m_cellMarginY), sender.ItemHeight - h_thumb - (m_cellPaddingTextX + m_cellPaddingRoundCorn + m_cellPaddingTextY))
         TextRenderer.DrawText(e.Graphics, pageinfo.m_logicalname, CType(sender.font, Font), rect, Color.Black, Color.Transparent, flags)
     End Sub
 
@@ -54,10 +54,12 @@ Partial Public Class FormApp
         Dim timer As Timer = DirectCast(sender, Timer)
         timer.[Stop]()
         RemoveHandler timer.Tick, AddressOf GalleryElementsClick
-        ' A second click within 400 ms overwrites m_GalleryItemSelect, so every pending timer
-        ' acts on the latest item.
+        timer.Dispose()
+        ' A second click within 400 ms overwrites m_GalleryItemSelect. The first pending timer
+        ' acts on the latest item and clears it, so the later timers do nothing.
         If m_GalleryItemSelect IsNot Nothing Then
             Dim item_nav As NavigationBarItem = CType(CType(m_GalleryItemSelect, GalleryItem).Data, NavigationBarItem)
+            m_GalleryItemSelect = Nothing
             Me.InvokeOnClick(item_nav, Nothing)
         End If
     End Sub
@@ -80,9 +82,11 @@ Partial Public Class FormApp
         Dim timer As Timer = DirectCast(sender, Timer)
         timer.[Stop]()
         RemoveHandler timer.Tick, AddressOf GalleryLibrariesClick
+        timer.Dispose()
         If m_GalleryItemSelect IsNot Nothing Then
             Dim item As GalleryItem
             item = m_GalleryItemSelect
+            m_GalleryItemSelect = Nothing
             m_libraries.AddElemToPage(FormDocument.m_kernel, FormDocument.m_kernelmanage, item.Data, True, 0, 0)
         End If
     End Sub
@@ -105,6 +109,7 @@ Partial Public Class FormApp
         Dim timer As Timer = DirectCast(sender, Timer)
         timer.[Stop]()
         RemoveHandler timer.Tick, AddressOf GalleryPaletteClick
+        timer.Dispose()
 
         If GalleryPalette.SelectedItem IsNot Nothing Then
             Dim style As ClassPalettes.PaletteStyle = _
@@ -167,6 +172,7 @@ Partial Public Class FormApp
         ' The image is fitted into the 250 x 250 bitmap, then the source CBmp is cleared. The
         ' caller owns the returned image.
         bmp.DrawBestFit(g, 0, 0, 250, 250)
+        g.Dispose()
 
         bmp.Clear()
         Return thumb
@@ -285,7 +291,8 @@ Partial Public Class FormApp
                 item_gallery_select = gallerity
             Else
                 ' delete custom palette if it is not custom palette
-                If GalleryPalette.Items.Count <> m_palettes.m_paletteStyles.Count Then
+                If GalleryPalette.Items.Count <> m_palettes.m_paletteStyles.Count AndAlso
+                   GalleryPalette.Items(GalleryPalette.Items.Count - 1) IsNot item_gallery_select Then
                     GalleryPalette.Items.RemoveAt(GalleryPalette.Items.Count - 1) 'remove custom palette if needed
                 End If
             End If
@@ -311,12 +318,17 @@ Partial Public Class FormApp
 
         Dim brush As New SolidBrush(Color.FromArgb(ps.r(0), ps.g(0), ps.b(0)))
         g.FillRectangle(brush, 0, 0, 21, WM_SETCURSOR)
+        brush.Dispose()
         brush = New SolidBrush(Color.FromArgb(ps.r(1), ps.g(1), ps.b(1)))
         g.FillRectangle(brush, 22, 0, 10, 21)
+        brush.Dispose()
         brush = New SolidBrush(Color.FromArgb(ps.r(2), ps.g(2), ps.b(2)))
         g.FillRectangle(brush, 22, 22, 10, 5)
+        brush.Dispose()
         brush = New SolidBrush(Color.FromArgb(ps.r(3), ps.g(3), ps.b(3)))
         g.FillRectangle(brush, 22, 27, 10, 5)
+        brush.Dispose()
+        g.Dispose()
         Return bmp
     End Function
 
@@ -332,21 +344,26 @@ Partial Public Class FormApp
         curColor = Color.FromArgb(c, c, c)
         Dim brush As New SolidBrush(curColor)
         g.FillRectangle(brush, 0, 0, 21, WM_SETCURSOR)
+        brush.Dispose()
 
         c = CInt(ps.r(1) * 0.3 + ps.g(1) * 0.59 + ps.b(1) * 0.11)
         curColor = Color.FromArgb(c, c, c)
         brush = New SolidBrush(curColor)
         g.FillRectangle(brush, 22, 0, 10, 21)
+        brush.Dispose()
 
         c = CInt(ps.r(2) * 0.3 + ps.g(2) * 0.59 + ps.b(2) * 0.11)
         curColor = Color.FromArgb(c, c, c)
         brush = New SolidBrush(curColor)
         g.FillRectangle(brush, 22, 22, 10, 5)
+        brush.Dispose()
 
         c = CInt(ps.r(3) * 0.3 + ps.g(3) * 0.59 + ps.b(3) * 0.11)
         curColor = Color.FromArgb(c, c, c)
         brush = New SolidBrush(curColor)
         g.FillRectangle(brush, 22, 27, 10, 5)
+        brush.Dispose()
+        g.Dispose()
         Return bmp
     End Function
 
@@ -358,12 +375,17 @@ Partial Public Class FormApp
 
         Dim brush As New SolidBrush(Color.FromArgb(ps.r(0), ps.g(0), ps.b(0)))
         g.FillRectangle(brush, 0, 0, WM_SETCURSOR, 48)
+        brush.Dispose()
         brush = New SolidBrush(Color.FromArgb(ps.r(1), ps.g(1), ps.b(1)))
         g.FillRectangle(brush, 33, 0, WM_PAINT, WM_SETCURSOR)
+        brush.Dispose()
         brush = New SolidBrush(Color.FromArgb(ps.r(2), ps.g(2), ps.b(2)))
         g.FillRectangle(brush, 33, 33, WM_PAINT, 7)
+        brush.Dispose()
         brush = New SolidBrush(Color.FromArgb(ps.r(3), ps.g(3), ps.b(3)))
         g.FillRectangle(brush, 33, 41, WM_PAINT, 7)
+        brush.Dispose()
+        g.Dispose()
         Return bmp
     End Function
 
@@ -375,12 +397,17 @@ Partial Public Class FormApp
 
         Dim brush As New SolidBrush(Color.FromArgb(ps.r(0), ps.g(0), ps.b(0)))
         g.FillRectangle(brush, 0, 0, 66, 100)
+        brush.Dispose()
         brush = New SolidBrush(Color.FromArgb(ps.r(1), ps.g(1), ps.b(1)))
         g.FillRectangle(brush, 67, 0, 31, 66)
+        brush.Dispose()
         brush = New SolidBrush(Color.FromArgb(ps.r(2), ps.g(2), ps.b(2)))
         g.FillRectangle(brush, 67, 67, 31, WM_PAINT)
+        brush.Dispose()
         brush = New SolidBrush(Color.FromArgb(ps.r(3), ps.g(3), ps.b(3)))
         g.FillRectangle(brush, 67, 85, 31, WM_PAINT)
+        brush.Dispose()
+        g.Dispose()
         Return bmp
     End Function
 
@@ -393,6 +420,7 @@ Partial Public Class FormApp
             If (popup.DialogResult = Windows.Forms.DialogResult.OK) Then
                 UpdateRibPalette()
             End If
+            popup.Dispose()
         End If
     End Sub
 
@@ -490,6 +518,7 @@ Partial Public Class FormApp
                 If System.IO.File.Exists(log) Then
                     Dim newfrm = New FormLoadLog(newPage, log) With {.TopLevel = True}
                     newfrm.ShowDialog(Me)
+                    newfrm.Dispose()
                 End If
             End Using
         End If
@@ -500,6 +529,7 @@ Partial Public Class FormApp
             Dim kernel As CLMKernel = FormDocument.m_kernel
             Dim frmPage = New FormPages2(kernel)
             frmPage.ShowDialog(Me)
+            frmPage.Dispose()
             ' The page lists and ribbon are refreshed after the dialog closes, whatever its
             ' result.
             FormDocument.UpdateListPages()
@@ -523,6 +553,7 @@ Partial Public Class FormApp
                 .GetObjectFromName(.GetPageObjectName(), page)
                 Dim frmpassword = New LMWebCreatorPageRes11.FormPassword(page)
                 frmpassword.ShowDialog(Me)
+                frmpassword.Dispose()
             End With
         End If
     End Sub
@@ -536,10 +567,12 @@ Partial Public Class FormApp
             If LMWebCreatorCommon.CoreCtx.IsMobile Then
                 Dim frmName As New LMFTP.FormMobileInfo(VBHelpers.GetBuyNowUrl())
                 frmName.ShowDialog()
+                frmName.Dispose()
             Else
                 kernel.GetObjectFromName(kernel.GetPageObjectName, pagetodetect)
                 Dim newdlg As New LMWebCreatorPageRes11.FormMediumDetection(pagetodetect)
                 newdlg.ShowDialog(Me)
+                newdlg.Dispose()
             End If
         End If
     End Sub

@@ -106,6 +106,9 @@ Public Class ProjectSettingsTests
                                                                                                 End Sub)
                                                                         m_app.Click(m_app.App.ButModifyPaletteColors)
                                                                         Assert.Equal(count + 1, m_app.UIGet(Function() doc.m_kernel.GetNMaskColor()))
+                                                                        ' The project's colours are no gallery palette: the custom item stays listed and selected.
+                                                                        Assert.True(m_app.UIGet(Function() m_app.App.GalleryPalette.Items.Contains(m_app.App.GalleryPalette.SelectedItem)))
+                                                                        Assert.Equal(QuaroTor.AppCtx.ResManString.GetString("RES_CUSTOM_STYLE"), m_app.UIGet(Function() CType(CType(m_app.App.GalleryPalette.SelectedItem, Elegant.Ui.GalleryItem).Data, ClassPalettes.PaletteStyle).m_styleName))
                                                                     End Sub)
     End Sub
 
