@@ -50,8 +50,12 @@ Partial Public Class FormApp
                 ' The frame spans 0..254 rather than 0..255, so the 1-pixel outline stays inside
                 ' the 255-pixel bitmap.
                 AddRoundRect(roundPath, 0, 0, 254, 254, 15)
-                g.FillPath(New SolidBrush(Color.FromArgb(239, 246, 253)), roundPath)
-                g.DrawPath(New Pen(Color.FromArgb(139, 160, 188)), roundPath)
+                Using fillBrush As New SolidBrush(Color.FromArgb(239, 246, 253))
+                    g.FillPath(fillBrush, roundPath)
+                End Using
+                Using framePen As New Pen(Color.FromArgb(139, 160, 188))
+                    g.DrawPath(framePen, roundPath)
+                End Using
                 ' A drawing failure still adds the framed, empty tile, so image and item indices
                 ' stay aligned.
                 Try
@@ -60,6 +64,8 @@ Partial Public Class FormApp
                     End If
                 Catch
                 End Try
+                g.Dispose()
+                roundPath.Dispose()
                 ImageListRecent.Images.Add(gbmp)
                 ' The display name drops the extension, so "Site.lwc" is shown as "Site".
                 Dim item As ListViewItem = ListViewRecent.Items.Add(prjFile.Name.Substring(0, prjFile.Name.Length - prjFile.Extension.Length))
@@ -152,6 +158,7 @@ Partial Public Class FormApp
                 Loop
                 objComputer.Close()
             Catch ex As Exception
+                objComputer.Close()
                 Return ""
             End Try
 
@@ -169,6 +176,7 @@ Partial Public Class FormApp
                 Loop
                 objComputer.Close()
             Catch ex As Exception
+                objComputer.Close()
                 Return ""
             End Try
         End If
@@ -275,14 +283,20 @@ Partial Public Class FormApp
                 g = Graphics.FromImage(gbmp)
                 roundPath = New Drawing2D.GraphicsPath()
                 AddRoundRect(roundPath, 0, 0, 254, 254, 15)
-                g.FillPath(New SolidBrush(Color.FromArgb(239, 246, 253)), roundPath)
-                g.DrawPath(New Pen(Color.FromArgb(139, 160, 188)), roundPath)
+                Using fillBrush As New SolidBrush(Color.FromArgb(239, 246, 253))
+                    g.FillPath(fillBrush, roundPath)
+                End Using
+                Using framePen As New Pen(Color.FromArgb(139, 160, 188))
+                    g.DrawPath(framePen, roundPath)
+                End Using
                 Try
                     If bmp.Active() Then
                         bmp.Draw(g, rect.X + 10, rect.Y + 10, rect.Width, rect.Height)
                     End If
                 Catch
                 End Try
+                g.Dispose()
+                roundPath.Dispose()
                 ImageListBrowse.Images.Add(gbmp)
                 Dim prjFile As FileInfo = New FileInfo(sPrj)
                 Dim item As ListViewItem = ListView1.Items.Add(prjFile.Name.Substring(0, prjFile.Name.Length - prjFile.Extension.Length))
