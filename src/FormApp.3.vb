@@ -462,6 +462,7 @@ Partial Public Class FormApp
 
             gr.FillRectangle(Brushes.Black, e.Bounds.X + 1, e.Bounds.Y + 1, 22, 13)
             gr.FillRectangle(br, e.Bounds.X + 2, e.Bounds.Y + 2, 20, 11)
+            br.Dispose()
             br = SystemBrushes.WindowText
             gr.DrawString(c.colorName, ribTextColorCombo.Font, br, e.Bounds.X + 25, e.Bounds.Y + 1)
         Catch ex As Exception
@@ -476,7 +477,9 @@ Partial Public Class FormApp
             If ribTextColorCombo.Enabled Then
                 g.FillRectangle(Brushes.AliceBlue, bounds)
             Else
-                g.FillRectangle(New SolidBrush(Color.FromArgb(255, 229, 239, 250)), bounds)
+                Using backBrush As New SolidBrush(Color.FromArgb(255, 229, 239, 250))
+                    g.FillRectangle(backBrush, bounds)
+                End Using
             End If
 
             ' With no selection the last remembered index is drawn instead, so the control keeps
@@ -500,6 +503,7 @@ Partial Public Class FormApp
             g.FillRectangle(br, bounds.X + 4, bounds.Y + 4, 20, bounds.Height - 8)
             g.DrawRectangle(Pens.Black, bounds.X + 3, bounds.Y + 3, 21, bounds.Height - 7)
             If ribTextColorCombo.Enabled Then
+                br.Dispose()
                 br = SystemBrushes.WindowText
             Else
                 br = Brushes.Gray
@@ -611,7 +615,7 @@ Partial Public Class FormApp
                         Catch ex As Exception
 
                         End Try
-                        If Format("0.0", numbvalue) = ribTextFontSizeCombo.Text Then
+                        If Format(numbvalue, "0.0") = ribTextFontSizeCombo.Text Then
                             active.RaiseTextToolbarEvent(CLMObject.LM_EnumTextToolbarEvents.TT_FontSize, ribTextFontSizeCombo.Text)
                             indexfound = True
                         End If
