@@ -219,13 +219,15 @@ Partial Public Class FormApp
         End If
         m_ribObjMouseDown = False
 
-        ' ajouter action "ajouter un objet" a la playlist
-        Dim lm_exe_name As String = FormDocument.Context.Kernel.AddObjectNoDlgDim0("LMLABEL")
+        If (Me.FormDocument IsNot Nothing) Then
+            ' ajouter action "ajouter un objet" a la playlist
+            Dim lm_exe_name As String = FormDocument.Context.Kernel.AddObjectNoDlgDim0("LMLABEL")
 
-        '' ajoute l'objet a la liste des objets de la fenetre
-        m_FormBarListElements.AddElement(lm_exe_name)
-        ' Keyboard focus goes back to the design panel after the insert.
-        FormDocument.panelPlay.Focus()
+            '' ajoute l'objet a la liste des objets de la fenetre
+            m_FormBarListElements.AddElement(lm_exe_name)
+            ' Keyboard focus goes back to the design panel after the insert.
+            FormDocument.panelPlay.Focus()
+        End If
 
     End Sub
     ''' <summary>
@@ -1196,6 +1198,7 @@ Partial Public Class FormApp
             If kernel IsNot Nothing Then
                 Dim formEditCode As FormEditCode = New FormEditCode(kernel)
                 formEditCode.ShowDialog()
+                formEditCode.Dispose()
             End If
         End If
     End Sub
