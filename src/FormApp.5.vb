@@ -140,6 +140,7 @@ Partial Public Class FormApp
             ' each colour swatch.
             g.FillRectangle(System.Drawing.Brushes.Black, e.Bounds.X + 1, e.Bounds.Y + 1, 30, 13)
             g.FillRectangle(colorBrush, e.Bounds.X + 2, e.Bounds.Y + 2, 28, 11)
+            colorBrush.Dispose()
         Catch ex As Exception
             ' Drawing errors are shown in a message box instead of escaping the draw handler.
             MsgBox(ex.Message)
@@ -155,7 +156,9 @@ Partial Public Class FormApp
             If ribHomeGridColor.Enabled Then
                 g.FillRectangle(System.Drawing.Brushes.AliceBlue, r)
             Else
-                g.FillRectangle(New SolidBrush(System.Drawing.Color.FromArgb(255, 229, 239, 250)), r)
+                Using backBrush As New SolidBrush(System.Drawing.Color.FromArgb(255, 229, 239, 250))
+                    g.FillRectangle(backBrush, r)
+                End Using
             End If
 
 
@@ -175,6 +178,7 @@ Partial Public Class FormApp
             ' black frame surrounds the colour by one pixel.
             g.FillRectangle(normalBrush, r.X + 4, r.Y + 4, WM_PAINT, r.Height - 8)
             g.DrawRectangle(System.Drawing.Pens.Black, r.X + 3, r.Y + 3, 16, r.Height - 7)
+            If normalBrush IsNot System.Drawing.Brushes.Gray Then normalBrush.Dispose()
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -217,8 +221,10 @@ Partial Public Class FormApp
         Dim obj As CLMObject
         ' Only the first selected element receives the text toolbar event.
         Me.FormDocument.Context.Kernel.GetListNameSelect(params)
+        If params Is Nothing OrElse params.Length = 0 Then Return
 
         Me.FormDocument.Context.Kernel.GetObjectFromName(params(0), obj)
+        If obj Is Nothing Then Return
         obj.RaiseTextToolbarEvent(19, 0)
     End Sub
 
@@ -495,7 +501,7 @@ Partial Public Class FormApp
                         Dim childname As CLMObject
                         For i As Integer = 0 To UBound(childsname)
                             FormDocument.Context.Kernel.GetObjectFromName(childsname(i), childname)
-                            If (childname IsNot Nothing) And (childname.DockInParent = dock) Then
+                            If (childname IsNot Nothing) AndAlso (childname.DockInParent = dock) Then
                                 FormDocument.Context.Kernel.PushUndoModifyObject(childname, True)
                                 childname.DockInParent = 0
                             End If
