@@ -36,7 +36,7 @@ Partial Public Class FormApp
             Dim classname() As String
             Dim obj As CLMObject
             ' Stays True while the centring runs so toolbar updates raised by the change can tell
-            ' they come from this handler. It is cleared only at the end of the method.
+            ' they come from this handler. It is cleared before the method returns.
             m_InEventRelativeAlignmentToolbar = True
             Dim RegKeyBase As String
             Dim nePasAfficherInfoCentering As Integer
@@ -45,10 +45,12 @@ Partial Public Class FormApp
             RegKeyBase += "Environnement"
             ' A missing NePasAfficherInfoCentering value gives 0 through CInt, so the centring
             ' warning is shown unless the value has been set to something other than 0.
-            nePasAfficherInfoCentering = CInt(Microsoft.Win32.Registry.CurrentUser.OpenSubKey(RegKeyBase, False).GetValue("NePasAfficherInfoCentering"))
+            Dim envKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(RegKeyBase, False)
+            If envKey IsNot Nothing Then nePasAfficherInfoCentering = CInt(envKey.GetValue("NePasAfficherInfoCentering"))
             If nePasAfficherInfoCentering = 0 Then
                 FormDocument.Context.Kernel.GetListNameSelect(classname)
                 If classname Is Nothing Then
+                    m_InEventRelativeAlignmentToolbar = False
                     Exit Sub
                 End If
                 ' The warning dialog is only needed when at least one selected element shares its
@@ -117,6 +119,8 @@ Partial Public Class FormApp
                         obj.prev_h = obj.h
                         obj.prev_w = obj.w
                     Else
+                        newX = obj.x
+                        newY = obj.y
                         newW = obj.prev_w
                     End If
 
@@ -151,7 +155,7 @@ Partial Public Class FormApp
                 m_InEventDimensionsToolbar = True
                 FormDocument.Context.Kernel.PushUndoModifyObject(obj, True)
                 Dim newWidth As Integer = Convert.ToInt32(CType(sender, Elegant.Ui.NumericUpDown).Value)
-                If obj.IsMaximize Then Exit Sub
+                If obj.IsMaximize Then Continue For
                 Try
                     Dim x As Integer, y As Integer, w As Integer, h As Integer
                     ' The element geometry is first converted to its full size. The entered value
@@ -188,7 +192,7 @@ Partial Public Class FormApp
                 m_InEventDimensionsToolbar = True
                 Call FormDocument.Context.Kernel.PushUndoModifyObject(obj, True)
                 Dim newHeight As Integer = Convert.ToInt32(CType(sender, Elegant.Ui.NumericUpDown).Value)
-                If obj.IsMaximize Then Exit Sub
+                If obj.IsMaximize Then Continue For
                 Try
                     Dim x As Integer, y As Integer, w As Integer, h As Integer
                     obj.CalculElementToFullSize(0, 0, 0, 0, x, y, w, h)

@@ -148,6 +148,7 @@ Public Class MobileTests
         WithDoc(Sub(doc)
                     SetValue(m_app.App.ribWidth, 80)
                     SetValue(m_app.App.ribHeight, 60)
+                    Dim y = Obj(doc, "Box1").y
                     m_app.Click(Rib("ribDimensionsFullWidth"))
                     m_app.WaitIdle()
                     Assert.Equal({False, True}, m_app.UIGet(Function() {m_app.App.ribWidth.Enabled, m_app.App.ribHeight.Enabled}))
@@ -157,7 +158,7 @@ Public Class MobileTests
                     m_app.Click(Rib("ribDimensionsFullWidth"))
                     m_app.Click(Rib("ribDimensionsAutoHeight"))
                     box = Saved(doc, "Box1")
-                    Assert.Equal({"80", "True", "0"}, {box("w"), box("autoheight"), box("IsFullWidth")})
+                    Assert.Equal({"80", "True", "0", CStr(y)}, {box("w"), box("autoheight"), box("IsFullWidth"), box("y")})
                     m_app.UI(Sub() doc.m_kernel.SetListNameSelect({"Panel1"}))
                     SetValue(m_app.App.ribPaddingLeft, 30)
                     Dim answered = m_app.Answered.Count
