@@ -409,7 +409,7 @@ Partial Public Class FormApp
                             Exit For
                         End If
 
-                        If [cobj].HeaderFooter = 0 Then
+                        If [cobj] IsNot Nothing AndAlso [cobj].HeaderFooter = 0 Then
                             hasAmentberToSelectedNS = False
                         End If
 
@@ -532,6 +532,7 @@ Partial Public Class FormApp
                             Me.FormDocument.m_kernel.GetObjectFromName(sss, cobj1)
                             If cobj1 Is Nothing Then
                                 hasAmmenberToSelectedNS = False
+                                Exit For
                             End If
 
                             If cobj1.HasAutoHeight <> 1 Then
@@ -715,10 +716,10 @@ Partial Public Class FormApp
                         Dim [cobj] As CLMObject, cobj1 As CLMObject
 
                         Me.FormDocument.m_kernel.GetObjectFromName(listNameSelectString(0), [cobj])
-                        cobj1 = [cobj].GetParentObject()
                         If [cobj] Is Nothing Then
                             hasAmentberToSelectedNS = False
                         Else
+                            cobj1 = [cobj].GetParentObject()
                             ' IsDockInParentAllowed converts to Boolean, so any nonzero value
                             ' shows the group, but Enabled needs exactly 1.
                             hasAmentberToSelectedNS = [cobj].IsDockInParentAllowed
@@ -776,11 +777,11 @@ Partial Public Class FormApp
 
                         Me.FormDocument.m_kernel.GetObjectFromName(listNameSelectString(0), m_firstobj)
                         Dim m_firstParentCLMObject As CLMObject = Nothing
-                        m_firstParentCLMObject = m_firstobj.GetParentObject()
 
                         If m_firstobj Is Nothing Then
                             hasAllHasSameParent = False
                         Else
+                            m_firstParentCLMObject = m_firstobj.GetParentObject()
                             Dim hasTextObject As Boolean = False
                             Dim obj As CLMObject = Nothing
                             For Each sss As String In listNameSelectString
