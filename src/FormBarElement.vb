@@ -29,10 +29,12 @@ Public Class FormBarElement
 
     'Controle la fermeture de la fenêtre qui n'est pas le programme
     Private Sub FormEditCode_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        ' Closing is always turned into a hide, so this same instance stays alive and can be shown
+        ' Closing by the user is turned into a hide, so this same instance stays alive and can be shown
         ' again with its controls intact.
-        e.Cancel = True
-        ButClose_Click(Nothing, Nothing)
+        If e.CloseReason = System.Windows.Forms.CloseReason.UserClosing Then
+            e.Cancel = True
+            ButClose_Click(Nothing, Nothing)
+        End If
     End Sub
 
     Private Sub ButClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButClose.Click
@@ -80,6 +82,7 @@ Public Class FormBarElement
 				regkey.SetValue("X", CInt(Me.Location.X))
 				regkey.SetValue("Y", CInt(Me.Location.Y))
 			end if
+			regkey.Close()
 		end if
 	End Sub
 	Public Sub LoadWindowState()
@@ -109,6 +112,7 @@ Public Class FormBarElement
 			Me.Height = CInt(regkey.GetValue("Height",Me.Height))
             Me.Location = New System.Drawing.Point(CInt(regkey.GetValue("X", Me.Location.X)), CInt(regkey.GetValue("Y", Me.Location.Y)))
             Me.WindowState = CType(regkey.GetValue("WindowState", System.Windows.Forms.FormWindowState.Normal), System.Windows.Forms.FormWindowState)
+            regkey.Close()
             LMWebCreatorKernelRes11.VBHelpers.ForceOnScreen(Me)
 			m_loadingReg = False
 		End if
