@@ -91,6 +91,8 @@ Public Class FormConvertProject
                         Try
                             form.Context.SavePage()
                         Catch e As Exception
+                            form.m_kernel.ClearLoadedFile()
+                            Throw
                         End Try
                         Dim pathfilename As String = Nothing
                         form.m_kernel.GetCurrentHTMLName(pathfilename)
@@ -204,9 +206,14 @@ Public Class FormConvertProject
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
-        LabelPrcnt.Text = "100 %"
-        LabelFile.Text = ""
-        DialogResult = Windows.Forms.DialogResult.OK
+        If e.Error IsNot Nothing Then
+            LMWebCreatorKernelRes11.VBHelpers.WriteInitLogMessage(e.Error.Message, False)
+            DialogResult = Windows.Forms.DialogResult.Cancel
+        ElseIf DialogResult <> Windows.Forms.DialogResult.Cancel Then
+            LabelPrcnt.Text = "100 %"
+            LabelFile.Text = ""
+            DialogResult = Windows.Forms.DialogResult.OK
+        End If
     End Sub
 
 
