@@ -207,9 +207,10 @@ Imports Newtonsoft.Json.Serialization
   End Sub
 
   Private Shared Function BuildBefore80023(lines() As String, options As CookiesOptions) As String
-    ' Single quotes and newlines are escaped so each part fits in a single-quoted JS string.
+    ' Backslashes, single quotes and newlines are escaped so each part fits in a single-quoted JS
+    ' string.
     ' isMobile is lowercased to give "true" or "false".
-    Return "if (!CookieAcceptation.setCookieOptions) CookieAcceptation.setCookieBannerPage('" + options.BannerPage.Html.Replace("'", "\'").Replace(Environment.NewLine, "\n") + "','" + options.BannerPage.Js.Replace("'", "\'").Replace(Environment.NewLine, "\n") + "','" + options.BannerPage.Css.Replace("'", "\'").Replace(Environment.NewLine, "\n") + "','" + options.BackColor + "'," + options.isMobile.ToString().ToLower() + ");"
+    Return "if (!CookieAcceptation.setCookieOptions) CookieAcceptation.setCookieBannerPage('" + options.BannerPage.Html.Replace("\", "\\").Replace("'", "\'").Replace(Environment.NewLine, "\n") + "','" + options.BannerPage.Js.Replace("\", "\\").Replace("'", "\'").Replace(Environment.NewLine, "\n") + "','" + options.BannerPage.Css.Replace("\", "\\").Replace("'", "\'").Replace(Environment.NewLine, "\n") + "','" + options.BackColor + "'," + options.isMobile.ToString().ToLower() + ");"
   End Function
 
   Private Shared Sub BuildHtml(lines() As String, options As CookiesOptions)
