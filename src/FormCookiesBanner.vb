@@ -67,17 +67,18 @@ Public Class FormCookiesBanner
 
     Private Sub ButChoosePageCookiesBanner_Click(sender As Object, e As EventArgs) Handles ButChoosePageCookiesBanner.Click
 
-        Dim Dlg = New LMWebCreatorKernelRes11.FormPageChooser(Me.m_context.Kernel)
-        Dlg.NewPageAction = AddressOf CreateNewPage
-        Dlg.PageName = TxtPageCookiesBanner.Text
+        Using Dlg = New LMWebCreatorKernelRes11.FormPageChooser(Me.m_context.Kernel)
+            Dlg.NewPageAction = AddressOf CreateNewPage
+            Dlg.PageName = TxtPageCookiesBanner.Text
 
-        Dlg.ShowDialog(Me)
+            Dlg.ShowDialog(Me)
 
-        ' Only an OK result replaces the path and revalidates it.
-        If Dlg.DialogResult = DialogResult.OK Then
-            TxtPageCookiesBanner.Text = Dlg.PageName
-            ValidatePage()
-        End If
+            ' Only an OK result replaces the path and revalidates it.
+            If Dlg.DialogResult = DialogResult.OK Then
+                TxtPageCookiesBanner.Text = Dlg.PageName
+                ValidatePage()
+            End If
+        End Using
 
     End Sub
 
@@ -235,9 +236,10 @@ Public Class FormCookiesBanner
     End Sub
 
     Private Shared Function BuildBefore80023(lines() As String, options As CookiesOptions) As String
-        ' Single quotes and newlines are escaped so each part fits in a single-quoted JS string.
+        ' Backslashes, single quotes and newlines are escaped so each part fits in a single-quoted JS
+        ' string.
         ' isMobile is lowercased to give "true" or "false".
-        Return "if (!CookieAcceptation.setCookieOptions) CookieAcceptation.setCookieBannerPage('" + options.BannerPage.Html.Replace("'", "\'").Replace(Environment.NewLine, "\n") + "','" + options.BannerPage.Js.Replace("'", "\'").Replace(Environment.NewLine, "\n") + "','" + options.BannerPage.Css.Replace("'", "\'").Replace(Environment.NewLine, "\n") + "','" + options.BackColor + "'," + options.isMobile.ToString().ToLower() + ");"
+        Return "if (!CookieAcceptation.setCookieOptions) CookieAcceptation.setCookieBannerPage('" + options.BannerPage.Html.Replace("\", "\\").Replace("'", "\'").Replace(Environment.NewLine, "\n") + "','" + options.BannerPage.Js.Replace("\", "\\").Replace("'", "\'").Replace(Environment.NewLine, "\n") + "','" + options.BannerPage.Css.Replace("\", "\\").Replace("'", "\'").Replace(Environment.NewLine, "\n") + "','" + options.BackColor + "'," + options.isMobile.ToString().ToLower() + ");"
     End Function
 
     Private Shared Sub BuildHtml(lines() As String, options As CookiesOptions)
