@@ -26,6 +26,7 @@ Public Class FormDYK_Optimization
             regKeyBase = regKeyBase & "Environnement"
             Dim regkey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(regKeyBase, False)
             value = (regkey.GetValue("NePasAfficherInfoSiteOptimazation"))
+            regkey.Close()
             If value = 0 Then
                 Return False
             Else
@@ -48,6 +49,7 @@ Public Class FormDYK_Optimization
             Else
                 regkey.SetValue("NePasAfficherInfoSiteOptimazation", 0)
             End If
+            regkey.Close()
         End Set
     End Property
 
