@@ -30,6 +30,7 @@ Public Class FormDYK_Piratage
             strKey = strKey & "Environnement"
             objRegKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(strKey, False)
             nValue = CInt(objRegKey.GetValue("NePasAfficherInfoPiratage"))
+            objRegKey.Close()
 
             Dim strLanguage As String
             m_kernel.GetAppliactionLanguage(strLanguage)
@@ -59,6 +60,7 @@ Public Class FormDYK_Piratage
             Else
                 objRegKey.SetValue("NePasAfficherInfoPiratage", 0)
             End If
+            objRegKey.Close()
 
         End Set
     End Property
