@@ -33,7 +33,7 @@ Public Class FormDownloadTime
         Dim txtfileSize As Long = SizeTree(lastpage)
 
         ' Kb
-        Me.lblPageSize.Text = CInt((txtfileSize / 1024) + 0.5) & " " & m_ResMan.GetString("RES_KB")
+        Me.lblPageSize.Text = CInt(Math.Floor((txtfileSize / 1024) + 0.5)) & " " & m_ResMan.GetString("RES_KB")
         ' 2 Mb/s
         Dim SpeedValue As Long = 2 * 1024 * 1024 \ 8
         'secondes
@@ -56,13 +56,13 @@ Public Class FormDownloadTime
     End Function
 
     ''' <summary>
-    ''' The "- 0.5" before CInt rounds down. For example, 3725 s gives 1 hour, 2 minutes and 5
+    ''' Integer division rounds down. For example, 3725 s gives 1 hour, 2 minutes and 5
     ''' seconds.
     ''' </summary>
     Private Sub DistributeSeconds(ByVal nbSeconds As Integer, ByRef hours As Integer, ByRef minutes As Integer, ByRef seconds As Integer)
 
-        hours = CInt(nbSeconds / (3600) - 0.5)
-        minutes = CInt(((nbSeconds - hours * 3600) / 60) - 0.5)
+        hours = nbSeconds \ 3600
+        minutes = (nbSeconds - hours * 3600) \ 60
         seconds = CInt(nbSeconds - (hours * 3600 + minutes * 60))
 
         If hours < 0 Then hours = 0
@@ -93,7 +93,7 @@ Public Class FormDownloadTime
                 Res = Res + fi.Length
                 Dim item As ListViewItem = Me.ListView1.Items.Add(fi.Name)
                 ' Sizes round to the nearest KB. For example, 1536 bytes shows as 2.
-                item.SubItems.Add(CInt((fi.Length / 1024) + 0.5) & " " & m_ResMan.GetString("RES_KB"))
+                item.SubItems.Add(CInt(Math.Floor((fi.Length / 1024) + 0.5)) & " " & m_ResMan.GetString("RES_KB"))
 
                 ' 2 Mb/s
                 Dim SpeedValue As Long = 2 * 1024 * 1024 \ 8
