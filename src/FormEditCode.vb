@@ -159,8 +159,8 @@ Public Class FormEditCode
     End Sub
     Private Sub GotoLine(ByVal textbox As TextBox, ByVal line As Integer)
         Dim nb As Integer = 0
-        For i As Integer = 0 To line - 1
-            nb += textbox.Lines(i).Length
+        For i As Integer = 0 To line - 2
+            nb += textbox.Lines(i).Length + 2
         Next
         textbox.SelectionStart = nb
         textbox.ScrollToCaret()
@@ -208,6 +208,7 @@ Public Class FormEditCode
             k.SetValue("X", Location.X)
             k.SetValue("Y", Location.Y)
         End If
+        k.Close()
     End Sub
 
     Public Sub LoadWindowState()
@@ -243,6 +244,8 @@ Public Class FormEditCode
         Location = New Point(CInt(k.GetValue("X", Location.X)), CInt(k.GetValue("Y", Location.Y)))
 
         WindowState = CInt(k.GetValue("WindowState", CInt(FormWindowState.Normal)))
+
+        k.Close()
 
         VBHelpers.ForceOnScreen(Me)
 
