@@ -42,7 +42,9 @@ Public Class FormGoogleAnalytics
     End Sub
 
     Private Sub FormGoogleAnalytiques_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Call Me.ButCancel_Click(Nothing, Nothing)
+        If Me.DialogResult <> Windows.Forms.DialogResult.OK Then
+            Call Me.ButCancel_Click(Nothing, Nothing)
+        End If
     End Sub
 
 
@@ -93,6 +95,7 @@ Public Class FormGoogleAnalytics
                     MyReg.SetValue("X", Me.Location.X)
                     MyReg.SetValue("Y", Me.Location.Y)
                 End If
+                MyReg.Close()
             End If
         End If
     End Function
@@ -120,6 +123,7 @@ Public Class FormGoogleAnalytics
             StartPosition = MyReg.GetValue("StartPosition", FormStartPosition.CenterParent)
             Me.Location = New Point(MyReg.GetValue("X", Me.Location.X), MyReg.GetValue("Y", Me.Location.Y))
             Me.WindowState = MyReg.GetValue("WindowState", FormWindowState.Normal)
+            MyReg.Close()
 
             ' Runs after the stored location is applied, so it sees the restored position.
             VBHelpers.ForceOnScreen(Me)
