@@ -58,27 +58,48 @@ Public Class FormInstanceHunter
     ''' </summary>
     ''' <returns></returns>
     Private Shared Function GetRunningProcess() As List(Of String)
-        Dim current = Process.GetCurrentProcess()
-        ' Copies match by process name alone, excluding this process by Id. One name is returned
-        ' per copy, so two copies list the name twice.
-        Return Process.GetProcesses().Where(Function(p) p.ProcessName = current.ProcessName AndAlso p.Id <> current.Id).Select(Function(p) p.ProcessName).ToList()
+        Using current = Process.GetCurrentProcess()
+            Dim procs = Process.GetProcesses()
+            Try
+                ' Copies match by process name alone, excluding this process by Id. One name is returned
+                ' per copy, so two copies list the name twice.
+                Return procs.Where(Function(p) p.ProcessName = current.ProcessName AndAlso p.Id <> current.Id).Select(Function(p) p.ProcessName).ToList()
+            Finally
+                For Each p In procs
+                    p.Dispose()
+                Next
+            End Try
+        End Using
     End Function
 
     ''' <summary>
     ''' Attempt to kill all copy of the actually running process
     ''' </summary>
     Protected Sub KillRunningProcess()
-        Dim current = Process.GetCurrentProcess()
-        Dim lst = Process.GetProcesses().Where(Function(p) p.ProcessName = current.ProcessName AndAlso p.Id <> current.Id)
-        Try
-            For Each p In lst
-                ' A Win32Exception from any Kill ends the loop, so later copies stay running.
-                p.Kill()
-            Next
-        Catch ex As Win32Exception
-            MessageBox.Show(strings.RES_INSTANCE_HUNTER_CannotKillProcess)
-            'already closed by user before we try to kill it
-        End Try
+        Using current = Process.GetCurrentProcess()
+            Dim procs = Process.GetProcesses()
+            Dim failed As Boolean = False
+            Try
+                Dim lst = procs.Where(Function(p) p.ProcessName = current.ProcessName AndAlso p.Id <> current.Id)
+                For Each p In lst
+                    ' A failed Kill is reported once; the loop goes on with later copies.
+                    Try
+                        p.Kill()
+                    Catch ex As Win32Exception
+                        failed = True
+                    Catch ex As InvalidOperationException
+                        'already closed by user before we try to kill it
+                    End Try
+                Next
+            Finally
+                For Each p In procs
+                    p.Dispose()
+                Next
+            End Try
+            If failed Then
+                MessageBox.Show(strings.RES_INSTANCE_HUNTER_CannotKillProcess)
+            End If
+        End Using
 
     End Sub
 
