@@ -301,6 +301,7 @@ Public Class FormListElements
     Private Sub ContextMenu1_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles UcObjectTree1.ContextMenuCalled
         If KernelCtx.FormApp.formAnnouncement Is Nothing = False Then
             Dim doc As FormDocument = KernelCtx.FormApp.FormDocument
+            If doc Is Nothing Then Exit Sub
             Dim kernel As LMHypKernelWrp11.CLMKernel = doc.m_kernel
 
             If UcObjectTree1.CanShowContextMenu() = False Then
