@@ -85,8 +85,10 @@ Public Class FormMetatags
 
     'appel si on ferme sans appuyer sur OK
     Private Sub FormMetatags_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        ' Every close goes through here, OK included, so the window state is saved on each close.
-        ButCancel_Click(Nothing, Nothing)
+        ' Every close goes through here; OK saves the window state itself, so the state is saved on each close.
+        If Me.DialogResult <> System.Windows.Forms.DialogResult.OK Then
+            ButCancel_Click(Nothing, Nothing)
+        End If
     End Sub
 
 
@@ -154,6 +156,7 @@ Public Class FormMetatags
             If (strMetagen.blnOkPressed) Then
                 TxtPrjMetagtags.Text = strMetagen.generatedtexte
             End If
+            strMetagen.Dispose()
         End If
 
     End Sub
@@ -192,6 +195,7 @@ Public Class FormMetatags
         If (strMetagen.blnOkPressed) Then
             TxtPageMetagtags.Text = strMetagen.generatedtexte
         End If
+        strMetagen.Dispose()
     End Sub
 
     Function SaveWindowState()
@@ -226,6 +230,7 @@ Public Class FormMetatags
             registrykey.SetValue("X", Me.Location.X)
             registrykey.SetValue("Y", Me.Location.Y)
         End If
+        registrykey.Close()
 
         Exit Function
     End Function
@@ -258,6 +263,7 @@ Public Class FormMetatags
         Me.StartPosition = registrykey.GetValue("StartPosition", FormStartPosition.CenterParent)
         Me.Location = New Drawing.Point(registrykey.GetValue("X", Me.Location.X), registrykey.GetValue("Y", Me.Location.Y))
         Me.WindowState = registrykey.GetValue("WindowState", FormWindowState.Normal)
+        registrykey.Close()
         ForceOnScreen(Me)
 
         m_loadingReg = False
