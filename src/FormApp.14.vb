@@ -242,7 +242,8 @@ Partial Public Class FormApp
                 Using frm As New FormMinifyResources(FormDocument.m_kernel)
                     frm.StartMinify()
                 End Using
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         End If
     End Sub

@@ -3,6 +3,7 @@ Imports System.Threading
 Public Class FormMinifyResources
     Protected m_kernel As LMHypKernelWrp11.CLMKernel
     Protected m_bgWorker As System.ComponentModel.BackgroundWorker
+    Private m_minifyError As Exception
 
     Delegate Sub ModifyMinifyProgressBarDelegate(ByRef value As Integer)
 
@@ -25,10 +26,15 @@ Public Class FormMinifyResources
     ''' </summary>
     Public Sub StartMinify()
         MinifyProgressBar.Value = 0
+        m_minifyError = Nothing
 
         m_bgWorker.RunWorkerAsync()
 
         ShowDialog()
+
+        If m_minifyError IsNot Nothing Then
+            Throw New Exception(m_minifyError.Message, m_minifyError)
+        End If
     End Sub
 
     Private Sub backgroundWorker_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
@@ -79,6 +85,7 @@ Public Class FormMinifyResources
     ''' This runs on the UI thread once DoWork ends, including when it threw.
     ''' </summary>
     Private Sub backgroundWorker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+        m_minifyError = e.Error
         Me.Close()
     End Sub
 End Class
