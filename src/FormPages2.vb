@@ -251,7 +251,7 @@ Public Class FormPages2
             ' Bloque le dessin de la fenetre
             Me.ListViewPages.BeginUpdate()
             ' Passe en revue les items (attention, ils sont a rebours) = memoire
-            For i = 0 To ListViewPages.Items.Count - 1
+            For i = 0 To ListViewPages.SelectedItems.Count - 1
                 item = ListViewPages.SelectedItems.Item(i)
                 pageinfo = CType(item.Tag, ClassPages.PageInfo)
                 If pageinfo.m_physiquename = formdoc.Context.Project.FirstPageFilename Then
@@ -268,8 +268,6 @@ Public Class FormPages2
                 item = ListViewPages.SelectedItems.Item(i)
                 pageinfo = CType(item.Tag, ClassPages.PageInfo)
 
-                ' Supprime l' item
-                ListViewPages.Items.Remove(item)
 
                 ' Supprime les fichiers de la page
 
@@ -283,7 +281,17 @@ Public Class FormPages2
                 ' ~tn_about.gif and ~tn_about.png thumbnails are removed since either may exist.
                 Dim logicalname As String = Mid(fi.Name, 1, Len(fi.Name) - Len(fi.Extension))
 
+                Err.Clear()
                 Kill(strfilenamepage)
+                ' A page file that is still there could not be deleted; it stays in the list.
+                If Err.Number <> 0 AndAlso System.IO.File.Exists(strfilenamepage) Then
+                    MsgBox(Err.Description, MsgBoxStyle.Exclamation, m_ResMan.GetString("RES_ERROR"))
+                    Err.Clear()
+                    Continue For
+                End If
+
+                ' Supprime l' item
+                ListViewPages.Items.Remove(item)
 
                 Dim strfilethumb As String = fi.DirectoryName
                 strfilethumb = fi.DirectoryName & "\~tn_" & logicalname & ".gif"
@@ -348,8 +356,9 @@ Public Class FormPages2
 
                     ' Crée un item pour cette page
                     Dim image_index As Integer = -1
-                    ' The thumbnail is added whether or not the preview box is checked.
-                    Dim thumb As LMUtilRes11.CBmp = pageinfo.CreateThumbnail
+                    ' The thumbnail is added only while the preview box is checked; otherwise
+                    ' LoadListImages builds it when preview is turned on.
+                    Dim thumb As LMUtilRes11.CBmp = If(Me.CheckPreview.Checked, pageinfo.CreateThumbnail, Nothing)
                     If Not thumb Is Nothing Then
                         ImageListPages.Images.Add(thumb.GetCopyBitmap())
                         image_index = ImageListPages.Images.Count - 1
@@ -399,30 +408,36 @@ Public Class FormPages2
 
                     ' Copie le fichier
                     Dim FileID As Integer = FreeFile()
-                    FileOpen(FileID, fi.FullName, OpenMode.Input)
-                    Dim NewFileID As Integer = FreeFile()
-                    FileOpen(NewFileID, strNewFileName, OpenMode.Output)
+                    Dim NewFileID As Integer = 0
+                    Try
+                        FileOpen(FileID, fi.FullName, OpenMode.Input)
+                        NewFileID = FreeFile()
+                        FileOpen(NewFileID, strNewFileName, OpenMode.Output)
 
-                    Dim tabstr() As String
-                    While Not EOF(FileID)
-                        If tabstr Is Nothing Then
-                            ReDim tabstr(0)
-                        Else
-                            ReDim Preserve tabstr(UBound(tabstr) + 1)
-                        End If
-                        tabstr(UBound(tabstr)) = LineInput(FileID)
-                        ' A line containing "~gen" or "_gen" is written to the copy as the literal
-                        ' line NULL; every other line is copied unchanged and ends with vbNewLine.
-                        If InStr(tabstr(UBound(tabstr)), "~gen") Then tabstr(UBound(tabstr)) = "NULL"
-                        If InStr(tabstr(UBound(tabstr)), "_gen") Then tabstr(UBound(tabstr)) = "NULL"
-                    End While
-                    FileClose(FileID)
+                        Dim tabstr() As String
+                        While Not EOF(FileID)
+                            If tabstr Is Nothing Then
+                                ReDim tabstr(0)
+                            Else
+                                ReDim Preserve tabstr(UBound(tabstr) + 1)
+                            End If
+                            tabstr(UBound(tabstr)) = LineInput(FileID)
+                            ' A line containing "~gen" or "_gen" is written to the copy as the literal
+                            ' line NULL; every other line is copied unchanged and ends with vbNewLine.
+                            If InStr(tabstr(UBound(tabstr)), "~gen") Then tabstr(UBound(tabstr)) = "NULL"
+                            If InStr(tabstr(UBound(tabstr)), "_gen") Then tabstr(UBound(tabstr)) = "NULL"
+                        End While
+                        FileClose(FileID)
 
-                    Dim i As Integer
-                    For i = 0 To UBound(tabstr)
-                        Print(NewFileID, tabstr(i) & vbNewLine)
-                    Next
-                    FileClose(NewFileID)
+                        Dim i As Integer
+                        For i = 0 To UBound(tabstr)
+                            Print(NewFileID, tabstr(i) & vbNewLine)
+                        Next
+                        FileClose(NewFileID)
+                    Finally
+                        FileClose(FileID)
+                        If NewFileID > 0 Then FileClose(NewFileID)
+                    End Try
 
                     ' Copie le fichier thumbnail 
                     Dim cur_file As New System.IO.FileInfo(fi.FullName)
@@ -446,7 +461,7 @@ Public Class FormPages2
 
                     ' Crée un item pour cette page
                     Dim image_index As Integer = -1
-                    Dim thumb As LMUtilRes11.CBmp = pageinfo.CreateThumbnail
+                    Dim thumb As LMUtilRes11.CBmp = If(Me.CheckPreview.Checked, pageinfo.CreateThumbnail, Nothing)
                     If Not thumb Is Nothing Then
                         ImageListPages.Images.Add(thumb.GetCopyBitmap())
                         image_index = ImageListPages.Images.Count - 1
@@ -597,7 +612,7 @@ Public Class FormPages2
 
                     ' Relocalise les thumbnails
                     Try
-                        Dim do_filename As String = fi.DirectoryName & "\~tn_" & pageinfo.m_name & ".gif"
+                        Dim do_filename As String = fi.DirectoryName & "\~tn_" & logicalname & ".gif"
                         Dim sp_filename As String = fi.DirectoryName & "\~tn_" & strinput & ".gif"
                         If System.IO.File.Exists(do_filename) Then
                             System.IO.File.Move(do_filename, sp_filename)
@@ -609,7 +624,7 @@ Public Class FormPages2
                     End Try
                     Try
                         Dim do_filename As String = fi.DirectoryName & "\~tn_" & logicalname & ".png"
-                        Dim sp_filename As String = fi.DirectoryName & "\~tn_" & strinput & ".gif"
+                        Dim sp_filename As String = fi.DirectoryName & "\~tn_" & strinput & ".png"
                         If System.IO.File.Exists(do_filename) Then
                             System.IO.File.Move(do_filename, sp_filename)
                             tmp = sp_filename
@@ -755,6 +770,7 @@ Public Class FormPages2
             ' CInt of a Boolean gives -1 for True and 0 for False; LoadWindowState converts -1
             ' back to True.
             objRegKey.SetValue("CheckPreview", CInt(Me.CheckPreview.Checked))
+            objRegKey.Close()
 
         End If
 
@@ -794,6 +810,7 @@ Public Class FormPages2
 
             ' Defaults to True, like the designer setting.
             Me.CheckPreview.Checked = CType(objRegKey.GetValue("CheckPreview", True), Boolean)
+            objRegKey.Close()
 
             Me.m_loadingReg = False
 
