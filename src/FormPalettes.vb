@@ -227,6 +227,7 @@ Repeatcol:
             mKey.SetValue("X", Me.Location.X)
             mKey.SetValue("Y", Me.Location.Y)
         End If
+        mKey.Close()
     End Function
     ' Relecture pos form dans la base de reg
     Public Function LoadWindowState()
@@ -257,6 +258,7 @@ Repeatcol:
         Me.Height = mKey.GetValue("Height", Me.Height)
         Me.Location = New System.Drawing.Point(mKey.GetValue("X", Me.Location.X), mKey.GetValue("Y", Me.Location.Y))
         Me.WindowState = mKey.GetValue("WindowState", Me.WindowState)
+        mKey.Close()
         ' This runs after the position is applied, so coordinates saved under another screen
         ' layout still leave the form reachable.
         Call VBHelpers.ForceOnScreen(Me) ' check if form is visible at least with half width
