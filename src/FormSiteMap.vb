@@ -22,10 +22,10 @@ Public Class FormSiteMap
 
         'This call is required by the Windows Form Designer.
         InitializeComponent()
-        Call LoadWindowState()
 
         m_path = path
         m_kernel = kernel
+        Call LoadWindowState()
 
         If LMWebCreatorCommon.CoreCtx.IsMobile Then
             Dim exefile As New FileInfo(Application.ExecutablePath)
@@ -432,6 +432,7 @@ Public Class FormSiteMap
                     regKey.SetValue("X", Me.Location.X)
                     regKey.SetValue("Y", Me.Location.Y)
                 End If
+                regKey.Close()
             End If
         End If
     End Function
@@ -466,6 +467,7 @@ Public Class FormSiteMap
             Me.WindowState = CType(regKey.GetValue("WindowState", FormWindowState.Normal), FormWindowState)
             'Test pour voir si la fenetre apparait dans le bureau
             LMWebCreatorKernelRes11.VBHelpers.ForceOnScreen(Me)
+            regKey.Close()
             m_loadingReg = False
         End If
 
