@@ -72,6 +72,7 @@ Public Class FormSiteOptimazationNew
                 key.SetValue("X", Me.Location.X)
                 key.SetValue("Y", Me.Location.Y)
             End If
+            key.Close()
         End If
         Return Nothing
     End Function
@@ -100,6 +101,7 @@ Public Class FormSiteOptimazationNew
             ' The state is set after the size and location so that those become the restore
             ' bounds.
             Me.WindowState = CType(CInt(key.GetValue("WindowState", FormWindowState.Normal)), FormWindowState)
+            key.Close()
             LMWebCreatorKernelRes11.VBHelpers.ForceOnScreen(Me)
             m_loadingReg = False
         End If
