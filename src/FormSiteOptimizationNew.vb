@@ -22,13 +22,13 @@ Friend Class FormSiteOptimizationNew
 
     <CLSCompliant(False)> Public Sub New(ByVal kernel As LMHypKernelWrp11.CLMKernel)
         InitializeComponent()
-        LoadWindowState()
 
         If LMWebCreatorCommon.Context.CoreCtx.IsMobile Then
             Dim app As New FileInfo(Application.ExecutablePath)
             Icon = New Drawing.Icon(app.Directory.FullName & "\mobile.ico")
         End If
         kernel.GetRegKeyBase(m_regKeyBase)
+        LoadWindowState()
 
         finder = New LMWebCreatorCommon.Analysis.FindUnusedWebFiles(kernel.WebPath)
     End Sub
@@ -203,6 +203,7 @@ Friend Class FormSiteOptimizationNew
             key.SetValue("X", Me.Location.X)
             key.SetValue("Y", Me.Location.Y)
         End If
+        key.Close()
     End Sub
 
     Public Sub LoadWindowState()
@@ -226,6 +227,7 @@ Friend Class FormSiteOptimizationNew
         Me.Height = CInt(key.GetValue("Height", Me.Height))
         Me.Location = New Point(CInt(key.GetValue("X", Me.Location.X)), CInt(key.GetValue("Y", Me.Location.Y)))
         Me.WindowState = CInt(key.GetValue("WindowState", Me.WindowState))
+        key.Close()
         ' Called after all stored values are set, so it sees the final size and position.
         LMWebCreatorKernelRes11.VBHelpers.ForceOnScreen(Me)
         m_loadingReg = False
