@@ -98,7 +98,7 @@ Public Class FormUpdateService
             Dim charBuffer As Char() = New [Char](1024) {}
             Dim len As Integer = myRead.StreamDecode.GetChars(myRead.BufferRead, 0, read, charBuffer, 0)
             Dim str As String = New [String](charBuffer, 0, len)
-            myRead.RequestData.Append(Encoding.ASCII.GetString(myRead.BufferRead, 0, read))
+            myRead.RequestData.Append(str)
             responseStream.BeginRead(myRead.BufferRead, 0, 1024, AddressOf ReadCallBack, myRead)
         Else
             ' An empty or one-character body is not parsed and raises nothing.
@@ -106,21 +106,24 @@ Public Class FormUpdateService
                 Dim stringContent As String
                 stringContent = myRead.RequestData.ToString()
 
-                array = JsonConvert.DeserializeObject(Of Dictionary(Of String, String))(stringContent)
-                If array IsNot Nothing Then
+                Try
+                    array = JsonConvert.DeserializeObject(Of Dictionary(Of String, String))(stringContent)
+                    If array IsNot Nothing Then
 
-                    ' Requires a "success" key whose value CBool accepts, such as "True", "False"
-                    ' or a number; otherwise this throws on the callback thread.
-                    If CBool(array.Item("success")) Then
+                        ' Requires a "success" key whose value CBool accepts, such as "True", "False"
+                        ' or a number; otherwise the reply is ignored.
+                        If CBool(array.Item("success")) Then
 
-                        ' Raised on a background callback thread, so handlers must switch to the
-                        ' UI thread before showing a form.
-                        RaiseEvent ShowUpdate()
+                            ' Raised on a background callback thread, so handlers must switch to the
+                            ' UI thread before showing a form.
+                            RaiseEvent ShowUpdate()
 
+                        End If
+                    Else
+                        Return
                     End If
-                Else
-                    Return
-                End If
+                Catch
+                End Try
             End If
 
             responseStream.Close()
@@ -156,9 +159,9 @@ Public Class FormUpdateService
 
         downloadForm.DetailsLink = "https://updates.example/update/" + productName + "/details?_locale=" + currentLanguage
 
-        UpdateRegistryValue(downloadForm.cboxDontCheckUpdate.Checked)
-
         Dim ret As DialogResult = downloadForm.ShowDialog(KernelCtx.FormApp)
+
+        UpdateRegistryValue(downloadForm.cboxDontCheckUpdate.Checked)
 
         If ret = Windows.Forms.DialogResult.Yes Then
             UpdateAccepted()
