@@ -28,6 +28,7 @@ Public Class FormDYK_Centering
             strPath = strPath + "Environnement"
             Dim regkey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(strPath, False)
             Val = CInt(regkey.GetValue("NePasAfficherInfoCentering"))
+            regkey.Close()
             Dim strLanguage As String
             m_kernel.GetAppliactionLanguage(strLanguage)
             If Val = 0 Then
@@ -47,6 +48,7 @@ Public Class FormDYK_Centering
             Else
                 regkey.SetValue("NePasAfficherInfoCentering", 0)
             End If
+            regkey.Close()
         End Set
     End Property
 
