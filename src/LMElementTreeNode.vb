@@ -681,6 +681,7 @@ Public Class LMElementTreeNode
     ''' selection leaves the tree selection as it is.
     ''' </summary>
     Protected Overrides Sub OnLeave(ByVal e As EventArgs)
+        MyBase.OnLeave(e)
         If m_ignoreLosFocus Then
             Return
         End If
