@@ -11,6 +11,7 @@ Public Class LMObjectNode
     Public lastHoverValue As Boolean = False
     '#Region "GetHandleInformationProto"
     Public Declare Function GetHandleInformation Lib "kernel32" (ByVal hObject As Integer, ByVal lpdwFlags As Integer) As Integer
+    Private Declare Function DeleteObject Lib "gdi32" (ByVal hObject As Integer) As Integer
     '#End Region
 
     Public ReadOnly Property GetIndex() As Integer
@@ -145,6 +146,7 @@ Public Class LMObjectNode
             If xtraSize.Width > size Then size = xtraSize.Width
         End If
 
+        g.Dispose() : fontNom.Dispose() : fontXtra.Dispose()
         GetWidth = size + allLength
     End Function
 
@@ -270,7 +272,9 @@ Public Class LMObjectNode
                             ' The table receives the new GDI handle made by GetHbitmap, not
                             ' the handle returned by the kernel.
                             Dim img As Bitmap = Bitmap.FromHbitmap(hbmp)
+                            If m_tree.m_hbitmaps(m_idx) <> 0 Then DeleteObject(m_tree.m_hbitmaps(m_idx))
                             m_tree.m_hbitmaps(m_idx) = img.GetHbitmap()
+                            img.Dispose()
                         End If
                 End Select
             End While
@@ -503,7 +507,6 @@ Public Class LMObjectNode
         imageWidth = 32
         IsSelected = False
         iconTextDistance = GetIndentation(groupMode)
-        matching = False
         ' The first selected name is the master. The row is selected if any name in the list
         ' equals Text.
         m_kernel.GetListNameSelect(pId)
@@ -543,24 +546,32 @@ Public Class LMObjectNode
             ' The master of a multi-selection gets the darker blue. A single selection, or any
             ' other selected row, gets the lighter blue.
             If m_tree.m_names(m_idx) = firstSelect AndAlso pId.Count > 1 Then
-                graf.FillRectangle(New SolidBrush(Color.FromArgb(25, 139, 252)), bounds.X, bounds.Y, bounds.Width, bounds.Height)
+                Using masterBrush As New SolidBrush(Color.FromArgb(25, 139, 252))
+                    graf.FillRectangle(masterBrush, bounds.X, bounds.Y, bounds.Width, bounds.Height)
+                End Using
                 If (m_kernel.GetNSelect > 0) Then
                     graf.DrawRectangle(Pens.Black, bounds.X, bounds.Y, bounds.Width - 1, bounds.Height - 1)
                 End If
             Else
-                graf.FillRectangle(New SolidBrush(Color.FromArgb(76, 164, 252)), bounds.X, bounds.Y, bounds.Width, bounds.Height)
+                Using selectedBrush As New SolidBrush(Color.FromArgb(76, 164, 252))
+                    graf.FillRectangle(selectedBrush, bounds.X, bounds.Y, bounds.Width, bounds.Height)
+                End Using
             End If
             fore = SystemColors.HighlightText
         Else
             If m_tree.m_isgroup(m_idx) Then
-                graf.FillRectangle(New SolidBrush(Color.FromArgb(255, 255, 225)), bounds.X, bounds.Y, bounds.Width, bounds.Height)
-                graf.DrawLine(New Pen(Color.FromArgb(128, 128, 112)), bounds.X, bounds.Y, bounds.X + bounds.Width, bounds.Y)
-                graf.DrawLine(New Pen(Color.FromArgb(128, 128, 112)), bounds.X, bounds.Y + bounds.Height - 1, bounds.X + bounds.Width, bounds.Y + bounds.Height - 1)
+                Using groupBrush As New SolidBrush(Color.FromArgb(255, 255, 225)), groupPen As New Pen(Color.FromArgb(128, 128, 112))
+                    graf.FillRectangle(groupBrush, bounds.X, bounds.Y, bounds.Width, bounds.Height)
+                    graf.DrawLine(groupPen, bounds.X, bounds.Y, bounds.X + bounds.Width, bounds.Y)
+                    graf.DrawLine(groupPen, bounds.X, bounds.Y + bounds.Height - 1, bounds.X + bounds.Width, bounds.Y + bounds.Height - 1)
+                End Using
             Else
                 If pair = True Then
                     graf.FillRectangle(Brushes.White, bounds.X, bounds.Y, bounds.Width, bounds.Height)
                 Else
-                    graf.FillRectangle(New SolidBrush(Color.FromArgb(239, 246, 253)), bounds.X, bounds.Y, bounds.Width, bounds.Height)
+                    Using stripeBrush As New SolidBrush(Color.FromArgb(239, 246, 253))
+                        graf.FillRectangle(stripeBrush, bounds.X, bounds.Y, bounds.Width, bounds.Height)
+                    End Using
                 End If
             End If
             fore = SystemColors.WindowText
@@ -607,7 +618,7 @@ Public Class LMObjectNode
 
             If matching = True Then
                 graf.FillRectangle(Brushes.Red, New Rectangle(XMove - 3, YMove + 1, nomSize.Width + 6, nomSize.Height + 1))
-                graf.DrawString(Me.Text, fontNom, New SolidBrush(Color.White), XMove, YMove)
+                graf.DrawString(Me.Text, fontNom, Brushes.White, XMove, YMove)
             Else
                 graf.DrawString(Me.Text, fontNom, foreBrush, XMove, YMove)
             End If
@@ -619,21 +630,23 @@ Public Class LMObjectNode
                 Dim fontNomGroup As New Font(m_kernel.GetEditFont, 9, FontStyle.Bold)
                 If matching = True Then
                     graf.FillRectangle(Brushes.Red, New Rectangle(XMove - 3, YMove + 1, nomSize.Width + 6, nomSize.Height + 1))
-                    graf.DrawString(Me.Text, fontNomGroup, New SolidBrush(Color.White), XMove, YMove)
+                    graf.DrawString(Me.Text, fontNomGroup, Brushes.White, XMove, YMove)
                 Else
                     graf.DrawString(Me.Text, fontNomGroup, foreBrush, XMove, YMove)
                 End If
+                fontNomGroup.Dispose()
             Else
                 YMove = bounds.Y + 10
 
                 If matching = True Then
                     graf.FillRectangle(Brushes.Red, New Rectangle(XMove - 3, YMove + 1, nomSize.Width + 6, nomSize.Height + 1))
-                    graf.DrawString(Me.Text, fontNom, New SolidBrush(Color.White), XMove, YMove)
+                    graf.DrawString(Me.Text, fontNom, Brushes.White, XMove, YMove)
                 Else
                     graf.DrawString(Me.Text, fontNom, foreBrush, XMove, YMove)
                 End If
             End If
         End If
+        fontNom.Dispose() : fontXtra.Dispose() : foreBrush.Dispose()
         '#End Region
 
 
