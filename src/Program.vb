@@ -79,47 +79,49 @@ Public Module Program
         Try
             ' Each edition looks up the other edition's registered open command.
             If CoreCtx.IsMobile Then
-                Dim regKey As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Classes\DALSATIX Web Creator Pro\shell\open\command", False)
-                If regKey IsNot Nothing Then
-                    ' The default value holds the launch command; removing " %1" leaves the
-                    ' executable path.
-                    Dim currentAppPath As String = regKey.GetValue("").ToString().Replace(" %1", "")
-                    If File.Exists(currentAppPath) Then
-                        Dim currentAppVersion As String = System.Diagnostics.FileVersionInfo.GetVersionInfo(currentAppPath).FileVersion
-                        Dim currentVersionRaw As String = New String("3" &
-                                                                     (From c In currentAppVersion.ToList()
-                                                                      Skip 1
-                                                                      Select c).ToArray())
+                Using regKey As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Classes\DALSATIX Web Creator Pro\shell\open\command", False)
+                    If regKey IsNot Nothing Then
+                        ' The default value holds the launch command; removing " %1" leaves the
+                        ' executable path.
+                        Dim currentAppPath As String = regKey.GetValue("").ToString().Replace(" %1", "")
+                        If File.Exists(currentAppPath) Then
+                            Dim currentAppVersion As String = System.Diagnostics.FileVersionInfo.GetVersionInfo(currentAppPath).FileVersion
+                            Dim currentVersionRaw As String = New String("3" &
+                                                                         (From c In currentAppVersion.ToList()
+                                                                          Skip 1
+                                                                          Select c).ToArray())
 
-                        Dim currentVersion As Version = Version.Parse(currentVersionRaw)
-                        ' The prompt appears only when that adjusted version is below this
-                        ' assembly's version; equal or higher says nothing.
-                        If currentVersion < AppCtx.AssemblyVersion Then
-                            If MessageBox.Show(strings.SameVersionRequiredDownloadWC, AppCtx.ResManApp.GetString("RES_APPNAME"), MessageBoxButtons.YesNo) = System.Windows.Forms.DialogResult.Yes Then
-                                Process.Start("https://updates.example/update/WebCreator8/details?_locale=" & AppCtx.Locale)
+                            Dim currentVersion As Version = Version.Parse(currentVersionRaw)
+                            ' The prompt appears only when that adjusted version is below this
+                            ' assembly's version; equal or higher says nothing.
+                            If currentVersion < AppCtx.AssemblyVersion Then
+                                If MessageBox.Show(strings.SameVersionRequiredDownloadWC, AppCtx.ResManApp.GetString("RES_APPNAME"), MessageBoxButtons.YesNo) = System.Windows.Forms.DialogResult.Yes Then
+                                    Process.Start("https://updates.example/update/WebCreator8/details?_locale=" & AppCtx.Locale)
+                                End If
                             End If
                         End If
                     End If
-                End If
+                End Using
             Else
-                Dim regKey As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Classes\DALSATIX Mobile Creator 3\shell\open\command", False)
-                If regKey IsNot Nothing Then
-                    Dim currentAppPath As String = regKey.GetValue("").ToString().Replace(" %1", "")
-                    If File.Exists(currentAppPath) Then
-                        Dim currentAppVersion As String = System.Diagnostics.FileVersionInfo.GetVersionInfo(currentAppPath).FileVersion
-                        Dim currentVersionRaw As String = New String("8" &
-                                                                     (From c In currentAppVersion.ToList()
-                                                                      Skip 1
-                                                                      Select c).ToArray())
+                Using regKey As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Classes\DALSATIX Mobile Creator 3\shell\open\command", False)
+                    If regKey IsNot Nothing Then
+                        Dim currentAppPath As String = regKey.GetValue("").ToString().Replace(" %1", "")
+                        If File.Exists(currentAppPath) Then
+                            Dim currentAppVersion As String = System.Diagnostics.FileVersionInfo.GetVersionInfo(currentAppPath).FileVersion
+                            Dim currentVersionRaw As String = New String("8" &
+                                                                         (From c In currentAppVersion.ToList()
+                                                                          Skip 1
+                                                                          Select c).ToArray())
 
-                        Dim currentVersion As Version = Version.Parse(currentVersionRaw)
-                        If currentVersion < AppCtx.AssemblyVersion Then
-                            If MessageBox.Show(strings.SameVersionRequiredDownloadMC, AppCtx.ResManApp.GetString("RES_APPNAME"), MessageBoxButtons.YesNo) = System.Windows.Forms.DialogResult.Yes Then
-                                Process.Start("https://updates.example/update/MobileCreator3/details?_locale=" & AppCtx.Locale)
+                            Dim currentVersion As Version = Version.Parse(currentVersionRaw)
+                            If currentVersion < AppCtx.AssemblyVersion Then
+                                If MessageBox.Show(strings.SameVersionRequiredDownloadMC, AppCtx.ResManApp.GetString("RES_APPNAME"), MessageBoxButtons.YesNo) = System.Windows.Forms.DialogResult.Yes Then
+                                    Process.Start("https://updates.example/update/MobileCreator3/details?_locale=" & AppCtx.Locale)
+                                End If
                             End If
                         End If
                     End If
-                End If
+                End Using
             End If
         Catch
         End Try
