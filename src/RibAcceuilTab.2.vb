@@ -160,8 +160,8 @@ Partial Public Class RibAcceuilTab
 
                 Dim nFontItem As Integer
                 Dim bFontNameFound As Boolean = False
-                ' Names are compared case-insensitively. The loop does not stop on a match, so a
-                ' name listed twice is sent once per copy.
+                ' Names are compared case-insensitively. The loop stops on the first match, so a
+                ' name listed twice is sent once.
                 For nFontItem = 0 To ribTextFontCombo.Items.Count - 1
                     If ribTextFontCombo.Text.ToUpper = CType(ribTextFontCombo.Items(nFontItem), String).ToUpper Then
                         Dim PhysicalFName As String = ConvertToPhysicalFontName(ribTextFontCombo.Text)
@@ -174,6 +174,7 @@ Partial Public Class RibAcceuilTab
                         ' typed text.
                         ribTextFontCombo.Text = ConvertToLogicalFontName(PhysicalFName)
                         bFontNameFound = True
+                        Exit For
                     End If
                 Next
                 ' A typed name that is not in the list is not applied; the combo goes back to the
