@@ -41,6 +41,7 @@ Partial Public Class RibAcceuilTab : Inherits Elegant.Ui.RibbonTabPage
             ' frame.
             g.FillRectangle(Brushes.Black, e.Bounds.X + 1, e.Bounds.Y + 1, 22, 13)
             g.FillRectangle(brush, e.Bounds.X + 2, e.Bounds.Y + 2, 20, 11)
+            brush.Dispose()
             brush = SystemBrushes.WindowText
             g.DrawString(oColor.colorName, ribTextColorCombo.Font, brush, e.Bounds.X + 25, e.Bounds.Y + 1)
         Catch ex As Exception
@@ -199,7 +200,7 @@ Partial Public Class RibAcceuilTab : Inherits Elegant.Ui.RibbonTabPage
                     Catch ex As Exception
                     End Try
 
-                    Dim sFormat As String = Format("0.0", numeric.ToString())
+                    Dim sFormat As String = Format(numeric, "0.0")
 
                     If sFormat = ribTextFontSizeCombo.Text Then
                         ' donc apres le point il ne peut avoir que des zeros
@@ -410,7 +411,7 @@ Partial Public Class RibAcceuilTab : Inherits Elegant.Ui.RibbonTabPage
 
             ' A missing value converts to 0, so the centering information dialog can show until
             ' the value is set to a non-zero number.
-            keyValue = CInt(Registry.CurrentUser.OpenSubKey(cle, False).GetValue("NePasAfficherInfoCentering"))
+            keyValue = CInt(Registry.CurrentUser.OpenSubKey(cle, False)?.GetValue("NePasAfficherInfoCentering"))
 
             Dim bCommande As Boolean = True
 
@@ -418,7 +419,10 @@ Partial Public Class RibAcceuilTab : Inherits Elegant.Ui.RibbonTabPage
                 Dim lst_objects As String() = Nothing
                 m_context.Kernel.Inner.GetListNameSelect(lst_objects)
 
-                If lst_objects Is Nothing Then Return
+                If lst_objects Is Nothing Then
+                    StartUpContext.FormApp.m_InEventRelativeAlignmentToolbar = False
+                    Return
+                End If
 
                 Dim bOk As Boolean = False
                 Dim obj As LMHypKernelWrp11.CLMObject = Nothing
@@ -435,9 +439,10 @@ Partial Public Class RibAcceuilTab : Inherits Elegant.Ui.RibbonTabPage
 
                 If bOk Then
 
-                    Dim fcent As New FormDYK_Centering(m_context.Kernel.Inner)
-                    ' Centering is applied only when the dialog is closed with Yes.
-                    bCommande = (fcent.ShowDialog(Me) = Windows.Forms.DialogResult.Yes)
+                    Using fcent As New FormDYK_Centering(m_context.Kernel.Inner)
+                        ' Centering is applied only when the dialog is closed with Yes.
+                        bCommande = (fcent.ShowDialog(Me) = Windows.Forms.DialogResult.Yes)
+                    End Using
                 End If
             End If
 
@@ -504,6 +509,8 @@ Partial Public Class RibAcceuilTab : Inherits Elegant.Ui.RibbonTabPage
                     obj.prev_h = obj.h
                     obj.prev_w = obj.w
                 Else
+                    x = obj.x
+                    y = obj.y
                     w = obj.prev_w
                 End If
 
@@ -556,7 +563,7 @@ Partial Public Class RibAcceuilTab : Inherits Elegant.Ui.RibbonTabPage
             Dim w As Integer = Convert.ToInt32(DirectCast(sender, Elegant.Ui.NumericUpDown).Value)
 
             If obj.IsMaximize Then
-                Return
+                Continue For
             End If
 
             Try
@@ -614,7 +621,7 @@ Partial Public Class RibAcceuilTab : Inherits Elegant.Ui.RibbonTabPage
             Dim h As Integer = Convert.ToInt32(DirectCast(sender, Elegant.Ui.NumericUpDown).Value)
 
             If obj.IsMaximize Then
-                Return
+                Continue For
             End If
 
             Try
