@@ -117,8 +117,8 @@ Partial Public Class RibAcceuilTab
         If m_context Is Nothing OrElse m_context.Kernel Is Nothing Then Return
         If Not CoreCtx.IsMobile Then Exit Sub
         Dim lstObjName() As String = m_context.Kernel.GetListNameSelect()
-        StartUpContext.FormApp.m_InEventParentAlignmentToolbar = True
         If lstObjName Is Nothing Then Return
+        StartUpContext.FormApp.m_InEventParentAlignmentToolbar = True
         Dim clmobj As LMHypKernelWrp11.CLMObject
         Dim clmparent As LMHypKernelWrp11.CLMObject
         m_context.Kernel.Inner.UndoPropertyMarkBegin(False)
