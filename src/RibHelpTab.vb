@@ -19,6 +19,7 @@ Public Class RibHelpTab
         ' constructor throw.
         Dim i As Icon = New Icon(fI.Directory.FullName & "\mobile.ico")
         aboutRbnBtn.DefaultLargeImage = i.ToBitmap()
+        i.Dispose()
         ' The icon is swapped on every call, but the title changes only when IsMobile is set.
         If CoreCtx.IsMobile Then
             aboutRbnBtn.Text = "DALSATIX Mobile Creator"
@@ -31,6 +32,7 @@ Public Class RibHelpTab
         Dim abtBox As FormAbout = New FormAbout()
         abtBox.m_Version = AppCtx.AssemblyVersion.ToString
         abtBox.ShowDialog(Me)
+        abtBox.Dispose()
     End Sub
     Private Sub updatesRbnBtn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles updatesRbnBtn.Click
         Dim frm As FormUpdateService = New FormUpdateService(LMWebCreatorCommon.Context.AppCtx.BidonKernel, LMWebCreatorCommon.Context.AppCtx.Preference)
