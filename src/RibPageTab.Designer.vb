@@ -100,6 +100,7 @@ Partial Class RibPageTab
         'RibbonGroup2
         '
         Me.RibbonGroup2.Controls.Add(Me.GalleryElements)
+        Me.RibbonGroup2.Controls.Add(Me.ButPageProperties)
         Me.RibbonGroup2.Controls.Add(Me.ribHomeCustomCode)
         Me.RibbonGroup2.Controls.Add(New Elegant.Ui.Separator())
         Me.RibbonGroup2.Controls.Add(Me.ButDeviceDetection)
