@@ -44,6 +44,7 @@ Public Class RibPageTab
                         Dim formDlg As New FormEditCode(ctx.Kernel.Inner)
 
                         formDlg.ShowDialog()
+                        formDlg.Dispose()
                     End Sub)
     End Sub
 
@@ -151,6 +152,7 @@ Public Class RibPageTab
             ' 1-pixel black border.
             gr.FillRectangle(Brushes.Black, e.Bounds.X + 1, e.Bounds.Y + 1, 30, 13)
             gr.FillRectangle(sbrush, e.Bounds.X + 2, e.Bounds.Y + 2, 28, 11)
+            sbrush.Dispose()
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -170,7 +172,9 @@ Public Class RibPageTab
             If (ribHomeGridColor.Enabled()) Then
                 gr.FillRectangle(Brushes.AliceBlue, r)
             Else
-                gr.FillRectangle(New SolidBrush(Color.FromArgb(255, 229, 239, 250)), r)
+                Using disabledBrush As New SolidBrush(Color.FromArgb(255, 229, 239, 250))
+                    gr.FillRectangle(disabledBrush, r)
+                End Using
             End If
             selected = ribHomeGridColor.SelectedItem()
             ' With no selection, only the background is painted.
@@ -183,6 +187,7 @@ Public Class RibPageTab
             ' DrawRectangle covers width + 1 pixels, so the outline from x + 3 to x + 19 frames
             ' the 15-pixel fill that starts at x + 4.
             gr.FillRectangle(selectedColor, r.X + 4, r.Y + 4, 15, r.Height - 8)
+            If selectedColor IsNot Brushes.Gray Then selectedColor.Dispose()
             gr.DrawRectangle(Pens.Black, r.X + 3, r.Y + 3, 16, r.Height - 7)
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -230,7 +235,7 @@ Public Class RibPageTab
             e.Graphics.DrawImage(item.Image, e.Bounds.X + CInt((e.Bounds.Width() - itemImageWidth) / 2), e.Bounds.Y + imageMarginTop, itemImageWidth, itemImageHeight)
         End If
 
-        textRect = New Rectangle(e.RelativeBounds.X + borderMargin, e.RelativeBounds.Y + itemImageHeight + imageMarginTop + textMarginTop, e.RelativeBounds.Width() - (borderMargin + middleMargin), e.RelativeBounds.Y + lineHeight - itemImageHeight - (imageMarginTop + textMarginTop + textMarginBottom))
+        textRect = New Rectangle(e.RelativeBounds.X + borderMargin, e.RelativeBounds.Y + itemImageHeight + imageMarginTop + textMarginTop, e.RelativeBounds.Width() - (borderMargin + middleMargin), lineHeight - itemImageHeight - (imageMarginTop + textMarginTop + textMarginBottom))
         TextRenderer.DrawText(e.Graphics, item.TooltipText, font, textRect, Color.Black, Color.Transparent, textFormatFlags)
 
     End Sub
@@ -263,9 +268,9 @@ Public Class RibPageTab
                 bmp.Draw(e.Graphics, e.Bounds().X + 12, e.Bounds().Y + 3, 250, 250)
             End If
         End If
-        textRect = New Rectangle(e.RelativeBounds.X + borderMargin, e.RelativeBounds.Y + itemImageHeight + textMarginTop + imageMarginTop - 15, e.RelativeBounds.Width() - (borderMargin + middleMargin), e.RelativeBounds.Y + lineHeight - itemImageHeight - (imageMarginTop + textMarginTop + textMarginBottom))
+        textRect = New Rectangle(e.RelativeBounds.X + borderMargin, e.RelativeBounds.Y + itemImageHeight + textMarginTop + imageMarginTop - 15, e.RelativeBounds.Width() - (borderMargin + middleMargin), lineHeight - itemImageHeight - (imageMarginTop + textMarginTop + textMarginBottom))
         TextRenderer.DrawText(e.Graphics, item.TooltipText, font, textRect, Color.Black, Color.Transparent, textFormatFlags)
-        textRect = New Rectangle(e.RelativeBounds.X + borderMargin, e.RelativeBounds.Y + itemImageHeight + textMarginTop + imageMarginTop, e.RelativeBounds.Width() - (borderMargin + middleMargin), e.RelativeBounds.Y + lineHeight - itemImageHeight - (imageMarginTop + textMarginTop + textMarginBottom))
+        textRect = New Rectangle(e.RelativeBounds.X + borderMargin, e.RelativeBounds.Y + itemImageHeight + textMarginTop + imageMarginTop, e.RelativeBounds.Width() - (borderMargin + middleMargin), lineHeight - itemImageHeight - (imageMarginTop + textMarginTop + textMarginBottom))
         TextRenderer.DrawText(e.Graphics, pageInfo.m_logicalname, font, textRect, Color.Black, Color.Transparent, textFormatFlags)
     End Sub
 
@@ -279,6 +284,7 @@ Public Class RibPageTab
         If Not m_GalleryItemSelect Is Nothing Then
             Dim strcommand As String = TryCast(m_GalleryItemSelect.Data, String)
             If Not m_formApp Is Nothing Then
+                m_GalleryItemSelect = Nothing
                 m_formApp.NavbarObjectsPanel.InvokeRibbonElement(strcommand)
                 GalleryElements.SelectedItem = Nothing
             End If
