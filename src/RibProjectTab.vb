@@ -258,7 +258,8 @@ Public Class RibProjectTab
 
                                  curItem = gi
                              Else
-                                 If Me.GalleryPalette.Items.Count <> m_palettes.m_paletteStyles.Count Then
+                                 If Me.GalleryPalette.Items.Count <> m_palettes.m_paletteStyles.Count AndAlso
+                                    Me.GalleryPalette.Items(Me.GalleryPalette.Items.Count - 1) IsNot curItem Then
                                      'Remove the latest palette
                                      Me.GalleryPalette.Items.RemoveAt(Me.GalleryPalette.Items.Count - 1)
                                  End If
@@ -348,16 +349,21 @@ Public Class RibProjectTab
         Dim gg As Graphics = Graphics.FromImage(bmp32x32)
         Dim brush As New SolidBrush(Color.FromArgb(ps.r(0), ps.g(0), ps.b(0)))
         gg.FillRectangle(brush, 0, 0, 21, 32)
+        brush.Dispose()
 
         brush = New SolidBrush(Color.FromArgb(ps.r(1), ps.g(1), ps.b(1)))
 
         gg.FillRectangle(brush, 22, 0, 10, 21)
+        brush.Dispose()
 
         brush = New SolidBrush(Color.FromArgb(ps.r(2), ps.g(2), ps.b(2)))
         gg.FillRectangle(brush, 22, 22, 10, 5)
+        brush.Dispose()
 
         brush = New SolidBrush(Color.FromArgb(ps.r(3), ps.g(3), ps.b(3)))
         gg.FillRectangle(brush, 22, 27, 10, 5)
+        brush.Dispose()
+        gg.Dispose()
 
         Return bmp32x32
     End Function
@@ -466,7 +472,7 @@ Public Class RibProjectTab
         Dim leftoverBounds As New Rectangle(relativeBounds.X + myPaddingLeft,
                                             relativeBounds.Y + mySmallImageHeight + myPaddingTop + myTextTopPadding,
                                             relativeBounds.Width - (myPaddingLeft + myPaddingRight),
-                                            relativeBounds.Y + sender.ItemHeight - mySmallImageHeight - (myPaddingTop + myTextTopPadding + myPaddingBottom))
+                                            sender.ItemHeight - mySmallImageHeight - (myPaddingTop + myTextTopPadding + myPaddingBottom))
 
         TextRenderer.DrawText(e.Graphics, item.TooltipText, Me.GalleryPalette.Font, leftoverBounds, itemTextColor, Color.Transparent, textFlags)
 
@@ -484,12 +490,12 @@ Public Class RibProjectTab
     Private m_setpaletteindexmanually As Boolean = False
 
     Private Sub GalleryPalette_SelectedItemChanged(sender As Object, e As GallerySelectedItemChangedEventArgs) Handles GalleryPalette.SelectedItemChanged
+        If m_setpaletteindexmanually Then Exit Sub
         Task.Run(Async Function()
-                     If m_setpaletteindexmanually Then Exit Function
 
                      Await Task.Delay(400)
 
-                     GalleryPaletteClick()
+                     Me.BeginInvoke(New MethodInvoker(AddressOf GalleryPaletteClick))
                  End Function)
     End Sub
 
@@ -517,12 +523,13 @@ Public Class RibProjectTab
     End Sub
     Private Sub ButModifyPaletteColors_Click(sender As Object, e As EventArgs) Handles ButModifyPaletteColors.Click
         Me.DoDoc(Sub(doc As FormDocument)
-                     Dim res As New FormPalettes(doc.m_kernel, StartUpContext.FormApp.m_FormBarListElements)
-                     res.ShowDialog(Me)
-                     If res.DialogResult = System.Windows.Forms.DialogResult.OK Then
-                         ' The gallery is refreshed only when the dialog returns OK.
-                         Me.UpdateRibPalette()
-                     End If
+                     Using res As New FormPalettes(doc.m_kernel, StartUpContext.FormApp.m_FormBarListElements)
+                         res.ShowDialog(Me)
+                         If res.DialogResult = System.Windows.Forms.DialogResult.OK Then
+                             ' The gallery is refreshed only when the dialog returns OK.
+                             Me.UpdateRibPalette()
+                         End If
+                     End Using
                  End Sub)
     End Sub
 
