@@ -127,6 +127,7 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
                                             , .DefaultSmallImage = defaultImg_uiPhone_16}
 
                 AddHandler btnSubItemUi.Click, AddressOf browserGrpBtn_Click
+                browserGrp.Controls.Add(btnSubItemUi)
 
                 Dim _btnRemove As New Elegant.Ui.Button
                 With _btnRemove
@@ -258,6 +259,7 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
             AppCtx.Preference.SaveBrowsers()
             RefreshBrowserMenu()
         End If
+        frmBrowser.Dispose()
     End Sub
 
 
@@ -281,6 +283,7 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
                                                                      , di_Origine)
                             frmGenerate.Text = CoreCtx.ResManString.GetString("RES_WEB_REGENERATING")
                             Dim retUpload As DialogResult = frmGenerate.ShowDialog()
+                            frmGenerate.Dispose()
                             ' Any result other than Cancel refreshes both the page list of the
                             ' document form and the pages shown in the ribbon.
                             If retUpload <> DialogResult.Cancel Then
@@ -415,6 +418,7 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
                                                                      , di_Origine)
                             frmGenerate.Text = CoreCtx.ResManString.GetString("RES_WEB_REGENERATING")
                             Dim retUpload As DialogResult = frmGenerate.ShowDialog()
+                            frmGenerate.Dispose()
                             If retUpload <> DialogResult.Cancel Then
                                 ctx.Form.UpdateListPages()
                                 '04.09.2023 => inclure la mise à jour du listing des pages principales utilisées par le formulaire CtrlWebSettings
@@ -492,13 +496,14 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
     Private Sub ribWebMinfy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribWebMinify.Click
 
         AppCtx.Call(Sub(ctx As DocumentContext)
-                        ' Any exception from minifying is caught and dropped, so the click ends
-                        ' with no message.
+                        ' Any exception from minifying is caught and its message is shown to
+                        ' the user.
                         Try
                             Using frmMinifyRes As New FormMinifyResources(ctx.Kernel.Inner)
                                 frmMinifyRes.StartMinify()
                             End Using
-                        Catch
+                        Catch ex As Exception
+                            MessageBox.Show(ex.Message)
                         End Try
                     End Sub)
 
@@ -583,6 +588,7 @@ Partial Public Class RibToolsTab : Inherits Elegant.Ui.RibbonTabPage
 
                 m_ribFormApp.RefreshBrowserMenu()
             End If
+            fBrowser.Dispose()
         End If
     End Sub
 End Class
