@@ -27,8 +27,9 @@ Public Class Runner
         ' Messages naming System.Core or System.Ent are treated as missing .NET components: the
         ' app shows a notice and exits instead of the crash dialog.
         If ex.Message.ToLower().Contains("system.core") OrElse ex.Message.ToLower.Contains("system.ent") Then
-            Dim form As New FormRequiresDotnet()
-            form.ShowDialog()
+            Using form As New FormRequiresDotnet()
+                form.ShowDialog()
+            End Using
             Application.Exit()
             ' Returning Cancel rather than Abort keeps callers from calling Application.Exit a
             ' second time.
@@ -96,10 +97,11 @@ Public Class Runner
                     EventLog.CreateEventSource("ThreadException", "Application")
                 End If
 
-                Dim myLog As New EventLog()
-                myLog.Source = "ThreadException"
-                sMsg = sMsg & exStr
-                myLog.WriteEntry(sMsg)
+                Using myLog As New EventLog()
+                    myLog.Source = "ThreadException"
+                    sMsg = sMsg & exStr
+                    myLog.WriteEntry(sMsg)
+                End Using
             Catch
                 ' Ignore event log write failures (permission or source issues)
             End Try
@@ -113,7 +115,7 @@ Public Class Runner
 
         Catch exc As Exception
             Try
-                MessageBox.Show("Fatal Non-UI Error", "Fatal Non-UI Error. Could not write the error to the event log. Reason: " & exc.Message, MessageBoxButtons.OK, MessageBoxIcon.Stop)
+                MessageBox.Show("Fatal Non-UI Error. Could not write the error to the event log. Reason: " & exc.Message, "Fatal Non-UI Error", MessageBoxButtons.OK, MessageBoxIcon.Stop)
             Finally
                 Application.Exit()
             End Try
