@@ -163,8 +163,8 @@ Public Class StartUpContext
         End If
 
         appDataPath = appDataPath & logFileName
-        If Not File.Exists(logFileName) Then Exit Sub
-        File.Delete(logFileName)
+        If Not File.Exists(appDataPath) Then Exit Sub
+        File.Delete(appDataPath)
     End Sub
 
 
