@@ -74,8 +74,8 @@ Public Class UCAppStatusBar
         ' 10.0 s, a call at 10.4 s waits for the timer; one at 11.2 s is drawn now.
         If Me._lastTaskCountUpdateUtc = Date.MinValue OrElse elapsed >= Me._taskCountUpdateInterval Then
             Me._taskCountUpdateTimer.Stop()
-            ApplyTaskCountUi(Me._pendingTaskCount.Value)
             Me._pendingTaskCount = Nothing
+            ApplyTaskCountUi(count)
             Me._lastTaskCountUpdateUtc = now
             Return
         End If
