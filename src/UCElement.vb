@@ -286,7 +286,7 @@ Partial Public Class UCElement
                                     End If
 
                                 End If
-                                Me.TabElement.Controls.Add(Me.m_objects_not_manage_tabelems(vbObj.objectname))
+                                If m_objects_not_manage_tabelems.ContainsKey(vbObj.objectname) Then Me.TabElement.Controls.Add(Me.m_objects_not_manage_tabelems(vbObj.objectname))
 
                             End If
 
