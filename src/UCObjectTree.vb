@@ -74,6 +74,7 @@ Partial Public Class UCObjectTree
       If Not (m_bmp Is Nothing) Then
         g.DrawImage(m_bmp, 0, 0)
       End If
+      g.Dispose()
     Else
       SCTree.DefWndProc(m)
     End If
@@ -165,9 +166,9 @@ Partial Public Class UCObjectTree
         CheckControlStates()
       End If
     Catch ex As Exception
-
+      System.Diagnostics.Trace.TraceError(ex.ToString())
     Finally
-      ' Any exception ends the pass silently; both flags are still cleared here so later refreshes
+      ' Any exception ends the pass and is traced; both flags are still cleared here so later refreshes
       ' are not blocked.
       m_refreshAgain = False
       m_isCurrentlyRefreshing = False
@@ -187,29 +188,31 @@ Partial Public Class UCObjectTree
     bw.WorkerSupportsCancellation = True
     Control.CheckForIllegalCrossThreadCalls = False
     AddHandler bw.DoWork, Sub(sender As Object, e As DoWorkEventArgs)
-      Try
-        If Not (mode = ThumbnailRefreshOptions.None) Then
-          Dim namesel() As String = Nothing
-          If ((mode = ThumbnailRefreshOptions.SelectedItemsOnly) AndAlso Not (m_kernel Is Nothing)) Then
+      Me.Invoke(New System.Windows.Forms.MethodInvoker(Sub()
+        Try
+          If Not (mode = ThumbnailRefreshOptions.None) Then
+            Dim namesel() As String = Nothing
+            If ((mode = ThumbnailRefreshOptions.SelectedItemsOnly) AndAlso Not (m_kernel Is Nothing)) Then
 
-            m_kernel.GetListNameSelect(namesel)
-            If (namesel Is Nothing) Then
-              ReloadAll()
-            Else
-              FlushSelectedThumbs(namesel, m_rootNode)
+              m_kernel.GetListNameSelect(namesel)
+              If (namesel Is Nothing) Then
+                ReloadAll()
+              Else
+                FlushSelectedThumbs(namesel, m_rootNode)
+              End If
             End If
           End If
-        End If
 
-        PaintNodes(selectionsOnly)
+          PaintNodes(selectionsOnly)
 
-        PictureBoxTree.Invalidate()
+          PictureBoxTree.Invalidate()
 
-        CheckControlStates()
+          CheckControlStates()
 
-      Catch ex As Exception
+        Catch ex As Exception
 
-      End Try
+        End Try
+      End Sub))
     End Sub
     ' The flags are cleared before the synchronous pass so the guard lets it run. That pass
     ' repaints again after the worker, on the UI thread when the worker was started from it.
@@ -277,21 +280,22 @@ Partial Public Class UCObjectTree
     If (m_kernel Is Nothing) = False Then
       m_kernel.GetListObjectNameTree(m_names, m_checksedit, m_checkslock,
                                      m_hbitmaps, width, height, m_parents, m_groupnames, m_isgroup)
-      ' Each nonzero handle from the kernel is replaced by a new GDI bitmap created from it. Zero
-      ' means no thumbnail and is kept as is.
-      For idx = 0 To m_hbitmaps.Count - 1 Step 1
-        If Not (m_hbitmaps(idx) = 0) Then
-          Dim bm As Bitmap = Bitmap.FromHbitmap(m_hbitmaps(idx))
-          m_hbitmaps(idx) = bm.GetHbitmap()
-        End If
-
-      Next
             ' An empty name list leaves the old tree, node list and bitmap in place, because this
             ' returns before they are cleared.
             If (m_names Is Nothing) Then
                 MsgBox(m_ResMan.GetString("RES_CORRUPTPAGE") & vbCrLf & vbCrLf & m_kernel.GetCurrentPageFilename(), MsgBoxStyle.Exclamation, m_ResMan.GetString("RES_ERROR"))
                 Return
             End If
+      ' Each nonzero handle from the kernel is replaced by a new GDI bitmap created from it. Zero
+      ' means no thumbnail and is kept as is.
+      For idx = 0 To m_hbitmaps.Count - 1 Step 1
+        If Not (m_hbitmaps(idx) = 0) Then
+          Dim bm As Bitmap = Bitmap.FromHbitmap(m_hbitmaps(idx))
+          m_hbitmaps(idx) = bm.GetHbitmap()
+          bm.Dispose()
+        End If
+
+      Next
       ' Index 0 is the page object; both tree builders start at index 1.
       m_kernel.GetObjectFromName(m_names(0), m_objetPage)
 
@@ -863,7 +867,10 @@ Partial Public Class UCObjectTree
                             ' An anchor inside a collapsed branch is made visible first and the
                             ' scan repeated.
                             If Not foundnode Then
-                                ExpandNodeBranch(namesel(0))
+                                If ExpandNodeBranch(namesel(0)) Is Nothing Then
+                                    Exit While
+                                End If
+                                index = m_nodeList.IndexOf(curNode)
                             Else
                                 ' The range runs from the first selected name's row to the clicked
                                 ' row, both included, in that direction. Anchor row 5 and click
@@ -910,7 +917,7 @@ Partial Public Class UCObjectTree
                             Dim tmp = namesel(0)
                             namesel(0) = curNode.Text
                             namesel(idx3) = tmp
-                            Dim newnames(namesel.Count()) As String
+                            Dim newnames(namesel.Count() - 1) As String
                             For i = 0 To namesel.Count() - 1 Step 1
                                 newnames(i) = namesel(i)
                             Next
@@ -959,13 +966,14 @@ Partial Public Class UCObjectTree
             For Each n As LMObjectNode In node.Nodes
                 setNodeAndChildrenVisibility(n, isVisible)
             Next
-            ' Showing the chosen node also shows every ancestor up to the row named PAGE; hiding
+            ' Showing the chosen node also shows every ancestor up to the row named PAGE, or up to
+            ' the top level when there is no such row; hiding
             ' leaves ancestors as they are. Child calls pass isChosenNode False, so only the
             ' chosen node walks upward.
             If isChosenNode Then
                 If isVisible Then
                     Dim curNode = CType(node.Parent, LMObjectNode)
-                    Do While (Not (curNode.Text.ToUpper = "PAGE"))
+                    Do While (curNode IsNot Nothing AndAlso curNode IsNot m_rootNode AndAlso Not (curNode.Text.ToUpper = "PAGE"))
                         curNode.IsVisible = isVisible
                         PaintSingleNode(curNode, False)
                         curNode = CType(curNode.Parent, LMObjectNode)
