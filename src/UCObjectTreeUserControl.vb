@@ -36,10 +36,12 @@ Public Class UCObjectTreeUserControl
 
     Private m_isCurrentlyRefreshing As Boolean = False
     ''' <summary>
-    ''' Set when a request arrives while a worker is running. No second worker is started for such a
-    ''' request, and the completion handler clears this flag.
+    ''' Set when a request arrives while a worker is running. The completion handler clears this
+    ''' flag and then starts one more worker for the recorded request.
     ''' </summary>
     Private m_refreshAgain As Boolean = False
+    Private m_pendingMode As ThumbnailRefreshOptions
+    Private m_pendingSelectionsOnly As Boolean = False
 
     Public Sub New()
         ' This call is required by the Windows Form Designer.
@@ -129,9 +131,11 @@ Public Class UCObjectTreeUserControl
         Dim bw As ComponentModel.BackgroundWorker
 
         If Not m_kernel Is Nothing Then
-            ' Only one worker runs at a time. Requests that arrive while it runs are only recorded
-            ' in m_refreshAgain.
+            ' Only one worker runs at a time. Requests that arrive while it runs are recorded and
+            ' run once it completes.
             If m_isCurrentlyRefreshing Then
+                If Not m_refreshAgain OrElse mode = ThumbnailRefreshOptions.AllItems Then m_pendingMode = mode
+                m_pendingSelectionsOnly = selectionsOnly
                 m_refreshAgain = True
             Else
                 m_isCurrentlyRefreshing = True
@@ -140,22 +144,25 @@ Public Class UCObjectTreeUserControl
                 'let the background worker access the controls
                 Control.CheckForIllegalCrossThreadCalls = False
 
-                ' RefreshVisibleNodes touches the tree and image list from the worker thread. That
-                ' is only possible because the shared cross-thread check was turned off above,
-                ' which affects every control in the process and not just this one.
+                ' RefreshVisibleNodes touches the tree and image list, so the worker marshals the
+                ' call onto the thread that owns this control.
                 AddHandler bw.DoWork, Sub(sender, e)
                                           ' Exceptions are swallowed, so a failed refresh ends
                                           ' silently. RunWorkerCompleted is still raised and
                                           ' resets both flags, so later requests can start a new
                                           ' worker.
                                           Try
-                                              RefreshVisibleNodes(mode, selectionsOnly)
+                                              Me.Invoke(New MethodInvoker(Sub() RefreshVisibleNodes(mode, selectionsOnly)))
                                           Catch ex As Exception
                                           End Try
                                       End Sub
                 AddHandler bw.RunWorkerCompleted, Sub(sender, e)
+                                                      Dim runAgain As Boolean = m_refreshAgain
                                                       m_refreshAgain = False
                                                       m_isCurrentlyRefreshing = False
+                                                      If runAgain Then
+                                                          RefreshVisibleNodesAsync(m_pendingMode, m_pendingSelectionsOnly)
+                                                      End If
                                                   End Sub
                 bw.RunWorkerAsync()
             End If
