@@ -36,9 +36,9 @@ Public Class UserBlocs
             Dim lmlfilename As String
             m_kernel.GetApplicationData("LMLFilename", lmlfilename)
             If lmlfilename <> "" Then
-                ' Everything from the first dot on is dropped, so "Shop.v2.lml" becomes "Shop" and
-                ' will not match a library file "Shop.v2.lml", whose stripped name is "Shop.v2".
-                Dim pos As Object = InStr(lmlfilename, ".")
+                ' Everything from the last dot on is dropped, so "Shop.v2.lml" becomes "Shop.v2" and
+                ' matches a library file "Shop.v2.lml", whose stripped name is "Shop.v2".
+                Dim pos As Object = InStrRev(lmlfilename, ".")
                 If pos > 0 Then
                     lmlfilename = Mid(lmlfilename, 1, pos - 1)
                     lmlfilename = lmlfilename.Trim
@@ -107,6 +107,7 @@ Public Class UserBlocs
             cbmpsrc.DrawBestFit(g, 0, 0, 200, 200)
             cbmpsrc.Clear()
             g.DrawRectangle(Pens.Black, 0, 0, 200 - 1, 200 - 1)
+            g.Dispose()
             ' The folder path is the image key, so the item and its picture stay linked through
             ' ImageKey.
             lv.LargeImageList.Images.Add(dir, image)
@@ -210,15 +211,19 @@ Public Class UserBlocs
             Dim filenum As Integer = FreeFile()
             FileOpen(filenum, smeta, OpenMode.Binary, OpenAccess.Read, OpenShare.LockWrite)
 
-            LineInput(filenum)
+            Dim str2 As String = ""
+            Try
+                LineInput(filenum)
 
-            LineInput(filenum)
+                LineInput(filenum)
 
-            LineInput(filenum)
+                LineInput(filenum)
 
-            Dim str2 As String = LineInput(filenum)
-
-            FileClose(filenum)
+                str2 = LineInput(filenum)
+            Catch ex As Exception
+            Finally
+                FileClose(filenum)
+            End Try
             Dim tstr = str2.Split(" ")
             If tstr.Count = 4 Then
                 m_formdocument.m_dragwi = tstr(1)
