@@ -28,10 +28,11 @@ Public Class XCopyProgress
     End Sub
 
     Private Sub panFilename_Paint(sender As System.Object, e As System.Windows.Forms.PaintEventArgs) Handles panFilename.Paint
-        Dim fmt As New StringFormat(StringFormatFlags.NoWrap)
-        ' The path is shortened in the middle, which keeps the file name visible. NoWrap keeps the
-        ' text on one line.
-        fmt.Trimming = StringTrimming.EllipsisPath
-        e.Graphics.DrawString(m_filename, Label1.Font, New SolidBrush(Label1.ForeColor), New RectangleF(0, 0, panFilename.Width, panFilename.Height), fmt)
+        Using fmt As New StringFormat(StringFormatFlags.NoWrap), br As New SolidBrush(Label1.ForeColor)
+            ' The path is shortened in the middle, which keeps the file name visible. NoWrap keeps the
+            ' text on one line.
+            fmt.Trimming = StringTrimming.EllipsisPath
+            e.Graphics.DrawString(m_filename, Label1.Font, br, New RectangleF(0, 0, panFilename.Width, panFilename.Height), fmt)
+        End Using
     End Sub
 End Class
