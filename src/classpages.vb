@@ -57,13 +57,14 @@ Public Class ClassPages
                             ' A rectangle of width 249 spans pixels 0 to 249, so the frame falls
                             ' on the last row and column.
                             g.DrawRectangle(Pens.Black, 0, 0, 249, 249)
+                            g.Dispose()
                             Return bmp
                         Else
                             Dim hlp As New LMWebCreatorKernelRes11.VBHelpers
                             hlp.GetBestFitRect(bmp.Width, bmp.Height, 250, 250, x, y, w, h)
                             Dim bb As New LMUtilRes11.CBmp(250, 250, PixelFormat.Format32bppArgb)
                             Dim g As Graphics = bb.GetGraphics
-                            bb.Draw(g, x, y, w, h)
+                            bmp.Draw(g, x, y, w, h)
                             g.DrawRectangle(Pens.Black, 0, 0, 249, 249)
                             bmp = Nothing
                             g.Dispose()
@@ -287,17 +288,20 @@ Public Class ClassPages
         Dim sr As New StreamReader(filename, System.Text.Encoding.UTF8)
         Dim name As String = ""
         Dim x As String
-        Dim lb As String = Await sr.ReadLineAsync()
-        While lb IsNot Nothing
-            If lb = "PAGE {" Then
-                x = Await sr.ReadLineAsync()
-                name = x.Replace("TT:", "")
-                If name = "NULL" Then name = ""
-                Exit While
-            End If
-            lb = Await sr.ReadLineAsync
-        End While
-        sr.Close()
+        Try
+            Dim lb As String = Await sr.ReadLineAsync()
+            While lb IsNot Nothing
+                If lb = "PAGE {" Then
+                    x = Await sr.ReadLineAsync()
+                    name = If(x, "").Replace("TT:", "")
+                    If name = "NULL" Then name = ""
+                    Exit While
+                End If
+                lb = Await sr.ReadLineAsync
+            End While
+        Finally
+            sr.Close()
+        End Try
         Return name
     End Function
 

@@ -134,6 +134,30 @@ Public Class PageTests
                                      End Sub)
     End Sub
 
+    ' A thumbnail of another size than 250 x 250 is fitted into the dialog's preview.
+    <Fact>
+    Public Sub ManagePagesDialogShowsThePagesThumbnail()
+        Dim project = m_app.NewProjectFile("J63t")
+        Using red As New Drawing.Bitmap(100, 100)
+            Using g = Drawing.Graphics.FromImage(red)
+                g.Clear(Drawing.Color.Red)
+            End Using
+            red.Save(Path.Combine(Path.GetDirectoryName(project), "~tn_index.png"), Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Dim centre As Drawing.Color
+        m_app.WithDocument(project, Sub(doc)
+                                        Site.AnswerLater(m_app, Sub(f)
+                                                                    Dim p = CType(f, FormPages2)
+                                                                    p.CheckPreview.Checked = True
+                                                                    Dim image = CType(p.ImageListPages.Images(0), Drawing.Bitmap)
+                                                                    centre = image.GetPixel(image.Width \ 2, image.Height \ 2)
+                                                                    p.DialogResult = DialogResult.OK
+                                                                End Sub)
+                                        m_app.Click(m_app.App.ButtonManagePage)
+                                        Assert.Equal(Drawing.Color.Red.ToArgb(), centre.ToArgb())
+                                    End Sub)
+    End Sub
+
     Private Sub SelectPanelPage(name As String)
         Dim list = m_app.App.m_FormBarPages.ListBoxPages
         m_app.UI(Sub()
