@@ -173,32 +173,34 @@ EXT_BOUCLE1:
             Dim f As DirectoryInfo = New DirectoryInfo(pp)
             If (f.Exists) Then
                 Dim fi As FileInfo() = f.GetFiles("*.lmpal")
-                Dim sr As StreamReader = New StreamReader(fi(0).FullName, System.Text.Encoding.UTF8)
-                Dim ln As String
-                Dim pal As New PaletteStyle
-                ' The palette is named after the project description and has no section.
-                pal.m_styleName = pf
-                pal.m_section = ""
+                If fi.Length = 0 Then Return
+                Using sr As StreamReader = New StreamReader(fi(0).FullName, System.Text.Encoding.UTF8)
+                    Dim ln As String
+                    Dim pal As New PaletteStyle
+                    ' The palette is named after the project description and has no section.
+                    pal.m_styleName = pf
+                    pal.m_section = ""
 
-                ln = sr.ReadLine.Trim ' MASKCOLOR {
-                If ln <> "MASKCOLOR {" Then Return
+                    ln = sr.ReadLine.Trim ' MASKCOLOR {
+                    If ln <> "MASKCOLOR {" Then Return
 
-                For x As Integer = 0 To 9
-                    ln = sr.ReadLine.Trim ' maskcolor
-                    Dim components As String() = ln.Split(" "c)
-                    If components.Length = 5 Then
-                        pal.colorName(x) = components(0)
-                        pal.t(x) = 100 - CInt(components(1))
-                        pal.r(x) = CByte(components(2))
-                        pal.g(x) = CByte(components(3))
-                        pal.b(x) = CByte(components(4))
-                    Else
-                        Return
-                    End If
-                Next
+                    For x As Integer = 0 To 9
+                        ln = sr.ReadLine.Trim ' maskcolor
+                        Dim components As String() = ln.Split(" "c)
+                        If components.Length = 5 Then
+                            pal.colorName(x) = components(0)
+                            pal.t(x) = 100 - CInt(components(1))
+                            pal.r(x) = CByte(components(2))
+                            pal.g(x) = CByte(components(3))
+                            pal.b(x) = CByte(components(4))
+                        Else
+                            Return
+                        End If
+                    Next
 
-                sr.Close()
-                Me.m_paletteStyles.Add(pal)
+                    sr.Close()
+                    Me.m_paletteStyles.Add(pal)
+                End Using
             End If
         End If
     End Sub
