@@ -3,7 +3,7 @@ Imports LMHypKernelWrp11
 Imports LMWebCreatorKernelRes11
 Imports QuaroTor
 
-' The mobile edition (the program started as MobileCreator3.exe): new project, the layout toolbar's jobs J50-J55 and the rebuild.
+' The mobile edition (the program started as MobileCreator3.exe): new project, the layout toolbar and the rebuild.
 <Collection(AppCollection.Name)>
 Public Class MobileTests
     Private ReadOnly m_app As AppFixture
@@ -85,7 +85,6 @@ Public Class MobileTests
         End Try
     End Sub
 
-    ' J50
     <Fact>
     Public Sub ContentAlignmentSetsThePanelsChildAlignAndTheChildrensFloat()
         WithDoc(Sub(doc)
@@ -99,7 +98,7 @@ Public Class MobileTests
                 End Sub)
     End Sub
 
-    ' J51: the parent alignment group, shown for a child of a panel, and "relative center" with its notice.
+    ' The parent alignment group, shown for a child of a panel, and "relative center" with its notice.
     <Fact>
     Public Sub ParentAlignmentAndRelativeCenterAlignTheSelectedObjectsParent()
         WithDoc(Sub(doc)
@@ -115,7 +114,6 @@ Public Class MobileTests
                 End Sub)
     End Sub
 
-    ' J52
     <Fact>
     Public Sub DockingAndRelativeAlignmentChangeTheSelectedObject()
         WithDoc(Sub(doc)
@@ -128,7 +126,6 @@ Public Class MobileTests
                 End Sub)
     End Sub
 
-    ' J53, J54
     <Fact>
     Public Sub MarginAndPaddingBoxesSetTheSelectedObject()
         WithDoc(Sub(doc)
@@ -141,7 +138,7 @@ Public Class MobileTests
                 End Sub)
     End Sub
 
-    ' J55: a full-width object takes a height but no width, and full width turns off again; and a width the element
+    ' A full-width object takes a height but no width, and full width turns off again; and a width the element
     ' cannot take (its padding is wider): the program's message.
     <Fact>
     Public Sub DimensionsSetWidthHeightFullWidthAndAutoHeight()

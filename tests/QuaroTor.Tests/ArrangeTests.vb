@@ -2,7 +2,7 @@ Imports System.Drawing
 Imports System.Windows.Forms
 Imports LMWebCreatorKernelRes11
 
-' J43-J49: the Format tab's arrange commands, their enable rules, and z-order.
+' The Format tab's arrange commands, their enable rules, and z-order.
 <Collection(AppCollection.Name)>
 Public Class ArrangeTests
     Inherits EditTestBase

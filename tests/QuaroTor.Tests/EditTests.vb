@@ -90,7 +90,7 @@ Public MustInherit Class EditTestBase
     End Function
 End Class
 
-' J29-J32: undo, clipboard, delete, select all, refresh and reload, through the ribbon and the document's menus.
+' Undo, clipboard, delete, select all, refresh and reload, through the ribbon and the document's menus.
 <Collection(AppCollection.Name)>
 Public Class EditTests
     Inherits EditTestBase

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports LMWebCreatorKernelRes11
 
-' J56-J61: groups, parent containers, nesting mode and links, from the ribbon and the document's menus.
+' Groups, parent containers, nesting mode and links, from the ribbon and the document's menus.
 <Collection(AppCollection.Name)>
 Public Class GroupTests
     Inherits EditTestBase

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports LMWebCreatorKernelRes11
 
-' J33-J37: elements from the object bar, the Elements gallery and the library galleries, reusable blocks, new pages.
+' Elements from the object bar, the Elements gallery and the library galleries, reusable blocks, new pages.
 <Collection(AppCollection.Name)>
 Public Class InsertTests
     Inherits EditTestBase

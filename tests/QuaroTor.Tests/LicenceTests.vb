@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports LMWebCreatorCommon
 Imports QuaroTor
 
-' Jobs J15-J17: the licence dialogs refuse (the licence stays invalid) and the demo banner shows.
+' The licence dialogs refuse (the licence stays invalid) and the demo banner shows.
 <Collection(AppCollection.Name)>
 Public Class LicenceTests
     Private ReadOnly m_app As AppFixture

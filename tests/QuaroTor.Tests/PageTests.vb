@@ -83,7 +83,7 @@ Public Class PageTests
 
     <Fact>
     Public Sub SwitchToPageWarnsOfAMissingFile()
-        m_app.WithNewDocument("J62", Sub(doc)
+        m_app.WithNewDocument("SwitchToPageWarnsOfAMissingFile", Sub(doc)
                                          m_app.AnswerNextDialog(DialogResult.OK)
                                          m_app.UI(Sub() m_app.App.SwitchToPage(Path.Combine(Site.Folder(doc), "gone.pag")))
                                          Assert.Equal("index.pag", Site.CurrentPage(m_app, doc))
@@ -93,7 +93,7 @@ Public Class PageTests
 
     <Fact>
     Public Sub SwitchToPageStaysWhenThePageCannotBeSaved()
-        Dim doc = m_app.OpenNewEditableDocument("J62b")
+        Dim doc = m_app.OpenNewEditableDocument("SwitchToPageStaysWhenThePageCannotBeSaved")
         Try
             Dim other = Site.AddPage(m_app, doc, "other")
             m_app.Click(m_app.App.ribObjText)
@@ -110,7 +110,7 @@ Public Class PageTests
 
     <Fact>
     Public Sub ManagePagesDialogDeletesThePageAndItsWebFiles()
-        m_app.WithNewDocument("J63", Sub(doc)
+        m_app.WithNewDocument("ManagePagesDialogDeletesThePageAndItsWebFiles", Sub(doc)
                                          Dim other = Site.AddPage(m_app, doc, "other")
                                          m_app.Click(m_app.App.ribObjText)
                                          m_app.AnswerNextProgressDialog()
@@ -137,7 +137,7 @@ Public Class PageTests
     ' A thumbnail of another size than 250 x 250 is fitted into the dialog's preview.
     <Fact>
     Public Sub ManagePagesDialogShowsThePagesThumbnail()
-        Dim project = m_app.NewProjectFile("J63t")
+        Dim project = m_app.NewProjectFile("ManagePagesDialogShowsThePagesThumbnail")
         Using red As New Drawing.Bitmap(100, 100)
             Using g = Drawing.Graphics.FromImage(red)
                 g.Clear(Drawing.Color.Red)
@@ -180,7 +180,7 @@ Public Class PageTests
     <InlineData("x.pag", "RES_RENPAG_PAGEXT")>
     <InlineData("index", "RES_RENPAG_EXISTS")>
     Public Sub PagesPanelRenameRefusesBadNames(name As String, message As String)
-        m_app.WithNewDocument("J64r", Sub(doc)
+        m_app.WithNewDocument("PagesPanelRenameRefusesBadNames", Sub(doc)
                                           Dim other = Site.AddPage(m_app, doc, "other")
                                           SelectPanelPage("other.pag")
                                           m_app.Click(m_app.App.m_FormBarPages.butRenamePage)
@@ -193,7 +193,7 @@ Public Class PageTests
 
     <Fact>
     Public Sub PagesPanelRenamesInline()
-        m_app.WithNewDocument("J64", Sub(doc)
+        m_app.WithNewDocument("PagesPanelRenamesInline", Sub(doc)
                                          Dim other = Site.AddPage(m_app, doc, "other")
                                          SelectPanelPage("other.pag")
                                          m_app.Click(m_app.App.m_FormBarPages.butRenamePage)
@@ -206,7 +206,7 @@ Public Class PageTests
 
     <Fact>
     Public Sub PagesPanelDeletesOnlyAfterConfirmation()
-        m_app.WithNewDocument("J64b", Sub(doc)
+        m_app.WithNewDocument("PagesPanelDeletesOnlyAfterConfirmation", Sub(doc)
                                           Dim other = Site.AddPage(m_app, doc, "other")
                                           SelectPanelPage("other.pag")
                                           m_app.AnswerNextDialog(DialogResult.No)
@@ -221,7 +221,7 @@ Public Class PageTests
 
     <Fact>
     Public Sub PagesPanelFindNextSelectsTheMatchingPageAndWrapsFromTheLast()
-        Dim doc = m_app.OpenNewEditableDocument("J64c")
+        Dim doc = m_app.OpenNewEditableDocument("PagesPanelFindNextSelectsTheMatchingPageAndWrapsFromTheLast")
         Try
             Site.AddPage(m_app, doc, "contact")
             Site.AddPage(m_app, doc, "zebra")
@@ -251,7 +251,7 @@ Public Class PageTests
     <InlineData("var a = 1;" & vbCrLf & "var b = ;", False)>
     <InlineData("var a = 1;" & vbCrLf & "function f() { return a; }", True)>
     Public Sub CustomCodeIsCheckedWithJintBeforeItIsSaved(code As String, valid As Boolean)
-        m_app.WithNewDocument("J69", Sub(doc)
+        m_app.WithNewDocument("CustomCodeIsCheckedWithJintBeforeItIsSaved", Sub(doc)
                                          Dim before = Site.Nested.Count
                                          Site.AnswerLater(m_app, Sub(f)
                                                                      Dim c = CType(f, FormEditCode)
@@ -270,7 +270,7 @@ Public Class PageTests
 
     <Fact>
     Public Sub PageWeightListsThePageAndItsFiles()
-        m_app.WithNewDocument("J70", Sub(doc)
+        m_app.WithNewDocument("PageWeightListsThePageAndItsFiles", Sub(doc)
                                          m_app.Click(m_app.App.ribObjText)
                                          Dim files As New List(Of String)
                                          Dim size As String = Nothing
@@ -288,7 +288,7 @@ Public Class PageTests
 
     <Fact>
     Public Sub PagePropertiesSetTheTitle()
-        m_app.WithNewDocument("J65", Sub(doc)
+        m_app.WithNewDocument("PagePropertiesSetTheTitle", Sub(doc)
                                          m_app.AnswerNextDialog(Sub(f)
                                                                     f.Controls.OfType(Of TextBox)().First().Text = "Welcome"
                                                                     Site.Press(f.AcceptButton)
@@ -300,7 +300,7 @@ Public Class PageTests
 
     <Fact>
     Public Sub PagePasswordIsKeptOnThePage()
-        m_app.WithNewDocument("J66", Sub(doc)
+        m_app.WithNewDocument("PagePasswordIsKeptOnThePage", Sub(doc)
                                          m_app.AnswerNextDialog(Sub(f)
                                                                     For Each t In f.Controls.OfType(Of TextBox)()
                                                                         t.Text = "secret"
@@ -314,7 +314,7 @@ Public Class PageTests
 
     <Fact>
     Public Sub DeviceDetectionKeepsTheMobilePage()
-        m_app.WithNewDocument("J67", Sub(doc)
+        m_app.WithNewDocument("DeviceDetectionKeepsTheMobilePage", Sub(doc)
                                          m_app.AnswerNextDialog(Sub(f)
                                                                     f.Controls.OfType(Of TextBox)().First().Text = "mobile.html"
                                                                     Site.Press(f.AcceptButton)

@@ -43,7 +43,7 @@ Public Class PanelTests
 
     <Fact>
     Public Sub WebServicesSignInIsRefused()
-        m_app.OpenNewEditableDocument("J86")
+        m_app.OpenNewEditableDocument("WebServicesSignInIsRefused")
         Try
             Site.AnswerLater(m_app, Sub(f)
                                         For Each t In f.Controls.OfType(Of TextBox)()
@@ -64,7 +64,7 @@ Public Class PanelTests
 
     <Fact>
     Public Sub ResetPanelsRebuildsThePagesAndElementsPanels()
-        m_app.WithNewDocument("J87", Sub(doc)
+        m_app.WithNewDocument("ResetPanelsRebuildsThePagesAndElementsPanels", Sub(doc)
                                          Dim oldPages = m_app.App.m_FormBarPages
                                          Dim oldElements = m_app.App.m_FormBarListElements
                                          m_app.Click(m_app.App.ribHomeResetToolbars)
@@ -131,7 +131,7 @@ Public Class PanelTests
 
     <Fact>
     Public Sub ObjectTreeSelectsHidesAndLocksObjects()
-        m_app.WithNewDocument("J93", Sub(doc)
+        m_app.WithNewDocument("ObjectTreeSelectsHidesAndLocksObjects", Sub(doc)
                                          Dim objs = AddTexts(doc, 2)
                                          SelectInTree(objs(0).objectname)
                                          Assert.Equal({objs(0).objectname}, Selection(doc))
@@ -146,7 +146,7 @@ Public Class PanelTests
 
     <Fact>
     Public Sub PositionPanelResizesTheSelectedObject()
-        m_app.WithNewDocument("J94", Sub(doc)
+        m_app.WithNewDocument("PositionPanelResizesTheSelectedObject", Sub(doc)
                                          Dim obj = AddTexts(doc, 1)(0)
                                          SelectInTree(obj.objectname)
                                          m_app.Click(Tree().VisibleButton)
@@ -162,7 +162,7 @@ Public Class PanelTests
 
     <Fact>
     Public Sub PropertiesTabShowsTheSelectedObjectAndTakesAnEdit()
-        m_app.WithNewDocument("J94b", Sub(doc)
+        m_app.WithNewDocument("PropertiesTabShowsTheSelectedObjectAndTakesAnEdit", Sub(doc)
                                           Dim objs = AddTexts(doc, 2)
                                           SelectInTree(objs(0).objectname)
                                           Dim grid = m_app.App.m_UcElement.PropertyGrid
@@ -182,7 +182,7 @@ Public Class PanelTests
 
     <Fact>
     Public Sub DocumentMenuOffersTheObjectsUnderTheCursor()
-        Dim doc = m_app.OpenNewEditableDocument("J95")
+        Dim doc = m_app.OpenNewEditableDocument("DocumentMenuOffersTheObjectsUnderTheCursor")
         Try
             Dim objs = AddTexts(doc, 2)
             m_app.UI(Sub()
@@ -209,7 +209,7 @@ Public Class PanelTests
 
     <Fact>
     Public Sub RefreshObjectsLeavesTheSelectionInPlace()
-        m_app.WithNewDocument("J95b", Sub(doc)
+        m_app.WithNewDocument("RefreshObjectsLeavesTheSelectionInPlace", Sub(doc)
                                           Dim objs = AddTexts(doc, 2)
                                           m_app.UI(Sub()
                                                        objs(0).x = 10 : objs(1).x = 300

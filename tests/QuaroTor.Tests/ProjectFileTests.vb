@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports QuaroTor
 
-' Jobs J18-J28: the backstage's project commands (new, open, save as, close, print, new page), converting and
+' The backstage's project commands (new, open, save as, close, print, new page), converting and
 ' repairing projects on open, auto-save and the backup placeholder.
 <Collection(AppCollection.Name)>
 Public Class ProjectFileTests

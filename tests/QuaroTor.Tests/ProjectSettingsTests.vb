@@ -26,7 +26,7 @@ Public Class ProjectSettingsTests
     <InlineData("0", 10)>
     <InlineData("abc", 10)>
     Public Sub GridWidthIsSavedAndGivenToTheDocument(text As String, expected As Integer)
-        Dim doc = m_app.OpenNewEditableDocument("J68")
+        Dim doc = m_app.OpenNewEditableDocument("GridWidthIsSavedAndGivenToTheDocument")
         Try
             Leave(m_app.App.ribHomeGridWidth, "10")
             Leave(m_app.App.ribHomeGridWidth, text)
@@ -40,7 +40,7 @@ Public Class ProjectSettingsTests
 
     <Fact>
     Public Sub GridSnapAndShowAreSaved()
-        m_app.WithNewDocument("J68b", Sub(doc)
+        m_app.WithNewDocument("GridSnapAndShowAreSaved", Sub(doc)
                                           Dim before = m_app.UIGet(Function() doc.m_kernel.GridActive)
                                           m_app.Click(m_app.App.ribHomeGridActive)
                                           Assert.NotEqual(before, m_app.UIGet(Function() doc.m_kernel.GridActive))
@@ -54,7 +54,7 @@ Public Class ProjectSettingsTests
 
     <Fact>
     Public Sub GridColourIsSaved()
-        m_app.OpenNewEditableDocument("J68c")
+        m_app.OpenNewEditableDocument("GridColourIsSaved")
         Try
             Dim c = m_app.UIGet(Function()
                                     Dim combo = m_app.App.ribHomeGridColor
@@ -71,7 +71,7 @@ Public Class ProjectSettingsTests
 
     <Fact>
     Public Sub HomePageAndIndexNameAreSavedInTheProject()
-        m_app.WithNewDocument("J71", Sub(doc)
+        m_app.WithNewDocument("HomePageAndIndexNameAreSavedInTheProject", Sub(doc)
                                          Dim other = Site.AddPage(m_app, doc, "other")
                                          m_app.UI(Sub()
                                                       m_app.App.UpdateProjectRibbon()
@@ -87,7 +87,7 @@ Public Class ProjectSettingsTests
     <InlineData("ribProjectLeft", 5)>
     <InlineData("ribProjectRight", 6)>
     Public Sub PagePositionIsSavedInTheProject(button As String, alignment As Integer)
-        m_app.WithNewDocument("J72", Sub(doc)
+        m_app.WithNewDocument("PagePositionIsSavedInTheProject", Sub(doc)
                                          m_app.Click(Site.Part(m_app, button))
                                          Assert.Contains("projectAlignment=" & alignment, ProjectText(doc))
                                          m_app.Click(m_app.App.ribProjectCenter)
@@ -97,7 +97,7 @@ Public Class ProjectSettingsTests
 
     <Fact>
     Public Sub PaletteColoursDialogAddsACustomColour()
-        m_app.WithDocument(Site.NewProjectWithPalette(m_app, "J73"), Sub(doc)
+        m_app.WithDocument(Site.NewProjectWithPalette(m_app, "PaletteColoursDialogAddsACustomColour"), Sub(doc)
                                                                         Dim count = m_app.UIGet(Function() doc.m_kernel.GetNMaskColor())
                                                                         Site.AnswerLater(m_app, Sub(f)
                                                                                                     Dim p = CType(f, FormPalettes)
@@ -116,7 +116,7 @@ Public Class ProjectSettingsTests
     ' palettes gives the page those colours, so the gallery then shows Grey.
     <Fact>
     Public Sub ManagePalettesAppliesTheChosenPaletteFilesColours()
-        m_app.WithDocument(Site.NewProjectWithPalette(m_app, "J73m"), Sub(doc)
+        m_app.WithDocument(Site.NewProjectWithPalette(m_app, "ManagePalettesAppliesTheChosenPaletteFilesColours"), Sub(doc)
                                                                          m_app.AnswerNextDialog(Sub(f)
                                                                                                     CType(f, LMWebCreatorKernelRes11.FormSelectPalette).ListBoxPalettes.SelectedItem = Path.Combine(m_app.AppFolder, "Lib", "Classic.lmpal")
                                                                                                     f.DialogResult = DialogResult.OK
@@ -128,7 +128,7 @@ Public Class ProjectSettingsTests
 
     <Fact>
     Public Sub CookieBannerOkSavesTheProjectAndWritesTheScript()
-        m_app.WithNewDocument("J74", Sub(doc)
+        m_app.WithNewDocument("CookieBannerOkSavesTheProjectAndWritesTheScript", Sub(doc)
                                          m_app.AnswerNextProgressDialog()
                                          m_app.Click(m_app.App.ribWebRebuild)
                                          Site.AnswerLater(m_app, Sub(f)
@@ -145,7 +145,7 @@ Public Class ProjectSettingsTests
 
     <Fact>
     Public Sub AdminUserAndPasswordAreSavedInTheProject()
-        m_app.WithNewDocument("J75", Sub(doc)
+        m_app.WithNewDocument("AdminUserAndPasswordAreSavedInTheProject", Sub(doc)
                                          m_app.UI(Sub() m_app.App.ribProjectAdminEnabled.Checked = True)
                                          m_app.UI(Sub() m_app.App.ribProjectAdminPassword.Text = "pw1")
                                          Leave(m_app.App.ribProjectAdminUser, "boss")

@@ -5,7 +5,7 @@ Imports System.Threading
 Imports System.Windows.Forms
 Imports QuaroTor
 
-' Jobs J02-J14: start-up steps of the main window, the shell entry points, crash handling and close.
+' Start-up steps of the main window, the shell entry points, crash handling and close.
 <Collection(AppCollection.Name)>
 Public Class StartTests
     Private Const Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.Static

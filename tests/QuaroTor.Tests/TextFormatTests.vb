@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports LMHypKernelWrp11
 Imports LMWebCreatorKernelRes11
 
-' J38-J42: the text ribbon and the text context menu on a selected text object.
+' The text ribbon and the text context menu on a selected text object.
 <Collection(AppCollection.Name)>
 Public Class TextFormatTests
     Inherits EditTestBase

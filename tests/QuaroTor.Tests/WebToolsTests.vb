@@ -15,7 +15,7 @@ Public Class WebToolsTests
 
     <Fact>
     Public Sub MetaTagsAreKeptAndACharsetIsRefused()
-        m_app.WithNewDocument("J76", Sub(doc)
+        m_app.WithNewDocument("MetaTagsAreKeptAndACharsetIsRefused", Sub(doc)
                                          Site.AnswerLater(m_app, Sub(f)
                                                                      Dim m = CType(f, FormMetatags)
                                                                      m.TxtPrjMetagtags.Text = "<meta charset=""x"">"
@@ -40,7 +40,7 @@ Public Class WebToolsTests
 
     <Fact>
     Public Sub HeadingsAreKeptOnThePage()
-        m_app.WithNewDocument("J77", Sub(doc)
+        m_app.WithNewDocument("HeadingsAreKeptOnThePage", Sub(doc)
                                          m_app.AnswerNextDialog(Sub(f)
                                                                     f.Controls.OfType(Of TextBox)().First().Text = "Main title"
                                                                     Site.Press(f.AcceptButton)
@@ -52,7 +52,7 @@ Public Class WebToolsTests
 
     <Fact>
     Public Sub GoogleAnalyticsCodesAreKept()
-        m_app.WithNewDocument("J78", Sub(doc)
+        m_app.WithNewDocument("GoogleAnalyticsCodesAreKept", Sub(doc)
                                          Site.AnswerLater(m_app, Sub(f)
                                                                      Dim g = CType(f, FormGoogleAnalytics)
                                                                      g.TxtPrjGoogleAnalytics.Text = "<script>site</script>"
@@ -67,7 +67,7 @@ Public Class WebToolsTests
 
     <Fact>
     Public Sub SitemapListsThePagesUnderTheSiteAddress()
-        m_app.WithNewDocument("J79", Sub(doc)
+        m_app.WithNewDocument("SitemapListsThePagesUnderTheSiteAddress", Sub(doc)
                                          Site.AddPage(m_app, doc, "other")
                                          m_app.Click(m_app.App.ribObjText)
                                          m_app.AnswerNextProgressDialog()
@@ -87,7 +87,7 @@ Public Class WebToolsTests
 
     <Fact>
     Public Sub MinifyShrinksStyleSheetsAndScripts()
-        m_app.WithNewDocument("J80", Sub(doc)
+        m_app.WithNewDocument("MinifyShrinksStyleSheetsAndScripts", Sub(doc)
                                          Directory.CreateDirectory(Web(doc, ""))
                                          Dim css = "/* note */" & vbLf & "body  {" & vbLf & "  color : red;" & vbLf & "}" & vbLf
                                          Dim js = "// note" & vbLf & "var  a = 1 ;" & vbLf & "/* block */ var b = ""x  y"";" & vbLf
@@ -104,7 +104,7 @@ Public Class WebToolsTests
 
     <Fact>
     Public Sub UnusedWebFilesAreListedAndTheSelectedDeleted()
-        m_app.WithNewDocument("J81", Sub(doc)
+        m_app.WithNewDocument("UnusedWebFilesAreListedAndTheSelectedDeleted", Sub(doc)
                                          m_app.Click(m_app.App.ribObjText)
                                          m_app.AnswerNextProgressDialog()
                                          m_app.Click(m_app.App.ribWebRebuild)
@@ -134,7 +134,7 @@ Public Class WebToolsTests
 
     <Fact>
     Public Sub RebuildRegeneratesEveryPage()
-        m_app.WithNewDocument("J82", Sub(doc)
+        m_app.WithNewDocument("RebuildRegeneratesEveryPage", Sub(doc)
                                          Site.AddPage(m_app, doc, "other")
                                          m_app.Click(m_app.App.ribObjText)
                                          m_app.AnswerNextProgressDialog()
@@ -146,7 +146,7 @@ Public Class WebToolsTests
 
     <Fact>
     Public Sub UploadCopiesTheSiteToTheChosenFolder()
-        Dim doc = m_app.OpenNewEditableDocument("J83")
+        Dim doc = m_app.OpenNewEditableDocument("UploadCopiesTheSiteToTheChosenFolder")
         Dim target = Path.Combine(m_app.Root, "server_" & Guid.NewGuid().ToString("N"))
         Try
             m_app.Click(m_app.App.ribObjText)
