@@ -15,7 +15,6 @@ Partial Public Class FormApp
 
     'Window message
     Private Const WM_SETCURSOR As Integer = &H20
-    Private Const WM_PAINT As Integer = &HF
 
     Private Sub GallerySelectPage_DrawItem(sender As Object, e As Elegant.Ui.GalleryDrawItemEventArgs) Handles GallerySelectPage.DrawItem
         Dim bound As Rectangle = e.Bounds
@@ -40,10 +39,10 @@ Partial Public Class FormApp
                 bmp.Draw(e.Graphics, e.Bounds.X + 12, e.Bounds.Y + 3, 250, 250)
             End If
         End If
-        ' The tooltip line sits WM_PAINT (&HF = 15) pixels above the name line. For example,
+        ' The tooltip line sits 15 pixels above the name line. For example,
         ' with a relative Y of 0 and an item height of 285, h_thumb = 250, the name box starts
         ' at 256 with a height of 26, and the tooltip box starts at 241.
-        Dim rect As New Rectangle(e.RelativeBounds.X + m_cellMarginX, e.RelativeBounds.Y + h_thumb + m_cellPaddingTextX + m_cellPaddingRoundCorn - WM_PAINT, e.RelativeBounds.Width - (m_cellMarginX + m_cellMarginY), sender.ItemHeight - h_thumb - (m_cellPaddingTextX + m_cellPaddingRoundCorn + m_cellPaddingTextY))
+        Dim rect As New Rectangle(e.RelativeBounds.X + m_cellMarginX, e.RelativeBounds.Y + h_thumb + m_cellPaddingTextX + m_cellPaddingRoundCorn - 15, e.RelativeBounds.Width - (m_cellMarginX + m_cellMarginY), sender.ItemHeight - h_thumb - (m_cellPaddingTextX + m_cellPaddingRoundCorn + m_cellPaddingTextY))
         TextRenderer.DrawText(e.Graphics, item_gallery.TooltipText, CType(sender.font, Font), rect, Color.Black, Color.Transparent, flags)
 
         rect = New Rectangle(e.RelativeBounds.X + m_cellMarginX, e.RelativeBounds.Y + h_thumb + m_cellPaddingTextX + m_cellPaddingRoundCorn, e.RelativeBounds.Width - (m_cellMarginX + m_cellMarginY), sender.ItemHeight - h_thumb - (m_cellPaddingTextX + m_cellPaddingRoundCorn + m_cellPaddingTextY))
@@ -309,15 +308,15 @@ Partial Public Class FormApp
     End Sub
 
     Public Function CreateImageFromPaletteStye32x32(ps As ClassPalettes.PaletteStyle) As Image
-        ' WM_SETCURSOR (&H20 = 32) gives the 32 x 32 size. Colour 0 fills the left 21 columns.
+        ' The image is 32 x 32. Colour 0 fills the left 21 columns.
         ' Colours 1 to 3 fill x 22..31, with colour 1 in rows 0..20, colour 2 in rows 22..26
         ' and colour 3 in rows 27..31. Column 21 and row 21 stay transparent. Only the first
         ' four colours are drawn.
-        Dim bmp As New Bitmap(WM_SETCURSOR, WM_SETCURSOR, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
+        Dim bmp As New Bitmap(32, 32, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
         Dim g As Graphics = Graphics.FromImage(bmp)
 
         Dim brush As New SolidBrush(Color.FromArgb(ps.r(0), ps.g(0), ps.b(0)))
-        g.FillRectangle(brush, 0, 0, 21, WM_SETCURSOR)
+        g.FillRectangle(brush, 0, 0, 21, 32)
         brush.Dispose()
         brush = New SolidBrush(Color.FromArgb(ps.r(1), ps.g(1), ps.b(1)))
         g.FillRectangle(brush, 22, 0, 10, 21)
@@ -333,7 +332,7 @@ Partial Public Class FormApp
     End Function
 
     Public Function CreateDisabledPaletteImage32x32(ps As ClassPalettes.PaletteStyle) As Image
-        Dim bmp As New Bitmap(WM_SETCURSOR, WM_SETCURSOR, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
+        Dim bmp As New Bitmap(32, 32, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
         Dim g As Graphics = Graphics.FromImage(bmp)
 
         Dim c As Integer
@@ -343,7 +342,7 @@ Partial Public Class FormApp
         Dim curColor As Color
         curColor = Color.FromArgb(c, c, c)
         Dim brush As New SolidBrush(curColor)
-        g.FillRectangle(brush, 0, 0, 21, WM_SETCURSOR)
+        g.FillRectangle(brush, 0, 0, 21, 32)
         brush.Dispose()
 
         c = CInt(ps.r(1) * 0.3 + ps.g(1) * 0.59 + ps.b(1) * 0.11)
@@ -368,22 +367,22 @@ Partial Public Class FormApp
     End Function
 
     Public Function CreateImageFromPaletteStye48x48(ps As ClassPalettes.PaletteStyle) As Image
-        ' Colour 0 is 32 wide and 48 high. Colours 1 to 3 sit at x 33, 15 px wide (WM_PAINT),
+        ' Colour 0 is 32 wide and 48 high. Colours 1 to 3 sit at x 33, 15 px wide,
         ' at rows 0..31, 33..39 and 41..47.
         Dim bmp As New Bitmap(48, 48, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
         Dim g As Graphics = Graphics.FromImage(bmp)
 
         Dim brush As New SolidBrush(Color.FromArgb(ps.r(0), ps.g(0), ps.b(0)))
-        g.FillRectangle(brush, 0, 0, WM_SETCURSOR, 48)
+        g.FillRectangle(brush, 0, 0, 32, 48)
         brush.Dispose()
         brush = New SolidBrush(Color.FromArgb(ps.r(1), ps.g(1), ps.b(1)))
-        g.FillRectangle(brush, 33, 0, WM_PAINT, WM_SETCURSOR)
+        g.FillRectangle(brush, 33, 0, 15, 32)
         brush.Dispose()
         brush = New SolidBrush(Color.FromArgb(ps.r(2), ps.g(2), ps.b(2)))
-        g.FillRectangle(brush, 33, 33, WM_PAINT, 7)
+        g.FillRectangle(brush, 33, 33, 15, 7)
         brush.Dispose()
         brush = New SolidBrush(Color.FromArgb(ps.r(3), ps.g(3), ps.b(3)))
-        g.FillRectangle(brush, 33, 41, WM_PAINT, 7)
+        g.FillRectangle(brush, 33, 41, 15, 7)
         brush.Dispose()
         g.Dispose()
         Return bmp
@@ -402,10 +401,10 @@ Partial Public Class FormApp
         g.FillRectangle(brush, 67, 0, 31, 66)
         brush.Dispose()
         brush = New SolidBrush(Color.FromArgb(ps.r(2), ps.g(2), ps.b(2)))
-        g.FillRectangle(brush, 67, 67, 31, WM_PAINT)
+        g.FillRectangle(brush, 67, 67, 31, 15)
         brush.Dispose()
         brush = New SolidBrush(Color.FromArgb(ps.r(3), ps.g(3), ps.b(3)))
-        g.FillRectangle(brush, 67, 85, 31, WM_PAINT)
+        g.FillRectangle(brush, 67, 85, 31, 15)
         brush.Dispose()
         g.Dispose()
         Return bmp

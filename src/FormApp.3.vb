@@ -472,7 +472,7 @@ Partial Public Class FormApp
 
     Private Sub ribTextColorCombo_Paint(sender As Object, e As PaintEventArgs) Handles ribTextColorCombo.Paint
         Try
-            Dim bounds As Rectangle = New Rectangle(1, 1, ribTextColorCombo.Width - WM_PAINT, ribTextColorCombo.Height - 2)
+            Dim bounds As Rectangle = New Rectangle(1, 1, ribTextColorCombo.Width - 15, ribTextColorCombo.Height - 2)
             Dim g As Graphics = e.Graphics
             If ribTextColorCombo.Enabled Then
                 g.FillRectangle(Brushes.AliceBlue, bounds)

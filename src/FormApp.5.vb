@@ -151,7 +151,7 @@ Partial Public Class FormApp
         Try
 
             ' Paint color sample or font preview.
-            Dim r As New Rectangle(1 + ribHomeGridColor.Padding.Left, 1, ribHomeGridColor.Width - WM_PAINT - ribHomeGridColor.Padding.Left, ribHomeGridColor.Height - 2)
+            Dim r As New Rectangle(1 + ribHomeGridColor.Padding.Left, 1, ribHomeGridColor.Width - 15 - ribHomeGridColor.Padding.Left, ribHomeGridColor.Height - 2)
             Dim g As Graphics = e.Graphics
             If ribHomeGridColor.Enabled Then
                 g.FillRectangle(System.Drawing.Brushes.AliceBlue, r)
@@ -176,7 +176,7 @@ Partial Public Class FormApp
             End If
             ' The swatch fill is 15 wide from r.X+4. The border is 16 wide from r.X+3, so the
             ' black frame surrounds the colour by one pixel.
-            g.FillRectangle(normalBrush, r.X + 4, r.Y + 4, WM_PAINT, r.Height - 8)
+            g.FillRectangle(normalBrush, r.X + 4, r.Y + 4, 15, r.Height - 8)
             g.DrawRectangle(System.Drawing.Pens.Black, r.X + 3, r.Y + 3, 16, r.Height - 7)
             If normalBrush IsNot System.Drawing.Brushes.Gray Then normalBrush.Dispose()
 
