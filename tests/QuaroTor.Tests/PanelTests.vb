@@ -92,7 +92,8 @@ Public Class PanelTests
 
     ''' <summary>
     ''' A restart: the main window as its designer code builds it (the first step of every start; the rest of
-    ''' the constructor sets up the running program), then the saved "False" restored as FormApp.8 does.
+    ''' the constructor sets up the running program), then the saved "False" restored as
+    ''' FormApp.PanelsAndLocalization.vb does.
     ''' </summary>
     <Fact>
     Public Sub ObjectBarHiddenBeforeARestartStaysHidden()
