@@ -152,7 +152,6 @@ Public Class ClassProcessWebFiles
             '----
             While (Not EOF(nfile))
                 If m_mustexit Then
-                    FileClose(nfile)
                     Exit Sub
                 End If
 
@@ -219,11 +218,10 @@ Public Class ClassProcessWebFiles
                 End While
             End While
 
-            '----
-            FileClose(nfile)
         Catch ex As Exception
-            FileClose(nfile)
             MsgBox(ex.Message)
+        Finally
+            FileClose(nfile)
         End Try
     End Sub
 
@@ -243,7 +241,6 @@ Public Class ClassProcessWebFiles
             '----
             While (Not EOF(nfile))
                 If m_mustexit Then
-                    FileClose(nfile)
                     Exit Sub
                 End If
 
@@ -381,11 +378,10 @@ Public Class ClassProcessWebFiles
                 End While
             End While
 
-            '----
-            FileClose(nfile)
         Catch ex As Exception
-            FileClose(nfile)
             MsgBox(ex.Message)
+        Finally
+            FileClose(nfile)
         End Try
     End Sub
 

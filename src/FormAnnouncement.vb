@@ -181,20 +181,17 @@ Public Class FormAnnouncement
     End Function
 
     Private Sub FormAnnouncement_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        ' The save runs on a pool thread, and closing waits for it.
-        Dim isChecked As Boolean = cboxDontShowAgain.Checked
-        Task.Run(Sub()
-                     Dim isDontShowAnnouncementOnStartup As String = ""
+        ' The setting is saved before the form is released.
+        Dim isDontShowAnnouncementOnStartup As String = ""
 
-                     isDontShowAnnouncementOnStartup = m_preference.GetSetting(FormAnnouncement.STRING_DONT_SHOW_ANNOUNCEMENT_ON_STARTUP_REGISTRY, isDontShowAnnouncementOnStartup)
-                     ' This produces the same "True"/"False" strings that checkNewAnnouncement
-                     ' compares. The setting is written only when it changes.
-                     Dim newValue As String = fromBooleanToString(isChecked)
-                     If (newValue <> isDontShowAnnouncementOnStartup) Then
-                         ' Sauvgarde ds le registre
-                         m_preference.SaveSetting(FormAnnouncement.STRING_DONT_SHOW_ANNOUNCEMENT_ON_STARTUP_REGISTRY, newValue)
-                     End If
-                 End Sub).Wait()
+        isDontShowAnnouncementOnStartup = m_preference.GetSetting(FormAnnouncement.STRING_DONT_SHOW_ANNOUNCEMENT_ON_STARTUP_REGISTRY, isDontShowAnnouncementOnStartup)
+        ' This produces the same "True"/"False" strings that checkNewAnnouncement
+        ' compares. The setting is written only when it changes.
+        Dim newValue As String = fromBooleanToString(cboxDontShowAgain.Checked)
+        If (newValue <> isDontShowAnnouncementOnStartup) Then
+            ' Sauvgarde ds le registre
+            m_preference.SaveSetting(FormAnnouncement.STRING_DONT_SHOW_ANNOUNCEMENT_ON_STARTUP_REGISTRY, newValue)
+        End If
         MyBase.Dispose()
     End Sub
 

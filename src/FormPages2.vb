@@ -427,13 +427,11 @@ Public Class FormPages2
                             If InStr(tabstr(UBound(tabstr)), "~gen") Then tabstr(UBound(tabstr)) = "NULL"
                             If InStr(tabstr(UBound(tabstr)), "_gen") Then tabstr(UBound(tabstr)) = "NULL"
                         End While
-                        FileClose(FileID)
 
                         Dim i As Integer
                         For i = 0 To UBound(tabstr)
                             Print(NewFileID, tabstr(i) & vbNewLine)
                         Next
-                        FileClose(NewFileID)
                     Finally
                         FileClose(FileID)
                         If NewFileID > 0 Then FileClose(NewFileID)
