@@ -11,6 +11,8 @@ Public Class FormConvertProject
     Private m_init As Boolean = False
     Private m_progress_text As String = ""
     Private m_progress_pcnt As String = ""
+    ' Set by the worker; RunWorkerCompleted applies it to the dialog on the UI thread.
+    Private m_result As DialogResult = Windows.Forms.DialogResult.Cancel
     Private m_files() As FileInfo
 
     <CLSCompliant(False)> _
@@ -166,21 +168,21 @@ Public Class FormConvertProject
         DeleteGenFiles(dirWWW)
         BackgroundWorker1.ReportProgress(0)
         If m_mustexit Then
-            DialogResult = Windows.Forms.DialogResult.Cancel
+            m_result = Windows.Forms.DialogResult.Cancel
             Exit Sub
         End If
         ' A missing m_dir makes the count Nothing, which converts to 0.
         m_max = CType(CountFilesinFolders(m_dir), Integer)
         BackgroundWorker1.ReportProgress(0)
         If m_mustexit Then
-            DialogResult = Windows.Forms.DialogResult.Cancel
+            m_result = Windows.Forms.DialogResult.Cancel
             Exit Sub
         End If
         If Not ConvertPage(m_fdoc, m_dir) Then
-            DialogResult = Windows.Forms.DialogResult.Cancel
+            m_result = Windows.Forms.DialogResult.Cancel
             Exit Sub
         End If
-        DialogResult = Windows.Forms.DialogResult.OK
+        m_result = Windows.Forms.DialogResult.OK
     End Sub
 
     Private Sub FormConvertProject_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
@@ -209,10 +211,12 @@ Public Class FormConvertProject
         If e.Error IsNot Nothing Then
             LMWebCreatorKernelRes11.VBHelpers.WriteInitLogMessage(e.Error.Message, False)
             DialogResult = Windows.Forms.DialogResult.Cancel
-        ElseIf DialogResult <> Windows.Forms.DialogResult.Cancel Then
+        ElseIf m_result <> Windows.Forms.DialogResult.Cancel Then
             LabelPrcnt.Text = "100 %"
             LabelFile.Text = ""
             DialogResult = Windows.Forms.DialogResult.OK
+        Else
+            DialogResult = Windows.Forms.DialogResult.Cancel
         End If
     End Sub
 

@@ -208,11 +208,9 @@ Public Class AppFixture
     ''' <summary>The next modal dialog that opens is activated, as the window manager activates a new window, which
     ''' starts the work a progress dialog (FormConvertProject) runs from Activated on a worker thread; the UI thread
     ''' then waits, at most a minute, until that work has ended. Every test that opens such a dialog (Rebuild, the
-    ''' conversion of an old project) calls this first. That worker ends by setting the dialog's DialogResult, which under
-    ''' Mono closes the dialog on the worker thread: it re-enables and redraws the windows ShowDialog disabled there. While
-    ''' the UI thread draws at the same time, the drawing library's heap is corrupted and the program crashes or its UI
-    ''' thread hangs: so the answer runs at the dialog's first activation, before its Activated handler, when that comes
-    ''' before the answering tick.</summary>
+    ''' conversion of an old project) calls this first, so that the UI thread does not draw while the worker loads the
+    ''' pages into the document window. The answer runs at the dialog's first activation, before its Activated handler,
+    ''' when that comes before the answering tick.</summary>
     Public Sub AnswerNextProgressDialog()
         Dim filter As ActivationFilter = Nothing
         Dim answer As Action(Of Form) = Sub(f)
