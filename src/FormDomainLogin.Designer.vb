@@ -64,6 +64,7 @@ Partial Class FormDomainLogin
     '
     'Button1
     '
+    Me.Button1.DialogResult = System.Windows.Forms.DialogResult.OK
     Me.Button1.Location = New System.Drawing.Point(168, 82)
     Me.Button1.Name = "Button1"
     Me.Button1.Size = New System.Drawing.Size(75, 23)
@@ -73,6 +74,7 @@ Partial Class FormDomainLogin
     '
     'Button2
     '
+    Me.Button2.DialogResult = System.Windows.Forms.DialogResult.Cancel
     Me.Button2.Location = New System.Drawing.Point(249, 82)
     Me.Button2.Name = "Button2"
     Me.Button2.Size = New System.Drawing.Size(75, 23)
@@ -82,8 +84,10 @@ Partial Class FormDomainLogin
     '
     'FormDomainLogin
     '
+    Me.AcceptButton = Me.Button1
     Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
     Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+    Me.CancelButton = Me.Button2
     Me.ClientSize = New System.Drawing.Size(336, 117)
     Me.ControlBox = False
     Me.Controls.Add(Me.Button2)
