@@ -65,6 +65,7 @@ Partial Public Class RibAcceuilTab
 					fDoc.m_kernel.GetObjectFromName(objectname, obj)
 					If obj Is Nothing Then
 						IsAllowed = False
+						Exit For
 					End If
 					If obj.HasAutoHeight <> 1 Then
 						IsDockInParentAllowed = False
@@ -148,6 +149,10 @@ Partial Public Class RibAcceuilTab
 				' can only fall has already fallen. IsCenter does not take part in this test.
 				If Not IsAllowed Or (Not IsEnabled AndAlso bHaveText AndAlso Not IsLeft AndAlso Not IsRight AndAlso Not IsLineBreak) Then Exit For
 				FormDocument.m_kernel.GetObjectFromName(objectname, obj)
+				If obj Is Nothing Then
+					IsAllowed = False
+					Exit For
+				End If
 				ParentObject = obj.GetParentObject()
 				If obj.NeedRelativeAlignmentToolbar = 0 Then
 					IsAllowed = False
@@ -220,7 +225,7 @@ Partial Public Class RibAcceuilTab
 
 			FormDocument.m_kernel.GetObjectFromName(szTableau(0), obj)
 
-			Dim ParentObject As LMHypKernelWrp11.CLMObject = obj.GetParentObject()
+			Dim ParentObject As LMHypKernelWrp11.CLMObject = obj?.GetParentObject()
 
 			If obj Is Nothing Then
 				IsAllowed = False
@@ -332,7 +337,7 @@ Partial Public Class RibAcceuilTab
 			End If
 
 			Dim ParentObject As LMHypKernelWrp11.CLMObject = Nothing
-			ParentObject = obj.GetParentObject()
+			ParentObject = obj?.GetParentObject()
 
 			If obj Is Nothing Then
 				IsAllowed = False
@@ -345,7 +350,7 @@ Partial Public Class RibAcceuilTab
 				' At least one object must not need the text toolbar.
 				For Each objectname As String In szTableau
 					fDoc.m_kernel.GetObjectFromName(objectname, subobj)
-					If Not subobj.NeedTextToolbar Then
+					If subobj IsNot Nothing AndAlso Not subobj.NeedTextToolbar Then
 						bHaveText = True
 						Exit For
 					End If
@@ -356,7 +361,7 @@ Partial Public Class RibAcceuilTab
 					' objectname.
 					For Each objectname As String In szTableau
 						fDoc.m_kernel.GetObjectFromName(objectname, subobj)
-						subobjParent = subobj.GetParentObject()
+						subobjParent = subobj?.GetParentObject()
 						If subobjParent Is Nothing OrElse subobjParent.objectname <> ParentObject.objectname Then
 							IsAllowed = False
 							Exit For
