@@ -341,6 +341,9 @@ Public Class FormToolPages
                 pageinfo.thumb = Nothing
             End Try
         Else
+            ' A page not cached yet gets its own entry, so no other page's thumbnail is replaced.
+            pageinfo = New PageInfo With {.pagefn = l_filename}
+            colPageInfo.Add(pageinfo)
             l_img = m_noImage.Value
             pageinfo.thumb = l_img.GetThumbnailImage(l_img.Width, l_img.Height, Nothing, IntPtr.Zero)
         End If
