@@ -33,6 +33,7 @@ Partial Public Class UCObjectTree
   Dim m_lastNode As LMObjectNode = Nothing
   Dim m_lastPos As Integer = -1
   Public m_groupmode As Boolean = False
+  Private Declare Function DeleteObject Lib "gdi32" (ByVal hObject As Integer) As Integer
 
     Public Class PanelEx
       Inherits System.Windows.Forms.Panel
@@ -278,6 +279,14 @@ Partial Public Class UCObjectTree
     Dim height As Integer = 32
     Dim idx As Integer
     If (m_kernel Is Nothing) = False Then
+      ' The handles left in the table are this tree's own copies from the last load, so they are
+      ' freed, and cleared, before the kernel fills it again.
+      If m_hbitmaps IsNot Nothing Then
+        For idx = 0 To m_hbitmaps.Count - 1
+          If m_hbitmaps(idx) <> 0 Then DeleteObject(m_hbitmaps(idx))
+          m_hbitmaps(idx) = 0
+        Next
+      End If
       m_kernel.GetListObjectNameTree(m_names, m_checksedit, m_checkslock,
                                      m_hbitmaps, width, height, m_parents, m_groupnames, m_isgroup)
             ' An empty name list leaves the old tree, node list and bitmap in place, because this
